@@ -1,0 +1,4 @@
+Partial Class CompositesDialogBox
+    Inherits System.Windows.Forms.Form
+
+End Class
