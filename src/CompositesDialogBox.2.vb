@@ -22,7 +22,7 @@ Partial Public Class CompositesDialogBox
             Dim Result As MsgBoxResult
 
             ' Entries are saved before validation, so they are kept even when the run stops below.
-            SaveEntries()
+            SaveFormEntries(Me)
 
             Dim CompositeResultsTable As String = ""
             CompositeType = ""
@@ -672,7 +672,7 @@ Partial Public Class CompositesDialogBox
             ' caught per borehole.
             Result = MsgBox("Compositing Successful!" & vbCr & "Close form?", MsgBoxStyle.YesNo, "Compositing")
             If Result = MsgBoxResult.Yes Then ' User chose Yes.
-                SaveEntries()
+                SaveFormEntries(Me)
                 Me.Close()
             End If
         Catch ex As Exception

@@ -56,7 +56,7 @@ Partial Public Class CompositesDialogBox
 
         ' Called after every list is filled. Any table text it sets fires the matching TextChanged
         ' handler and refills that table's field list.
-        Call LoadEntries()
+        Call LoadFormEntries(Me)
 
     End Sub
 

@@ -288,7 +288,7 @@ Public Class DBConnectionWizard
                             ' first tab.
                             WizStep = 1
                             Me.Close()
-                            Dim frmdb As New DatabaseExplorer
+                            Dim frmdb As DatabaseExplorer = DatabaseExplorer
 
                             frmdb.MdiParent = frmVelneBex
                             frmdb.Dock = DockStyle.Left
@@ -396,7 +396,7 @@ Public Class DBConnectionWizard
                                     HelpMessage("Database Path : " & CurrentDBPath)
                                 End If
                                 Me.Close()
-                                Dim frmdb As New DatabaseExplorer
+                                Dim frmdb As DatabaseExplorer = DatabaseExplorer
 
                                 frmdb.MdiParent = frmVelneBex
                                 frmdb.Dock = DockStyle.Left
@@ -442,7 +442,7 @@ Public Class DBConnectionWizard
                     End If
                     WizStep = 1
 
-                    Dim frmdb As New DatabaseExplorer
+                    Dim frmdb As DatabaseExplorer = DatabaseExplorer
                     frmdb.MdiParent = frmVelneBex
                     frmdb.Dock = DockStyle.Left
                     frmdb.Show()

@@ -196,7 +196,7 @@ Partial Public Class DatabaseExplorer
 				" FROM " & fPar(BoreholeTableName) & " LEFT JOIN " & fPar(MyTable) & " ON (" & fPar(BoreholeTableName) & "." & fPar(BoreholeFieldName) & " = " & fPar(MyTable) & "." & fPar(BoreholeFieldName) & ") AND (" & fPar(BoreholeTableName) & "." & fPar(ProjectFieldName) & " = " & fPar(MyTable) & "." & fPar(ProjectFieldName) & ") GROUP BY " & fPar(BoreholeTableName) & "." & fPar(ProjectFieldName) & ", " & fPar(BoreholeTableName) & "." & fPar(BoreholeFieldName) & " HAVING (((Count(" & fPar(MyTable) & "." & fPar(BoreholeFieldName) & "))=0));"
 
 
-			Dim MyDataGrid As New sfDataGrid()
+			Dim MyDataGrid As New frmDataGrid()
 			MyDataGrid.MdiParent = frmVelneBex
 			' The grid runs the query itself; nothing here opens a connection.
 			MyDataGrid.SQLstring = MySQL

@@ -192,7 +192,7 @@ Partial Public Class DatabaseExplorer
     ''' </summary>
     Private Sub OpenTableToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OpenTableToolStripMenuItem.Click
 
-        Dim MyGrid As New sfDataGrid
+        Dim MyGrid As New frmDataGrid
         Dim SQLString As String
         MyGrid.MdiParent = frmVelneBex
 

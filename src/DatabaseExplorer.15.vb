@@ -252,7 +252,7 @@ Partial Public Class DatabaseExplorer
 	
 	Private Sub DatasheetToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DatasheetToolStripMenuItem2.Click
 		Dim SQLstring As String
-		Dim frmDataentrySheet As sfDataGrid
+		Dim frmDataentrySheet As frmDataGrid
 		Try
 			' The node path is read as segment 3 project, 4 "Boreholes", 5 borehole, 6 category, 7
 			' sample or composite label. If ClickedNode is Nothing, the exception is caught and
@@ -265,7 +265,7 @@ Partial Public Class DatabaseExplorer
 								"AND " & fPar(AnalysisTable) & "." & fPar(SampleNumberFieldName) & _
 								"='" & Replace(fParse(ClickedNode.FullPath, 7, "\"), "'", "''") & "';"
 				
-				frmDataentrySheet = New sfDataGrid
+				frmDataentrySheet = New frmDataGrid
 				frmDataentrySheet.MdiParent = frmVelneBex
 				frmDataentrySheet.SQLstring = SQLstring
 				
@@ -288,7 +288,7 @@ Partial Public Class DatabaseExplorer
 								"AND " & fPar("NormalisedFractions") & "." & fPar(SampleNumberFieldName) & _
 								"='" & Replace(fParse(ClickedNode.FullPath, 7, "\"), "'", "''") & "';"
 				Debug.Print(SQLstring)
-				frmDataentrySheet = New sfDataGrid
+				frmDataentrySheet = New frmDataGrid
 				frmDataentrySheet.MdiParent = frmVelneBex
 				
 				frmDataentrySheet.SQLstring = SQLstring
@@ -310,7 +310,7 @@ Partial Public Class DatabaseExplorer
 								"AND " & fPar(CompositeFractionsTable) & "." & fPar(CompositeField) & "='" & Replace(fParse(ClickedNode.FullPath, 7, "\"), "'", "''") & "';"
 				
 				
-				frmDataentrySheet = New sfDataGrid
+				frmDataentrySheet = New frmDataGrid
 				frmDataentrySheet.MdiParent = frmVelneBex
 				
 				frmDataentrySheet.SQLstring = SQLstring

@@ -323,7 +323,7 @@ Partial Public Class DatabaseExplorer
 
 
             ' Opens the reference table as an editable grid inside the main MDI window.
-            Dim dg As New sfDataGrid
+            Dim dg As New frmDataGrid
 
             dg.MdiParent = frmVelneBex
             dg.SQLstring = "SELECT * FROM LoggingCodes"
@@ -342,7 +342,7 @@ Partial Public Class DatabaseExplorer
         Try
 
 
-            Dim dg As New sfDataGrid
+            Dim dg As New frmDataGrid
 
             dg.MdiParent = frmVelneBex
             dg.SQLstring = "SELECT * FROM Standards"
@@ -552,7 +552,7 @@ Partial Public Class DatabaseExplorer
     Private Sub CompundLoggingCodesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CompundLoggingCodesToolStripMenuItem.Click
         Try
 
-            Dim dg As New sfDataGrid
+            Dim dg As New frmDataGrid
 
             dg.MdiParent = frmVelneBex
             dg.SQLstring = "SELECT * FROM CompoundLoggingCodes"

@@ -15,7 +15,7 @@ Partial Public Class DatabaseExplorer
     ''' Queue depth is read from this object by the timer, the rename and closing handlers. It must
     ''' be assigned before any of them run.
     ''' </summary>
-    Public BackGroundSQL As ClsBackgroundSQL
+    Public BackGroundSQL As New ClsBackgroundSQL
 
 #Region "Form Properties"
 #End Region
@@ -335,7 +335,7 @@ Partial Public Class DatabaseExplorer
         ExportProjectToFolderXLSX(diaSelectProject.Project, ResFolder)
     End Sub
 
-    Private Sub DatabaseExplorer_Closing(sender As Object, e As CancelEventArgs)
+    Private Sub DatabaseExplorer_Closing(sender As Object, e As CancelEventArgs) Handles MyBase.Closing
         ' This blocks until the background queue drains, calling HelpMessage on every pass of the
         ' loop.
         If BackGroundSQL.SQLInQueue <> 0 Then

@@ -28,7 +28,7 @@ Partial Public Class DatabaseExplorer
                 ' - Accepted Values is excluded here so that it reaches its own branch further
                 ' down instead of being opened as a project-filtered table.
                 If (NodePath(4) = "Assay Quality Control") And (NodePath(5) <> "") And (NodePath(5) <> "Standards - Accepted Values") Then
-                    Dim frmSample As New sfDataGrid
+                    Dim frmSample As New frmDataGrid
                     frmSample.MdiParent = frmVelneBex
                     frmSample.SQLstring = "SELECT * FROM " & fPar(NodePath(5))
                     frmSample.SQLstring = frmSample.SQLstring & " WHERE " & fPar(NodePath(5)) & "." & fPar(ProjectFieldName) & " = '" & SqlQuoted(NodePath(3)) & "';"
@@ -36,7 +36,7 @@ Partial Public Class DatabaseExplorer
                     frmSample.BaseTable = NodePath(5)
                     frmSample.Show()
                 ElseIf (NodePath(2) = "Tables") And (NodePath(3) <> "") Then
-                    Dim frmTable As New sfDataGrid
+                    Dim frmTable As New frmDataGrid
                     frmTable.MdiParent = frmVelneBex
                     frmTable.SQLstring = "SELECT * FROM " & fPar(NodePath(3))
                     frmTable.BaseTable = NodePath(3)
@@ -44,7 +44,7 @@ Partial Public Class DatabaseExplorer
                     frmTable.Show()
                     frmTable.BaseTable = NodePath(3)
                 ElseIf (NodePath(4) = "Boreholes") And (NodePath(6) = "Datasheets") And (NodePath(7) <> "") Then
-                    Dim frmDatasheet As New sfDataGrid
+                    Dim frmDatasheet As New frmDataGrid
                     frmDatasheet.MdiParent = frmVelneBex
                     If IsIntervalTable(NodePath(7)) = False Then
                         sqlstring = "SELECT * FROM " & fPar(NodePath(7)) & " WHERE " & fPar(NodePath(7)) & "." & fPar(BoreholeFieldName) & " = '" & SqlQuoted(NodePath(5)) & "' AND " & fPar(NodePath(7)) & "." & fPar(ProjectFieldName) & " = '" & SqlQuoted(NodePath(3)) & "'"
@@ -53,7 +53,7 @@ Partial Public Class DatabaseExplorer
                         ' hole; other tables keep the database order.
                         sqlstring = "SELECT * FROM " & fPar(NodePath(7)) & " WHERE " & fPar(NodePath(7)) & "." & fPar(BoreholeFieldName) & " = '" & SqlQuoted(NodePath(5)) & "' AND " & fPar(NodePath(7)) & "." & fPar(ProjectFieldName) & " = '" & SqlQuoted(NodePath(3)) & "' ORDER BY " & fPar(DepthFromFieldName) & ""
                     End If
-                    Dim frmDatasheet2 As New sfDataGrid
+                    Dim frmDatasheet2 As New frmDataGrid
                     frmDatasheet2.MdiParent = frmVelneBex
                     frmDatasheet2.SQLstring = sqlstring
                     ' Borehole datasheets open in capture mode, tied to the borehole and project,
@@ -64,7 +64,7 @@ Partial Public Class DatabaseExplorer
                     frmDatasheet2.BaseTable = NodePath(7)
                     frmDatasheet2.Show()
                 ElseIf (NodePath(4) = "Boreholes") And (NodePath(6) = "Validation Errors") Then
-                    Dim frmValidationErrors As New sfDataGrid
+                    Dim frmValidationErrors As New frmDataGrid
                     frmValidationErrors.MdiParent = frmVelneBex
                     frmValidationErrors.SQLstring = "SELECT * FROM ValidationErrors WHERE ValidationErrors." & fPar(BoreholeFieldName) & " = '" & SqlQuoted(NodePath(5)) & "' AND ValidationErrors." & fPar(ProjectFieldName) & " = '" & SqlQuoted(NodePath(3)) & "'"
                     frmValidationErrors.Text = NodePath(5) & " " & NodePath(8)
@@ -87,7 +87,7 @@ Partial Public Class DatabaseExplorer
                     frmBHLogFormat.FormatFile = LastBHLogClicked
                     frmBHLogFormat.Show()
                 ElseIf (fParse(ClickedNode.FullPath, 5, "\") = "Batches Submitted") And (NodePath(6) <> "") And (fParse(ClickedNode.FullPath, 7, "\") <> "Detail") Then
-                    Dim frmDatasheet2 As New sfDataGrid
+                    Dim frmDatasheet2 As New frmDataGrid
                     frmDatasheet2.Project = CurrentProject
                     frmDatasheet2.Batch = CurrentBatch
                     frmDatasheet2.MdiParent = frmVelneBex
@@ -96,7 +96,7 @@ Partial Public Class DatabaseExplorer
                     frmDatasheet2.ViewOnly = False
                     frmDatasheet2.Show()
                 ElseIf (fParse(ClickedNode.FullPath, 5, "\") = "Batches Submitted") And (NodePath(6) <> "") And (fParse(ClickedNode.FullPath, 7, "\") = "Detail") Then
-                    Dim frmDatasheet2 As New sfDataGrid
+                    Dim frmDatasheet2 As New frmDataGrid
                     frmDatasheet2.MdiParent = frmVelneBex
                     frmDatasheet2.Project = CurrentProject
                     frmDatasheet2.Batch = CurrentBatch
@@ -119,7 +119,7 @@ Partial Public Class DatabaseExplorer
                     TreeView.ContextMenuStrip = cmsDocuments
                     OpenDocument(ClickedNode.Tag)
                 ElseIf (fParse(ClickedNode.FullPath, 5, "\") = "Standards - Accepted Values") Then
-                    Dim frmAQCSamples As New sfDataGrid
+                    Dim frmAQCSamples As New frmDataGrid
                     frmAQCSamples.MdiParent = frmVelneBex
                     frmAQCSamples.Project = CurrentProject
                     frmAQCSamples.SQLstring = "SELECT * FROM Standards"
@@ -134,7 +134,7 @@ Partial Public Class DatabaseExplorer
                     sqlstring = "SELECT SubmittedDuplicates.DuplicateType, AssayResults_1.*, AssayResults.* FROM (SubmittedDuplicates INNER JOIN AssayResults AS AssayResults_1 ON (SubmittedDuplicates.Original_" & fPar(SampleNumberFieldName) & "=AssayResults_1." & fPar(SampleNumberFieldName) & ") AND (SubmittedDuplicates." & fPar(ProjectFieldName) & "=AssayResults_1.Project)) INNER JOIN AssayResults ON (SubmittedDuplicates.Duplicate_" & fPar(SampleNumberFieldName) & "=AssayResults." & fPar(SampleNumberFieldName) & ") AND (SubmittedDuplicates." & fPar(ProjectFieldName) & "=AssayResults." & fPar(ProjectFieldName) & ") WHERE (((SubmittedDuplicates." & fPar(ProjectFieldName) & ")='" & SqlQuoted(CurrentProject) & "')) AND AssayResults.type = 'RESULT1' AND AssayResults_1.type = 'RESULT1'"
                     ShowDatasheet(sqlstring, "Submitted Control " & NodePath(6), True)
                 ElseIf (NodePath(2) = "Projects") And (NodePath(4) = "Borehole Datasheets") And (NodePath(5) <> "") Or (NodePath(2) = "Projects") And (NodePath(4) = "Sampling Datasheets") And (NodePath(5) <> "") Then
-                    Dim frmDatasheet As New sfDataGrid
+                    Dim frmDatasheet As New frmDataGrid
                     frmDatasheet.MdiParent = frmVelneBex
                     If IsIntervalTable(NodePath(7)) = False Then
                         sqlstring = "SELECT * FROM " & fPar(NodePath(5)) & " WHERE  " & fPar(NodePath(5)) & "." & fPar(ProjectFieldName) & " = '" & SqlQuoted(NodePath(3)) & "'"
@@ -152,7 +152,7 @@ Partial Public Class DatabaseExplorer
                     ' match because NodePath(6) is either Samples or Composites.
                     If (NodePath(6) = "Samples") And (fParse(ClickedNode.FullPath, 4, "\") = "Boreholes") And (fParse(ClickedNode.FullPath, 7, "\") <> "") Then
                         sqlstring = "SELECT * FROM " & fPar(AnalysisTable) & " WHERE " & fPar(AnalysisTable) & "." & fPar(ProjectFieldName) & " = '" & SqlQuoted(CurrentProject) & "'  AND " & fPar(AnalysisTable) & "." & fPar(BoreholeFieldName) & "='" & SqlQuoted(fParse(ClickedNode.FullPath, 5, "\")) & "' AND " & fPar(AnalysisTable) & "." & fPar(SampleNumberFieldName) & "='" & SqlQuoted(fParse(ClickedNode.FullPath, 7, "\")) & "';"
-                        Dim frmSample As New sfDataGrid
+                        Dim frmSample As New frmDataGrid
                         frmSample.MdiParent = frmVelneBex
                         frmSample.SQLstring = sqlstring
                         frmSample.Text = NodePath(3) & " " & NodePath(5) & " " & fParse(ClickedNode.FullPath, 5, "\")
@@ -163,7 +163,7 @@ Partial Public Class DatabaseExplorer
                     End If
                     If (NodePath(6) = "Composites") And (fParse(ClickedNode.FullPath, 4, "\") = "Boreholes") And (fParse(ClickedNode.FullPath, 7, "\") <> "") Then
                         sqlstring = "SELECT * FROM " & fPar(CompositeFractionsTable) & " WHERE " & fPar(CompositeFractionsTable) & "." & fPar(ProjectFieldName) & " = '" & SqlQuoted(CurrentProject) & "'  AND " & fPar(CompositeFractionsTable) & "." & fPar(BoreholeFieldName) & "='" & SqlQuoted(fParse(ClickedNode.FullPath, 5, "\")) & "' AND " & fPar(CompositeFractionsTable) & "." & fPar(CompositeField) & "='" & SqlQuoted(fParse(ClickedNode.FullPath, 7, "\")) & "';"
-                        Dim frmSample As New sfDataGrid
+                        Dim frmSample As New frmDataGrid
                         frmSample.MdiParent = frmVelneBex
                         frmSample.SQLstring = sqlstring
                         frmSample.Text = NodePath(3) & " " & NodePath(5) & " " & fParse(ClickedNode.FullPath, 5, "\")

@@ -501,7 +501,7 @@ Partial Public Class DatabaseExplorer
     ''' Searches every descendant of each root node; the root nodes themselves are never compared.
     ''' All matches are highlighted, not just the first. Earlier highlights are not cleared here.
     ''' </summary>
-    Public Sub FindBorehole(findbh As String, highlight As Boolean)
+    Public Sub FindBorehole(findbh As String, Optional highlight As Boolean = True)
 
         For Each Node As TreeNode In TreeView.Nodes
             FindRecursive(Node, findbh, highlight)

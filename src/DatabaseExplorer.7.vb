@@ -479,7 +479,7 @@ Partial Public Class DatabaseExplorer
                 SQLstring = "Select " & fPar(frmSelectTable.TableName) & "." & fPar(frmSelectTable.FieldName) & ", Count(" & fPar(frmSelectTable.TableName) & "." & fPar(frmSelectTable.FieldName) & ") AS n FROM " & fPar(frmSelectTable.TableName) & " WHERE " & fPar(frmSelectTable.TableName) & "." & fPar(ProjectFieldName) & " = '" & Replace(frmSelectTable.ProjectName, "'", "''") & "' GROUP BY " & fPar(frmSelectTable.TableName) & "." & fPar(frmSelectTable.FieldName) & "  ORDER BY " & fPar(frmSelectTable.TableName) & "." & fPar(frmSelectTable.FieldName) & ";"
             End If
 
-            Dim NewGrid As New sfDataGrid
+            Dim NewGrid As New frmDataGrid
             NewGrid.MdiParent = frmVelneBex
             NewGrid.SQLstring = SQLstring
             NewGrid.ViewOnly = True
@@ -591,7 +591,7 @@ Partial Public Class DatabaseExplorer
                         Else
                             SQLstring = "SELECT * FROM " & fPar(FieldRow(2)) & " WHERE " & fPar(FieldRow(2)) & "." & fPar(SampleNumberFieldName) & " = '" & Replace(FindSampleNumber, "'", "''") & "' AND " & fPar(FieldRow(2)) & "." & fPar(ProjectFieldName) & " = '" & Replace(FindProject, "'", "''") & "';"
                         End If
-                        Dim NewGrid As New sfDataGrid
+                        Dim NewGrid As New frmDataGrid
                         NewGrid.MdiParent = frmVelneBex
                         NewGrid.SQLstring = SQLstring
                         NewGrid.ViewOnly = True

@@ -48,7 +48,7 @@ Partial Public Class DatabaseExplorer
 
 #Region "DatabaseExplorerShown"
 
-    Private Sub DatabaseExplorer_Shown(sender As Object, e As EventArgs)
+    Private Sub DatabaseExplorer_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         Dim IniFile As IniFile
         Dim strName, strRunTime, strSQLStatement As String
         Dim lngCount, i As Integer

@@ -14,7 +14,7 @@ Partial Public Class DatabaseExplorer
 
     End Sub
 
-    Private Sub DatabaseExplorer_FormClosed(sender As Object, e As FormClosedEventArgs)
+    Private Sub DatabaseExplorer_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
 
         ResetCurrentVariables()
 
@@ -49,7 +49,7 @@ Partial Public Class DatabaseExplorer
         DefaultCursor1()
     End Sub
 
-    Private Sub DatabaseExplorer_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub DatabaseExplorer_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
 
         Dim NOSQL As Integer
         Dim SQLNAME As String
@@ -85,7 +85,7 @@ Partial Public Class DatabaseExplorer
 
     End Sub
 
-    Private Sub DatabaseExplorer_GotFocus(sender As Object, e As EventArgs)
+    Private Sub DatabaseExplorer_GotFocus(sender As Object, e As EventArgs) Handles MyBase.GotFocus
 
         ShowHelpTopic("Database Explorer")
 
@@ -93,7 +93,7 @@ Partial Public Class DatabaseExplorer
 
     End Sub
 
-    Private Sub Explorer1_Load(sender As Object, e As EventArgs)
+    Private Sub Explorer1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Try
             UseWaitCursor = True

@@ -98,7 +98,7 @@ Partial Module DatabaseFunctions
         End Try
     End Function
 
-    Public Function ExecuteSQL(ByVal SQLStr As String, ByVal ReportErrors As Boolean, ByVal ReportSuccess As Boolean, Optional ByVal ByteStreams As List(Of Byte()) = Nothing, Optional ByVal Parameternames As List(Of String) = Nothing) As Boolean
+    Public Function ExecuteSQL(ByVal SQLStr As String, Optional ByVal ReportErrors As Boolean = True, Optional ByVal ReportSuccess As Boolean = False, Optional ByVal ByteStreams As List(Of Byte()) = Nothing, Optional ByVal Parameternames As List(Of String) = Nothing) As Boolean
         Try
             ' An empty statement returns the default False without reporting, and the wait cursor
             ' is left untouched.
@@ -499,7 +499,7 @@ Partial Module DatabaseFunctions
 
 
 
-    Public Function CreateAssayResultsTable(ByVal ReportError As Boolean) As Boolean
+    Public Function CreateAssayResultsTable(Optional ByVal ReportError As Boolean = False) As Boolean
         Try
             Dim SQLstr As String
 
@@ -537,7 +537,7 @@ Partial Module DatabaseFunctions
         End Try
     End Function
 
-    Public Function CreateControlsTable(ByVal ReportError As Boolean) As Boolean
+    Public Function CreateControlsTable(Optional ByVal ReportError As Boolean = False) As Boolean
         Try
             Dim SQLstr As String
 

@@ -102,7 +102,7 @@ Partial Module DatabaseFunctions
 
 #Region "DDL"
 
-    Public Function DeleteTable(ByVal tablename As String, ReportErrors As Boolean) As Boolean
+    Public Function DeleteTable(ByVal tablename As String, Optional ReportErrors As Boolean = True) As Boolean
         Try
             Dim Q As String
             ' Any error is passed to ExecuteSQL's own reporting, or caught here and reported only
@@ -282,7 +282,7 @@ Partial Module DatabaseFunctions
     ''' <summary>
     ''' If the field does not exist, nothing is run and True is returned.
     ''' </summary>
-    Public Function DeleteField(TableName As String, FieldName As String, ByVal ReportErrors As Boolean, ByVal ReportSuccess As Boolean) As Boolean
+    Public Function DeleteField(TableName As String, FieldName As String, ByVal ReportErrors As Boolean, Optional ByVal ReportSuccess As Boolean = False) As Boolean
         Dim CurrentSQL As String = ""
         DeleteField = True
         If CheckIfFieldExists(TableName, FieldName) = True Then

@@ -263,7 +263,7 @@ Partial Module DatabaseFunctions
 
     End Function
 
-    Public Function CreateDuplicatesTable(ByVal ReportError As Boolean) As Boolean
+    Public Function CreateDuplicatesTable(Optional ByVal ReportError As Boolean = False) As Boolean
         Try
             CreateTable("SubmittedDuplicates")
             AddField("SubmittedDuplicates", ProjectFieldName, "VARCHAR(100)", False, True, False)
@@ -291,7 +291,7 @@ Partial Module DatabaseFunctions
         End Try
     End Function
 
-    Public Function CreateStandardsTable(ByVal ReportError As Boolean) As Boolean
+    Public Function CreateStandardsTable(Optional ByVal ReportError As Boolean = False) As Boolean
         Dim SQLString As String
         Try
 

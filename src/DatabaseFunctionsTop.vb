@@ -159,8 +159,8 @@ Partial Module DatabaseFunctions
     Public Sub CleanUpPrimaryKeys()
         Dim t As String = ""
         For Each TT As TableType In TableTypes
-            Debug.Print(TT.TableName & "-" & TT.ao)
-            Select Case TT.ao
+            Debug.Print(TT.TableName & "-" & TT.TableType)
+            Select Case TT.TableType
                 Case "Boreholes"
                     t = "ALTER TABLE " & TT.TableName & " ADD CONSTRAINT PK" & TT.TableName & " PRIMARY KEY (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & ")"
                     Try

@@ -478,7 +478,7 @@ FinishWrite:    '
     Public Sub AddBoreholesToCombo(ByVal combo As System.Windows.Forms.ComboBox,
                                     ByVal Project As String,      ' Selects holes in Project that exist in boreholes table
                                     ByVal wildcard As Boolean,
-                                    DefaultValue As String)
+                                    Optional DefaultValue As String = "")
         '***************************************************************************
         'Procedure:  AddBoreHolesToCombo
         '
@@ -543,7 +543,7 @@ FinishWrite:    '
         'Modified:
         '***************************************************************************
         '
-        Dim NewGrid As New sfDataGrid
+        Dim NewGrid As New frmDataGrid
         ' The grid opens as a non-modal MDI child, so this returns at once.
         NewGrid.MdiParent = My.Forms.frmVelneBex
         NewGrid.SQLstring = SQL

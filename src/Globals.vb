@@ -642,7 +642,7 @@ Public Module Globals
         ''' stored Count decides the next slot. All four arrays are resized to the same bound so
         ''' they stay in step by index.
         ''' </summary>
-        Public Sub Add(ByVal NewX As Double, ByVal NewY As Double, ByVal NewLabel As String, ByVal NewTag As String)
+        Public Sub Add(ByVal NewX As Double, ByVal NewY As Double, Optional ByVal NewLabel As String = "", Optional ByVal NewTag As String = "")
             Count = UBound(XValues)
             INCR(Count)
             ReDim Preserve XValues(Count)

@@ -25,6 +25,12 @@ Module MathFunctions
             z = NewZ
         End Sub
     End Class
+    ''' <summary>
+    ''' The plane Ax + By + Cz + D = 0.
+    ''' </summary>
+    Public Class VGBPlane
+        Public A, B, C, D As Double
+    End Class
     Public Class MapPolyLine
         Public Polyline() As MapPoint
         Public Attributes() As Object

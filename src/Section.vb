@@ -492,7 +492,7 @@ Public Class Section
         ' draw nothing.
         For i = 1 To UBound(InLine) - 1
 
-            g.DrawLine(Pens.Blue, ScaleX(InLine(i).x), ScaleY(InLine(i).z), ScaleX(InLine(i + 1).x), ScaleY(InLine(i + 1).z))
+            g.DrawLine(Pens.Blue, CSng(ScaleX(InLine(i).x)), CSng(ScaleY(InLine(i).z)), CSng(ScaleX(InLine(i + 1).x)), CSng(ScaleY(InLine(i + 1).z)))
 
         Next
 

@@ -91,4 +91,6 @@ Partial Public Class frmDataGrid
         End Set
     End Property
 
+    Public Property Title As String
+
 End Class

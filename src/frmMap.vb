@@ -160,7 +160,7 @@ Public Class frmMap
                             ' hole skip only that hole's trace.
                             For t = 2 To UBound(BoreholeLayer.Boreholes(n).DHPoints)
                                 Dim TempPen As New Pen(BoreholeLayer.Boreholes(n).Colour)
-                                g.DrawLine(TempPen, ScaleX(BoreholeLayer.Boreholes(n).DHPoints(t - 1).x), ScaleY(BoreholeLayer.Boreholes(n).DHPoints(t - 1).y), ScaleX(BoreholeLayer.Boreholes(n).DHPoints(t).x), ScaleY(BoreholeLayer.Boreholes(n).DHPoints(t).y))
+                                g.DrawLine(TempPen, CSng(ScaleX(BoreholeLayer.Boreholes(n).DHPoints(t - 1).x)), CSng(ScaleY(BoreholeLayer.Boreholes(n).DHPoints(t - 1).y)), CSng(ScaleX(BoreholeLayer.Boreholes(n).DHPoints(t).x)), CSng(ScaleY(BoreholeLayer.Boreholes(n).DHPoints(t).y)))
                             Next
                         Catch ex As Exception
 

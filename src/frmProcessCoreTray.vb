@@ -464,10 +464,10 @@ Public Class frmProcessCoreTray
                 ' and -1 ends corner picking.
                 If PointSelectionCount > 4 Then
                     Got4Points = True
-                    g.DrawLine(Pn, RectPoints(1).x, RectPoints(1).y, RectPoints(2).x, RectPoints(2).y)
-                    g.DrawLine(Pn, RectPoints(3).x, RectPoints(3).y, RectPoints(4).x, RectPoints(4).y)
-                    g.DrawLine(Pn, RectPoints(1).x, RectPoints(1).y, RectPoints(3).x, RectPoints(3).y)
-                    g.DrawLine(Pn, RectPoints(2).x, RectPoints(2).y, RectPoints(4).x, RectPoints(4).y)
+                    g.DrawLine(Pn, CSng(RectPoints(1).x), CSng(RectPoints(1).y), CSng(RectPoints(2).x), CSng(RectPoints(2).y))
+                    g.DrawLine(Pn, CSng(RectPoints(3).x), CSng(RectPoints(3).y), CSng(RectPoints(4).x), CSng(RectPoints(4).y))
+                    g.DrawLine(Pn, CSng(RectPoints(1).x), CSng(RectPoints(1).y), CSng(RectPoints(3).x), CSng(RectPoints(3).y))
+                    g.DrawLine(Pn, CSng(RectPoints(2).x), CSng(RectPoints(2).y), CSng(RectPoints(4).x), CSng(RectPoints(4).y))
                     Pn.Dispose()
                     g.Dispose()
                     PointSelectionCount = -1

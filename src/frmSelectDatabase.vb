@@ -121,7 +121,7 @@ Public Class frmSelectDatabase
                 ' is still written below.
                 Call Me.Close()
 
-                Dim newfrmDatabaseExplorer As New DatabaseExplorer()
+                Dim newfrmDatabaseExplorer As DatabaseExplorer = DatabaseExplorer
                 newfrmDatabaseExplorer.MdiParent = frmVelneBex
                 newfrmDatabaseExplorer.Dock = DockStyle.Left
                 newfrmDatabaseExplorer.Show()

@@ -80,4 +80,26 @@ Partial Module modColourFunctions
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The colour of a Munsell notation such as "7.5YR5/6" (hue, value/chroma). Value gives the
+    ''' luminance; the chromaticity lies round illuminant C at the hue's angle, further out as the
+    ''' chroma grows. Neutral greys (chroma 0 or hue N) lie on the illuminant.
+    ''' </summary>
+    Function MunsellToColor(ByVal Munsell As String) As System.Drawing.Color
+        Dim Parts As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(Munsell.Replace(" ", "").ToUpper, "^([\d.]*)([A-Z]+)([\d.]+)/([\d.]*)$")
+        Dim Hues() As String = {"R", "YR", "Y", "GY", "G", "BG", "B", "PB", "P", "RP"}
+        Dim Angles() As Double = {0, 35, 60, 80, 110, 170, 210, 240, 265, 310, 360}
+        Dim HueIndex As Integer = Array.IndexOf(Hues, Parts.Groups(2).Value)
+        Dim Position As Double = (HueIndex + (Val(Parts.Groups(1).Value) - 5) / 10 + 10) Mod 10
+        Dim i As Integer = Int(Position)
+        Dim Angle As Double = (Angles(i) + (Angles(i + 1) - Angles(i)) * (Position - i)) * Math.PI / 180
+        Dim Chroma As Double = If(HueIndex < 0, 0, Val(Parts.Groups(4).Value))
+        Dim V As Double = Val(Parts.Groups(3).Value)
+        Dim xyY As New xyYColour
+        xyY.x = 0.3101 + 0.015 * Chroma * Math.Cos(Angle)
+        xyY.y = 0.3162 + 0.015 * Chroma * Math.Sin(Angle)
+        xyY.BigY = (1.1914 * V - 0.22533 * V ^ 2 + 0.23352 * V ^ 3 - 0.020484 * V ^ 4 + 0.00081939 * V ^ 5) / 100
+        Return XYZtoRGB(xyYtoXYZ(xyY))
+    End Function
+
 End Module

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Controls and layout come from the designer partial of this same class.
 ''' </summary>
-Public Class ProcessCoreTrayPopup
+Public Class frmProcessCoreTrayPopup
 
 End Class
