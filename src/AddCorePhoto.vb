@@ -357,7 +357,7 @@ Public Class AddCorePhoto
                 s = "DELETE * FROM " & fPar(cboTableName.Text) & " WHERE " & fPar(ProjectFieldName) & " = '" & Replace(Project, "'", "''") & "'" & " AND " & fPar(BoreholeFieldName) & " = '" & Replace(Borehole, "'", "''") & "'" & " AND " & fPar(DepthFromFieldName) & " = " & DepthFrom & ";"
                 ' SQL Server takes "DELETE table" rather than the "DELETE * FROM" form built
                 ' above.
-                If CurrentDBType = "SQL Server" Then s = "DELETE  " & fPar(cboTableName.Text) & " WHERE " & fPar(ProjectFieldName) & " = '" & Replace(Project, "'", "''") & "'" & " AND " & fPar(BoreholeFieldName) & " = '" & Replace(Borehole, "'", "''") & "'" & " AND " & fPar(DepthFromFieldName) & " = " & DepthFrom & ";"
+                If CurrentDBType = "SQL Server" Or CurrentDBType = "MySQL" Then s = "DELETE FROM " & fPar(cboTableName.Text) & " WHERE " & fPar(ProjectFieldName) & " = '" & Replace(Project, "'", "''") & "'" & " AND " & fPar(BoreholeFieldName) & " = '" & Replace(Borehole, "'", "''") & "'" & " AND " & fPar(DepthFromFieldName) & " = " & DepthFrom & ";"
 
                 ExecuteSQL(s, True, False, Nothing, Nothing)
 
@@ -376,7 +376,7 @@ Public Class AddCorePhoto
                 ' The image bytes are bound to the single "?" placeholder through alBytes and
                 ' alParams, so those two lists must stay in step with each other and with the
                 ' placeholders.
-                s = s & "VALUES ('" & Replace(Project, "'", "''") & "','" & Replace(Borehole, "'", "''") & "'," & DepthFrom & "," & DepthTo & ",#" & Now() & "#,'" & Replace(Environment.UserName, "'", "''") & "',?);"
+                s = s & "VALUES ('" & Replace(Project, "'", "''") & "','" & Replace(Borehole, "'", "''") & "'," & DepthFrom & "," & DepthTo & ",Now(),'" & Replace(Environment.UserName, "'", "''") & "'," & If(CurrentDBType = "MSAccess" Or CurrentDBType = "ODBC", "?", "@Image") & ");"
 
 
                 alBytes.Add(img1)

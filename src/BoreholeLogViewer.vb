@@ -75,22 +75,14 @@ Public Class BoreholeLogViewer
     Private Sub ReadColumn(ByVal C As Column)
         Dim Froms As New List(Of Double), Tos As New List(Of Double), Values As New List(Of String)
         Try
-            ' Access and ODBC bind "?" by position; the others take the @p names.
-            Dim Positional As Boolean = CurrentDBType = "MSAccess" OrElse CurrentDBType = "ODBC"
             Dim T As String = fPar(C.Table) & "."
             Dim Conn As New MyDBConnection
             Using Conn.Connection
                 Dim Cmd As System.Data.IDbCommand = Conn.Connection.CreateCommand
                 Cmd.CommandText = "SELECT " & T & fPar(DepthFromFieldName) & ", " & T & fPar(DepthToFieldName) & ", " & T & fPar(C.Field) &
-                    " FROM " & fPar(C.Table) & " WHERE " & T & fPar(ProjectFieldName) & " = " & If(Positional, "?", "@p0") &
-                    " AND " & T & fPar(BoreholeFieldName) & " = " & If(Positional, "?", "@p1") & " ORDER BY " & T & fPar(DepthFromFieldName)
-                Dim Values2 As Object() = {Project, Borehole}
-                For i = 0 To 1
-                    Dim P = Cmd.CreateParameter()
-                    P.ParameterName = "@p" & i
-                    P.Value = Values2(i)
-                    Cmd.Parameters.Add(P)
-                Next
+                    " FROM " & fPar(C.Table) & " WHERE " & T & fPar(ProjectFieldName) & " = " & ParamMarker(0) &
+                    " AND " & T & fPar(BoreholeFieldName) & " = " & ParamMarker(1) & " ORDER BY " & T & fPar(DepthFromFieldName)
+                AddParameters(Cmd, Project, Borehole)
                 Using Reader = Cmd.ExecuteReader()
                     Do While Reader.Read()
                         If Not IsDBNull(Reader(0)) And Not IsDBNull(Reader(1)) Then
@@ -148,10 +140,9 @@ Public Class BoreholeLogViewer
     ''' Draws the depths TopDepth to BottomDepth in millimetres, header at the top.
     ''' </summary>
     Private Sub DrawLog(ByVal g As Graphics, ByVal TopDepth As Double, ByVal BottomDepth As Double)
-        g.PageUnit = GraphicsUnit.Millimeter
         Dim Scl As Double = MmPerMetre()
         Dim Y = Function(Depth As Double) CSng(HeaderHeight + (Depth - TopDepth) * Scl)
-        Dim F As New Font("Arial", 7)
+        Dim F As New Font("Arial", 7 * 25.4F / 72, GraphicsUnit.World)
         Dim Thin As New Pen(Color.Black, 0.1)
         Dim Bottom As Single = Y(BottomDepth)
 
@@ -192,6 +183,7 @@ Public Class BoreholeLogViewer
     End Sub
 
     Private Sub picLog_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picLog.Paint
+        e.Graphics.ScaleTransform(e.Graphics.DpiX / 25.4F, e.Graphics.DpiY / 25.4F)
         DrawLog(e.Graphics, 0, MaxDepth)
     End Sub
 
@@ -222,15 +214,17 @@ Public Class BoreholeLogViewer
     ''' </summary>
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs) Handles PrintDocument1.PrintPage
         Dim g As Graphics = e.Graphics
-        g.PageUnit = GraphicsUnit.Millimeter
+        g.PageUnit = GraphicsUnit.Pixel
+        g.ScaleTransform(g.DpiX / 25.4F, g.DpiY / 25.4F)
+        Dim F As New Font(Me.Font.FontFamily, Me.Font.SizeInPoints * 25.4F / 72, GraphicsUnit.World)
         ' Margins are in hundredths of an inch.
         g.TranslateTransform(e.MarginBounds.Left * 0.254F, e.MarginBounds.Top * 0.254F)
-        g.DrawString(Me.Text, Me.Font, Brushes.Black, 0, 0)
+        g.DrawString(Me.Text, F, Brushes.Black, 0, 0)
         g.TranslateTransform(0, 6)
         Dim PageDepth As Double = (e.MarginBounds.Height * 0.254 - HeaderHeight - 12) / MmPerMetre()
         Dim PageBottom As Double = Math.Min(PageTop + PageDepth, MaxDepth)
         DrawLog(g, PageTop, PageBottom)
-        g.DrawString(BHLogFooterText, Me.Font, Brushes.Black, 0, CSng(HeaderHeight + (PageBottom - PageTop) * MmPerMetre() + 1))
+        g.DrawString(BHLogFooterText, F, Brushes.Black, 0, CSng(HeaderHeight + (PageBottom - PageTop) * MmPerMetre() + 1))
         PageTop = PageBottom
         e.HasMorePages = PageTop < MaxDepth
     End Sub

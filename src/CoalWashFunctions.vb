@@ -303,9 +303,9 @@ Module CoalWashFunctions
 
             'delete all existing data for this project 
             Dim sql_str As String = "DELETE NormalisedFractions." & fPar(ProjectFieldName) & " FROM NormalisedFractions WHERE (((NormalisedFractions." & fPar(ProjectFieldName) & ")='" & SqlText(CurrentProject) & "'));"
-            ' SQL Server does not accept the "DELETE table.field FROM table" form, so a plain
-            ' DELETE ... WHERE is used there.
-            If CurrentDBType = "SQL Server" Then sql_str = "DELETE  NormalisedFractions WHERE (((NormalisedFractions." & fPar(ProjectFieldName) & ")='" & SqlText(CurrentProject) & "'));"
+            ' SQL Server and MySQL do not accept the "DELETE table.field FROM table" form, so a plain
+            ' DELETE FROM ... WHERE is used there.
+            If CurrentDBType = "SQL Server" Or CurrentDBType = "MySQL" Then sql_str = "DELETE FROM NormalisedFractions WHERE (((NormalisedFractions." & fPar(ProjectFieldName) & ")='" & SqlText(CurrentProject) & "'));"
 
             ExecuteSQL(sql_str, True)
 
@@ -364,10 +364,12 @@ Label1:
                 For Col = 3 To 14
                     Washdata(row, Col) = Dta.Item(Col)
                 Next
-                Dta.Read()
+                ' A MySQL reader past its last row keeps giving that row instead of throwing, so
+                ' the end of the rows is also marked here.
+                If Not Dta.Read() Then EndOFFractions = True
 
-                ' The return value of Read is not checked. Probing Item(1) throws once the reader
-                ' is past its last row, so the current row is counted and the group loop ends.
+                ' Probing Item(1) throws once an Access or SQL Server reader is past its last row,
+                ' so the current row is counted and the group loop ends.
                 Try
                     NextItem = Dta.Item(1)
                 Catch ex As Exception
@@ -437,9 +439,9 @@ Label1:
 
             'reset the wash array
             ReDim Washdata(50, 14)
-            ' EndOFFractions is never set to True, so this always jumps back to Label1 for the
-            ' next sample. The run ends when Dta.Item(1) at Label1 is read from an exhausted
-            ' reader and throws. The Catch below treats that "No data exists for the row/column."
+            ' Unless the rows ran out above, this jumps back to Label1 for the next sample. Where
+            ' they did not mark EndOFFractions, the run ends when Dta.Item(1) at Label1 is read
+            ' from an exhausted reader and throws. The Catch below treats that "No data exists for the row/column."
             ' message as normal completion. A query that returns no rows at all ends the same way,
             ' with nothing written.
             If Not EndOFFractions Then GoTo Label1

@@ -137,7 +137,7 @@ Partial Public Class CompositesDialogBox
 
             Dim myComm = myconn.Connection.CreateCommand
             myComm.CommandText = QueryString
-            Dim myReader = myComm.ExecuteReader
+            Dim myReader = ReadAll(myComm)
             If myReader.HasRows = False Then
                 HelpMessage("No boreholes found for these criteria")
                 Exit Sub
@@ -177,7 +177,7 @@ Partial Public Class CompositesDialogBox
 
                             Dim IntervalCommand = myconn.Connection.CreateCommand
                             IntervalCommand.CommandText = ClassifySQL
-                            Dim IntervalReader = IntervalCommand.ExecuteReader
+                            Dim IntervalReader = ReadAll(IntervalCommand)
 
                             If IntervalReader.HasRows = False Then
                             Else 'select  first record in record set
@@ -300,7 +300,7 @@ Partial Public Class CompositesDialogBox
                                 Dim SampleCommand = myconn.Connection.CreateCommand
                                 SampleCommand.CommandText = GetSamples
                                 Debug.Print(GetSamples)
-                                Dim SampleReader = SampleCommand.ExecuteReader
+                                Dim SampleReader = ReadAll(SampleCommand)
 
                                 If SampleReader.HasRows = False Then
                                     HelpMessage("WARNING : No samples found in table : " & cboTableToComposite.Text)
@@ -328,7 +328,7 @@ Partial Public Class CompositesDialogBox
                                     Dim CalcCount As Integer = 0
 
                                     IntervalCommand.CommandText = GetIntervals
-                                    Dim IntervalReader = IntervalCommand.ExecuteReader
+                                    Dim IntervalReader = ReadAll(IntervalCommand)
                                     If IntervalReader.HasRows = False Then
                                         HelpMessage("WARNING : No composite intervals found in table : " & cboIntervalsTable.Text)
                                         ' Moves on to the next borehole before anything is deleted
@@ -403,7 +403,7 @@ Partial Public Class CompositesDialogBox
                                 Dim SampleCommand = myconn.Connection.CreateCommand
                                 SampleCommand.CommandText = GetSamples
                                 Debug.Print(GetSamples)
-                                Dim SampleReader = SampleCommand.ExecuteReader
+                                Dim SampleReader = ReadAll(SampleCommand)
 
                                 If SampleReader.HasRows = False Then
                                     HelpMessage("WARNING : No samples found in table : " & cboTableToComposite.Text)
@@ -434,7 +434,7 @@ Partial Public Class CompositesDialogBox
 
                                         Dim IntervalCommand = myconn.Connection.CreateCommand
                                         IntervalCommand.CommandText = GetIntervals
-                                        Dim IntervalReader = IntervalCommand.ExecuteReader
+                                        Dim IntervalReader = ReadAll(IntervalCommand)
 
                                         If IntervalReader.HasRows = False Then
                                             HelpMessage("WARNING : No composite intervals found in table : " & cboIntervalsTable.Text)

@@ -364,9 +364,7 @@ Public Class DBConnectionWizard
                         End If
 
                         CurrentDBDefName = tbDBDEFName.Text
-                        ' The extension is written as ".DBDef" here and ".DBdef" elsewhere.
-                        ' Windows file names ignore case, so both point to the same file.
-                        CurrentDBDefFile = VGFileFolder + "\" + tbDBDEFName.Text + ".DBDef"
+                        CurrentDBDefFile = VGFileFolder + "\" + tbDBDEFName.Text + ".DBdef"
                         CurrentDBType = cboDSType.Text
 
                         'Create the new database defintiion file if it does not exist. 

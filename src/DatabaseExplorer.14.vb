@@ -49,7 +49,7 @@ Partial Public Class DatabaseExplorer
                 ' Joins controls to results on sample number and project and keeps only RESULT1
                 ' rows. Ordering by batch, then sample, makes the x axis follow batch sequence.
                 ' Quotes in the project name are doubled.
-                SQLString = "SELECT AssayResults." & fPar((fParse(ClickedNode.FullPath, 7, "\"))) & ",AssayResults.Batch FROM SubmittedControls INNER JOIN AssayResults ON SubmittedControls." & fPar(SampleNumberFieldName) & " = AssayResults." & fPar(SampleNumberFieldName) & " AND SubmittedControls." & fPar(ProjectFieldName) & " = AssayResults." & fPar(ProjectFieldName) & " WHERE AssayResults.[Type]='RESULT1' AND SubmittedControls." & fPar(ProjectFieldName) & "='" & Replace(CurrentProject, "'", "''") & "' AND SubmittedControls.ControlName =" & NumberString(fParse(ClickedNode.FullPath, 6, "\")) & " AND AssayResults." & fPar((fParse(ClickedNode.FullPath, 7, "\"))) & " IS NOT NULL ORDER BY AssayResults.Batch,AssayResults." & fPar(SampleNumberFieldName) & ";"
+                SQLString = "SELECT AssayResults." & fPar((fParse(ClickedNode.FullPath, 7, "\"))) & ",AssayResults.Batch FROM SubmittedControls INNER JOIN AssayResults ON SubmittedControls." & fPar(SampleNumberFieldName) & " = AssayResults." & fPar(SampleNumberFieldName) & " AND SubmittedControls." & fPar(ProjectFieldName) & " = AssayResults." & fPar(ProjectFieldName) & " WHERE AssayResults.Type='RESULT1' AND SubmittedControls." & fPar(ProjectFieldName) & "='" & Replace(CurrentProject, "'", "''") & "' AND SubmittedControls.ControlName =" & NumberString(fParse(ClickedNode.FullPath, 6, "\")) & " AND AssayResults." & fPar((fParse(ClickedNode.FullPath, 7, "\"))) & " IS NOT NULL ORDER BY AssayResults.Batch,AssayResults." & fPar(SampleNumberFieldName) & ";"
                 Dim MyConnection2 As New MyDBConnection
                 Using command As Object = MyConnection2.Connection
                     Dim MyCommand As Object = MyConnection2.Connection.CreateCommand
@@ -260,7 +260,6 @@ Partial Public Class DatabaseExplorer
             Dim SQLString As String = "ALTER TABLE " & fPar(tname) & " RENAME TO " & fPar(newname) & ";"
             DatabaseFunctions.ExecuteSQL(SQLString, True, True, Nothing, Nothing)
             GeneralFunctions.HelpMessage("Successfully renamed '" & tname & "' to '" & newname & "'")
-            DatabaseFunctions.ExecuteSQL(SQLString, True, False, Nothing, Nothing)
 
         Catch ex As Exception
             ErrorHandling.FormatError(ex, "", False, 0)

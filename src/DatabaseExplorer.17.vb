@@ -211,18 +211,20 @@ Partial Public Class DatabaseExplorer
                     Dim mDhPoint As Globals.MapPoint
                     Dim mCount As Integer
                     Dim mMidDepth As Decimal
+                    Dim mMyConnection2 As New MyDBConnection
                     While mReader.Read
                         ' Each borehole is desurveyed once, and its trace is reused for every
                         ' interval in it.
                         mDhTrace = modDesurveyBoreholes.DesurveyBorehole(mReader(0), mReader(1))
                         mSql2 = "SELECT * FROM " & fPar(mTableName) & " WHERE " & fPar(ProjectFieldName) & " = '" & Replace(mReader(0), "'", "''") & "' AND " & fPar(BoreholeFieldName) & " = '" & Replace(mReader(1), "'", "''") & "'"
-                        Dim mCommand2 As Object = mMyConnection.Connection.CreateCommand
+                        Dim mCommand2 As Object = mMyConnection2.Connection.CreateCommand
                         mCommand2.CommandText = mSql2
                         Dim mReader2 = mCommand2.ExecuteReader
 
                         ' Boreholes with no rows in the table are skipped entirely. For STR this
                         ' also skips the separator line, so no empty segment is written.
                         If mReader2.HasRows = False Then
+                            mReader2.Close()
                             Continue While
 
                         End If
@@ -269,6 +271,7 @@ Partial Public Class DatabaseExplorer
                             End Select
 
                         End While
+                        mReader2.Close()
 
                         If UCase(ReturnFileExt(mFileName)) = "STR" Then
                             ' A zero record after each borehole separates its points from the next
@@ -277,6 +280,7 @@ Partial Public Class DatabaseExplorer
                         End If
 
                     End While
+                    mMyConnection2.Dispose()
 
                 End Using
 

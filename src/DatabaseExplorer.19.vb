@@ -413,12 +413,11 @@ Partial Public Class DatabaseExplorer
             If strSelProject = "*" Then
                 ' "*" comes from the wildcard option of the project dialog and selects every
                 ' borehole row with no project filter.
-                query = "SELECT [" & ProjectFieldName & "],[" & BoreholeFieldName & "] FROM [" & BoreholeTableName & "];"
+                query = "SELECT " & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & " FROM " & fPar(BoreholeTableName) & ";"
             Else
                 ' Single quotes in the project value are doubled to keep the SQL literal intact,
-                ' e.g. Hill's becomes 'Hill''s'. Table and field names are bracketed so names with
-                ' spaces still parse.
-                query = "SELECT [" & ProjectFieldName & "],[" & BoreholeFieldName & "] FROM [" & BoreholeTableName & "] WHERE [" & ProjectFieldName & "]='" & Replace(strSelProject, "'", "''") & "';"
+                ' e.g. Hill's becomes 'Hill''s'.
+                query = "SELECT " & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & " FROM " & fPar(BoreholeTableName) & " WHERE " & fPar(ProjectFieldName) & "='" & Replace(strSelProject, "'", "''") & "';"
             End If
 
             myconn = New MyDBConnection

@@ -7,7 +7,7 @@ Partial Public Class DatabaseExplorer
     Inherits System.Windows.Forms.Form
 
     Dim LastBHLogClicked As String
-    Dim NodePath As List(Of String)
+    Dim NodePath As New List(Of String)
 
     ''' <summary>
     ''' Opens the grid, log viewer or document that matches the double-clicked node's path.
@@ -267,7 +267,7 @@ Partial Public Class DatabaseExplorer
             INI.WriteString(fParse(ClickedNode.FullPath, 5, "\"), "Validation", "Invalid")
         End If
     End Sub
-    Private Sub ToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem3.Click
+    Private Sub ToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem3.Click, tsmiAddBorehole.Click
         AddBorehole()
     End Sub
     Private Sub AddBorehole()

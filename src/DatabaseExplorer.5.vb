@@ -173,10 +173,10 @@ Partial Public Class DatabaseExplorer
                     If MyLeft <> "MSYS" Then
                         Try
                             Dim sql As String = "DELETE " & fPar(RW(2)) & "." & fPar(ProjectFieldName) & "  FROM " & fPar(RW(2)) & " WHERE " & fPar(RW(2)) & "." & fPar(ProjectFieldName) & "='" & Replace(ProjectName, "'", "''") & "' ;"
-                            If CurrentDBType = "SQL Server" Then
-                                ' SQL Server does not accept the "DELETE table.column FROM table"
-                                ' form used above, so it gets the plain "DELETE table WHERE" form.
-                                sql = "DELETE  " & fPar(RW(2)) & " WHERE " & fPar(RW(2)) & "." & fPar(ProjectFieldName) & "='" & Replace(ProjectName, "'", "''") & "' ;"
+                            If CurrentDBType = "SQL Server" Or CurrentDBType = "MySQL" Then
+                                ' SQL Server and MySQL do not accept the "DELETE table.column FROM table"
+                                ' form used above, so they get the plain "DELETE FROM table WHERE" form.
+                                sql = "DELETE FROM " & fPar(RW(2)) & " WHERE " & fPar(RW(2)) & "." & fPar(ProjectFieldName) & "='" & Replace(ProjectName, "'", "''") & "' ;"
                             End If
                             ' Each table is deleted on its own with no shared transaction. A
                             ' failure on one table is ignored and the loop goes on, so some tables
@@ -197,7 +197,7 @@ Partial Public Class DatabaseExplorer
 
     End Function
 
-    Private Sub ToolStripMenuItem5_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem5.Click
+    Private Sub ToolStripMenuItem5_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem5.Click, tsmiDeleteBorehole.Click
         If DeleteBorehole(fParse(ClickedNode.FullPath, 3, "\"), fParse(ClickedNode.FullPath, 5, "\"), True) Then
             ClickedNode.Remove()
         End If
@@ -226,7 +226,7 @@ Partial Public Class DatabaseExplorer
         End If
     End Sub
 
-    Private Sub ToolStripMenuItem4_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem4.Click
+    Private Sub ToolStripMenuItem4_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem4.Click, stmiRenameBorehole.Click
 
         Dim NewProject As String
         Dim NewBorehole As String

@@ -445,6 +445,20 @@ Partial Public Class DatabaseExplorer
 
     End Sub
 
+    Private Sub AddProjectFieldToDatabaseToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AddProjectFieldToDatabaseToolStripMenuItem.Click
+        frmSelectTable.Text = "Select the table to add the project field to"
+        frmSelectTable.cboTableName.Items.Clear()
+        frmSelectTable.cboTableName.Text = ""
+        frmSelectTable.TableNameOnly = True
+        frmSelectTable.SelectProject = False
+        If frmSelectTable.ShowDialog() = DialogResult.Cancel Or frmSelectTable.cboTableName.Text = "" Then Exit Sub
+        Dim TableName As String = frmSelectTable.cboTableName.Text
+        Dim ProjectName As String = InputBox("Enter the project name for every row of " & TableName, "Add Project Field", CurrentProject)
+        If ProjectName = "" Then Exit Sub
+        AddProjectField(CurrentConnectionString, TableName, ProjectName)
+        RefreshTreeView()
+    End Sub
+
 
     Private Sub StandardsTableToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles StandardsTableToolStripMenuItem.Click
         CreateStandardsTable()

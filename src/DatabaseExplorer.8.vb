@@ -149,14 +149,15 @@ Partial Public Class DatabaseExplorer
 
     Private Sub DeleteBatchToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteBatchToolStripMenuItem.Click
 
-        ' DELETE * is the Access/Jet form. SQL Server rejects the asterisk, so it gets its own
-        ' statement below. Both remove only the rows for the current project and batch.
+        ' DELETE * is the Access/Jet form. SQL Server and MySQL reject the asterisk, so they get
+        ' their own statements below. All remove only the rows for the current project and batch.
         Dim SQL1 As String = "DELETE * FROM SubmittedBatches WHERE " & _
         fPar(ProjectFieldName) & " = '" & Replace(CurrentProject, "'", "''") & "' AND Batch = '" & Replace(CurrentBatch, "'", "''") & "';"
         If CurrentDBType = "SQL Server" Then
             SQL1 = "DELETE  SubmittedBatches WHERE " & _
             fPar(ProjectFieldName) & " = '" & Replace(CurrentProject, "'", "''") & "' AND Batch = '" & Replace(CurrentBatch, "'", "''") & "';"
         End If
+        If CurrentDBType = "MySQL" Then SQL1 = Replace(SQL1, "DELETE * FROM", "DELETE FROM")
         ExecuteSQL(SQL1, True, True, Nothing, Nothing)
 
         RefreshTreeView()
@@ -367,12 +368,12 @@ Partial Public Class DatabaseExplorer
         If NewBatchNo <> "" And NewBatchLab <> "" Then
 
             ' Single quotes are doubled so an apostrophe in a value stays inside its string
-            ' literal. The date is wrapped in # as a Jet date literal.
+            ' literal. The date is the server's Now() (GETDATE() on SQL Server, see ExecuteSQL).
             SQL1 = "INSERT INTO SubmittedBatches (" & fPar(ProjectFieldName) & ",Batch,Laboratory,DateModified,ModifiedBy) VALUES (" _
                  & "'" & Replace(CurrentProject, "'", "''") & "'," _
                  & "'" & Replace(NewBatchNo, "'", "''") & "'," _
                  & "'" & Replace(NewBatchLab, "'", "''") & "'," _
-                 & "#" & Now() & "#," _
+                 & "Now()," _
                  & "'" & Replace(Environment.UserName, "'", "''") & "');"
 
             ExecuteSQL(SQL1, True, False, Nothing, Nothing)
@@ -479,7 +480,7 @@ Partial Public Class DatabaseExplorer
             ' Same project-level fallback as when adding, so the delete matches what was saved.
             If CurrentBorehole = "" Then CurrentBorehole = CurrentProject
 
-            Dim SQL1 As String = "DELETE DocumentPath FROM Documents WHERE " & fPar(ProjectFieldName) & " = " & NumberString(CurrentProject) & " AND " & _
+            Dim SQL1 As String = "DELETE FROM Documents WHERE " & fPar(ProjectFieldName) & " = " & NumberString(CurrentProject) & " AND " & _
                     fPar(BoreholeFieldName) & " = " & NumberString(CurrentBorehole) & " AND DocumentName = " & NumberString(CurrentDocument) & ";"
             If CurrentDBType = "SQL Server" Then
                 SQL1 = "DELETE  Documents WHERE " & fPar(ProjectFieldName) & " = " & NumberString(CurrentProject) & " AND " & _

@@ -37,14 +37,14 @@ Partial Public Class DatabaseExplorer
         If fParse(ClickedNode.FullPath, 5, "\") = "Submitted Controls" And fParse(ClickedNode.FullPath, 6, "\") <> "" Then
             ' Only rows of type RESULT1 are joined. The project is quoted as text with single
             ' quotes doubled.
-            Dim s As String = "SELECT SubmittedControls.ControlName, AssayResults.* FROM SubmittedControls INNER JOIN AssayResults ON SubmittedControls." & fPar(SampleNumberFieldName) & " = AssayResults." & fPar(SampleNumberFieldName) & " AND SubmittedControls." & fPar(ProjectFieldName) & " = AssayResults." & fPar(ProjectFieldName) & " WHERE AssayResults.[Type]='RESULT1' AND SubmittedControls." & fPar(ProjectFieldName) & "='" & Replace(CurrentProject, "'", "''") & "' AND SubmittedControls.ControlName =" & NumberString(fParse(ClickedNode.FullPath, 6, "\")) & ";"
+            Dim s As String = "SELECT SubmittedControls.ControlName, AssayResults.* FROM SubmittedControls INNER JOIN AssayResults ON SubmittedControls." & fPar(SampleNumberFieldName) & " = AssayResults." & fPar(SampleNumberFieldName) & " AND SubmittedControls." & fPar(ProjectFieldName) & " = AssayResults." & fPar(ProjectFieldName) & " WHERE AssayResults.Type='RESULT1' AND SubmittedControls." & fPar(ProjectFieldName) & "='" & Replace(CurrentProject, "'", "''") & "' AND SubmittedControls.ControlName =" & NumberString(fParse(ClickedNode.FullPath, 6, "\")) & ";"
             Debug.Print(s)
             ShowDatasheet(s, CurrentProject & " Submitted Control " & fParse(ClickedNode.FullPath, 6, "\"), True)
         End If
         ' At this depth segment 6 holds the batch, so the same control is filtered by batch and
         ' segment 8 is the control name.
         If fParse(ClickedNode.FullPath, 7, "\") = "Submitted Controls" And fParse(ClickedNode.FullPath, 8, "\") <> "" Then
-            Dim s As String = "SELECT SubmittedControls.ControlName, AssayResults.* FROM SubmittedControls INNER JOIN AssayResults ON SubmittedControls." & fPar(SampleNumberFieldName) & " = AssayResults." & fPar(SampleNumberFieldName) & " AND SubmittedControls." & fPar(ProjectFieldName) & " = AssayResults." & fPar(ProjectFieldName) & " WHERE AssayResults.[Type]='RESULT1' AND SubmittedControls." & fPar(ProjectFieldName) & "='" & Replace(CurrentProject, "'", "''") & "' AND SubmittedControls.ControlName =" & NumberString(fParse(ClickedNode.FullPath, 8, "\")) & " And SubmittedControls.Batch =" & NumberString(fParse(ClickedNode.FullPath, 6, "\")) & ";"
+            Dim s As String = "SELECT SubmittedControls.ControlName, AssayResults.* FROM SubmittedControls INNER JOIN AssayResults ON SubmittedControls." & fPar(SampleNumberFieldName) & " = AssayResults." & fPar(SampleNumberFieldName) & " AND SubmittedControls." & fPar(ProjectFieldName) & " = AssayResults." & fPar(ProjectFieldName) & " WHERE AssayResults.Type='RESULT1' AND SubmittedControls." & fPar(ProjectFieldName) & "='" & Replace(CurrentProject, "'", "''") & "' AND SubmittedControls.ControlName =" & NumberString(fParse(ClickedNode.FullPath, 8, "\")) & " And SubmittedControls.Batch =" & NumberString(fParse(ClickedNode.FullPath, 6, "\")) & ";"
             Debug.Print(s)
             ShowDatasheet(s, CurrentProject & " Submitted Control " & fParse(ClickedNode.FullPath, 8, "\") & " Batch " & fParse(ClickedNode.FullPath, 6, "\"), True)
         End If

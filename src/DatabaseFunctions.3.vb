@@ -260,11 +260,14 @@ Partial Module DatabaseFunctions
                             FieldType = "VARCHAR(255)"
                         End If
 
+                        If RemoveSpaces(UCase(FieldType)) = "CURRENCY" Then
+                            FieldType = "DECIMAL(19,4)"
+                        End If
+
 
                         ' The MySQL statement never appends AllowNullText, so nullable has no
-                        ' effect here. Table and column names are lowercased and the column is
-                        ' wrapped in backticks.
-                        sql = "ALTER TABLE " & LCase(TableName) & " ADD COLUMN `" & LCase(FieldName) & "` " + FieldType + ";"
+                        ' effect here. The column name is lowercased and wrapped in backticks.
+                        sql = "ALTER TABLE " & fPar(TableName) & " ADD COLUMN `" & LCase(FieldName) & "` " + FieldType + ";"
 
                     Case "SQL Server"
 

@@ -143,8 +143,8 @@ Partial Module DatabaseFunctions
 
     Public Sub DeleteBoreholeDataFromTable(ByVal Project As String, ByVal Borehole As String, ByVal TableName As String, ByVal Reporterrors As Boolean, ByVal ReportSuccess As Boolean)
         Dim SQL As String = "DELETE * FROM " & fPar(TableName) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & " = '" & Replace(Project, "'", "''") & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & " = '" & Replace(Borehole, "'", "''") & "';"
-        If CurrentDBType = "SQL Server" Then
-            SQL = "DELETE  " & fPar(TableName) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & " = '" & Replace(Project, "'", "''") & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & " = '" & Replace(Borehole, "'", "''") & "';"
+        If CurrentDBType = "SQL Server" Or CurrentDBType = "MySQL" Then
+            SQL = "DELETE FROM " & fPar(TableName) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & " = '" & Replace(Project, "'", "''") & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & " = '" & Replace(Borehole, "'", "''") & "';"
         End If
         Try
             ExecuteSQL(SQL, Reporterrors, ReportSuccess, Nothing, Nothing)
@@ -232,7 +232,7 @@ Partial Module DatabaseFunctions
                                    fPar(BoreholeTableName) & " WHERE " & fPar(BoreholeTableName) & "." & fPar( _
                                     BoreholeFieldName) & "='" & SafeBoreholeName & "' AND " & fPar(BoreholeTableName) _
                                     & "." & fPar(ProjectFieldName) & "='" & SafeProjectName & "' ;"
-                    If CurrentDBType = "SQL Server" Then ExecSQL = "DELETE  " & fPar(BoreholeTableName) & " WHERE " & fPar(BoreholeTableName) & "." & fPar(BoreholeFieldName) & "='" & SafeBoreholeName & "' AND " & fPar(BoreholeTableName) & "." & fPar(ProjectFieldName) & "='" & SafeProjectName & "' ;"
+                    If CurrentDBType = "SQL Server" Or CurrentDBType = "MySQL" Then ExecSQL = "DELETE FROM " & fPar(BoreholeTableName) & " WHERE " & fPar(BoreholeTableName) & "." & fPar(BoreholeFieldName) & "='" & SafeBoreholeName & "' AND " & fPar(BoreholeTableName) & "." & fPar(ProjectFieldName) & "='" & SafeProjectName & "' ;"
                     ExecuteSQL(ExecSQL, False, False, Nothing, Nothing)
                 Catch ex As Exception
 
@@ -241,7 +241,7 @@ Partial Module DatabaseFunctions
                     Dim QuotedTable As String = fPar(dr.Item(2))
                     ExecSQL = "DELETE " & QuotedTable & "." & fPar(ProjectFieldName) & "  FROM " & _
                                     QuotedTable & " WHERE " & QuotedTable & "." & fPar(BoreholeFieldName) & "='" & SafeBoreholeName & "' AND " & QuotedTable & "." & fPar(ProjectFieldName) & "='" & SafeProjectName & "' ;"
-                    If CurrentDBType = "SQL Server" Then ExecSQL = "DELETE  " & QuotedTable & " WHERE " & QuotedTable & "." & fPar(BoreholeFieldName) & "='" & SafeBoreholeName & "' AND " & QuotedTable & "." & fPar(ProjectFieldName) & "='" & SafeProjectName & "' ;"
+                    If CurrentDBType = "SQL Server" Or CurrentDBType = "MySQL" Then ExecSQL = "DELETE FROM " & QuotedTable & " WHERE " & QuotedTable & "." & fPar(BoreholeFieldName) & "='" & SafeBoreholeName & "' AND " & QuotedTable & "." & fPar(ProjectFieldName) & "='" & SafeProjectName & "' ;"
                     ExecuteSQL(ExecSQL, False, False, Nothing, Nothing)
                 Catch ex As Exception
 

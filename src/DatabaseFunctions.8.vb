@@ -178,8 +178,8 @@ Partial Module DatabaseFunctions
 ' **************************************************************************************************************************** '
 ' In this case we just add the path to the document                                                                               '
 ' **************************************************************************************************************************** '
-                sqlstring = "INSERT INTO Documents (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & ",DocumentName,DocumentPath,ModifiedBy,DateModified) VALUES (" & ParamMarker(0) & "," & ParamMarker(1) & "," & ParamMarker(2) & "," & ParamMarker(3) & "," & ParamMarker(4) & ",#" & Now() & "#);"
-                ExecuteParameterSQL(sqlstring, CurrentProject, CurrentBorehole, DocumentAlias, DocumentFileName, Environment.UserName())
+                sqlstring = "INSERT INTO Documents (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & ",DocumentName,DocumentPath,ModifiedBy,DateModified) VALUES (" & ParamMarker(0) & "," & ParamMarker(1) & "," & ParamMarker(2) & "," & ParamMarker(3) & "," & ParamMarker(4) & "," & ParamMarker(5) & ");"
+                ExecuteParameterSQL(sqlstring, CurrentProject, CurrentBorehole, DocumentAlias, DocumentFileName, Environment.UserName(), Now())
             End If
 
         Catch ex As Exception
@@ -365,14 +365,14 @@ Partial Module DatabaseFunctions
         End Try
     End Sub
 
-    Private Function ParamMarker(Index As Integer) As String
+    Friend Function ParamMarker(Index As Integer) As String
         ' Access and ODBC use positional "?" markers. Other types use @p0, @p1, …, which match the
         ' names AddParameters gives.
         If CurrentDBType = "MSAccess" OrElse CurrentDBType = "ODBC" Then Return "?"
         Return "@p" & Index
     End Function
 
-    Private Sub AddParameters(Command As System.Data.IDbCommand, ParamArray Values() As Object)
+    Friend Sub AddParameters(Command As System.Data.IDbCommand, ParamArray Values() As Object)
         For I = 0 To Values.Length - 1
             Dim Param = Command.CreateParameter()
             Param.ParameterName = "@p" & I

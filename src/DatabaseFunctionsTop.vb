@@ -11,14 +11,24 @@ Partial Module DatabaseFunctions
 
         Try
             Dim MydbODBC As New MyDBConnection()
-            CurrentDatabaseTablesSchema = MydbODBC.Connection.GetSchema("Tables")
-            CurrentDatabaseFieldsSchema = MydbODBC.Connection.GetSchema(System.Data.Odbc.OdbcMetaDataCollectionNames.Columns)
-            CurrentDatabaseViewsSchema = MydbODBC.Connection.GetSchema("Views")
-            If UseQueries = True Then
-                HelpMessage("Evaluating Queries (NB! Complex queries may take some time).... ")
+            Try
+                CurrentDatabaseTablesSchema = MydbODBC.Connection.GetSchema("Tables")
+                CurrentDatabaseFieldsSchema = MydbODBC.Connection.GetSchema(System.Data.Odbc.OdbcMetaDataCollectionNames.Columns)
                 CurrentDatabaseViewsSchema = MydbODBC.Connection.GetSchema("Views")
+                If UseQueries = True Then
+                    HelpMessage("Evaluating Queries (NB! Complex queries may take some time).... ")
+                    CurrentDatabaseViewsSchema = MydbODBC.Connection.GetSchema("Views")
 
-            End If
+                End If
+            Catch ex As ArgumentNullException When CurrentDBType = "ODBC"
+                ' Mono's System.Data.Odbc has no schema metadata; INFORMATION_SCHEMA gives the same columns.
+                CurrentDatabaseTablesSchema = ReadInformationSchema(MydbODBC.Connection, "TABLE_TYPE FROM INFORMATION_SCHEMA.TABLES")
+                CurrentDatabaseFieldsSchema = ReadInformationSchema(MydbODBC.Connection, "COLUMN_NAME, ORDINAL_POSITION, DATA_TYPE FROM INFORMATION_SCHEMA.COLUMNS")
+                CurrentDatabaseViewsSchema = ReadInformationSchema(MydbODBC.Connection, "'VIEW' FROM INFORMATION_SCHEMA.VIEWS")
+            End Try
+            For Each row As DataRow In CurrentDatabaseTablesSchema.Rows
+                If row(3) = "BASE TABLE" Then row(3) = "TABLE"
+            Next
             MydbODBC.Dispose()
             RefreshTableTypes()
             Return True
@@ -26,6 +36,14 @@ Partial Module DatabaseFunctions
             Return False
         End Try
 
+    End Function
+    Private Function ReadInformationSchema(ByVal Connection As System.Data.Odbc.OdbcConnection, ByVal ColumnsAndView As String) As DataTable
+        Dim Schema As New DataTable
+        Using Adapter As New System.Data.Odbc.OdbcDataAdapter("SELECT TABLE_CATALOG, TABLE_SCHEMA, TABLE_NAME, " & ColumnsAndView & " WHERE TABLE_SCHEMA = ?", Connection)
+            Adapter.SelectCommand.Parameters.AddWithValue("@Schema", Connection.Database)
+            Adapter.Fill(Schema)
+        End Using
+        Return Schema
     End Function
     Public Function GetNON_NUllFields(TableName As String) As List(Of String)
         Try

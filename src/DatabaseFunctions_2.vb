@@ -333,7 +333,7 @@ Partial Module DatabaseFunctions
     ''' Removes square brackets so bracketed and plain table names compare equal.
     ''' </summary>
     Function NoBrackets(ByVal TFName As String) As String
-        NoBrackets = RemoveChars(RemoveChars(TFName, "["), "]")
+        NoBrackets = RemoveChars(RemoveChars(RemoveChars(TFName, "["), "]"), "`")
     End Function
     Function NoQuotes(ByVal TFName As String) As String
         NoQuotes = RemoveChars(RemoveChars(TFName, Chr(34)), Chr(34))

@@ -188,7 +188,7 @@ Partial Module GeneralFunctions
     Dim j As Long
     ReturnFileNameNoFolders = ""
     For i = 1 To Len(filename)
-      If Mid(filename, i, 1) = "\" Then
+      If Mid(filename, i, 1) = "\" Or Mid(filename, i, 1) = IO.Path.DirectorySeparatorChar Then
         j = i
       End If
     Next
@@ -200,7 +200,7 @@ Partial Module GeneralFunctions
     Dim j As Long
     ReturnFolders = ""
     For i = 1 To Len(filename)
-      If Mid(filename, i, 1) = "\" Then
+      If Mid(filename, i, 1) = "\" Or Mid(filename, i, 1) = IO.Path.DirectorySeparatorChar Then
         j = i
       End If
     Next

@@ -191,9 +191,9 @@ Partial Module GeneralFunctions
         ' Both branches send the file to the Recycle Bin. RecyclePrompt only decides whether the
         ' confirmation dialog is shown. If the user cancels, an exception is raised and the
         ' function returns False.
-        My.Computer.FileSystem.DeleteFile(FileName, FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
+        FileIO.FileSystem.DeleteFile(FileName, FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
       Else
-        My.Computer.FileSystem.DeleteFile(FileName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+        FileIO.FileSystem.DeleteFile(FileName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
       End If
       DeleteFile = True
     Catch ex As Exception

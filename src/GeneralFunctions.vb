@@ -466,7 +466,9 @@ Partial Module GeneralFunctions
                         bmp.SetPixel(x, y, colour)
                     Next y
                 Next x
-                bmp.Save(filename, System.Drawing.Imaging.ImageFormat.Bmp)
+                Using Stream As FileStream = File.Create(filename)
+                    bmp.Save(Stream, System.Drawing.Imaging.ImageFormat.Bmp)
+                End Using
             End If
         Catch ex As Exception
             ' Do nothing

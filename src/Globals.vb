@@ -106,7 +106,7 @@ Public Module Globals
                         ' SchemaFieldTypeColumn is module-wide, so each new connection overwrites
                         ' it for all code that reads schema tables. It is set before Open, so it
                         ' changes even when the connection fails.
-                        SchemaFieldTypeColumn = 5
+                        SchemaFieldTypeColumn = 7
                     Case "SQL Server"
                         MyConn = New SqlClient.SqlConnection(CurrentConnectionString)
                         SchemaFieldTypeColumn = 7

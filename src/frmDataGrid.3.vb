@@ -113,6 +113,7 @@ Partial Public Class frmDataGrid
             Try
                 dataAdapter.Fill(resultTable)
                 If resultTable.Rows.Count > 500 Then FieldFormatCheckBox.Checked = False
+                DataGridView1.CurrentCell = Nothing
                 bindingSource1.DataSource = resultTable
                 For tiInt = 1 To resultTable.Columns.Count - 1
                     Debug.Print(resultTable.Columns(tiInt - 1).ColumnName.ToString)
@@ -309,10 +310,10 @@ Partial Public Class frmDataGrid
     End Sub
     Private Sub frmDataGrid_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            ' The grid is bound to bindingSource1 before GetData sets the source's DataSource, so
-            ' the filled table shows as soon as it loads.
-            DataGridView1.DataSource = bindingSource1
+            ' The grid is bound to bindingSource1 after GetData sets the source's DataSource, so
+            ' the grid makes its columns from the filled table.
             GetData(SQLstring)
+            DataGridView1.DataSource = bindingSource1
             DataGridView1.AutoResizeColumnHeadersHeight()
             DataGridView1.AutoResizeColumns()
             DataGridView1.AutoResizeRows()

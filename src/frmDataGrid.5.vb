@@ -30,7 +30,7 @@ Partial Public Class frmDataGrid
                         If cell.Value.ToString <> Now.ToString Then cell.Value = Now()
                     End If
                     If DataGridView1.Columns.Item(cell.ColumnIndex).Name = "ModifiedBy" Then
-                        cell.Value = Environment.UserName
+                        If cell.Value.ToString <> Environment.UserName Then cell.Value = Environment.UserName
                     End If
                     If DataGridView1.Columns.Item(cell.ColumnIndex).GetType.ToString = "System.DBNull" Then
                         If DataGridView1.Columns.Item(cell.ColumnIndex).Name = ProjectFieldName Then
@@ -65,7 +65,7 @@ Partial Public Class frmDataGrid
                                             ' give 250 / 100 = 2.5. It is only worked out when
                                             ' both masses are above zero.
                                             Dim calcSg As Double = (MassAir / (MassAir - MassWater))
-                                            cell.Value = calcSg
+                                            If cell.Value.ToString <> calcSg.ToString Then cell.Value = calcSg
                                         Catch ex As Exception
                                         End Try
                                     End If
@@ -89,8 +89,8 @@ Partial Public Class frmDataGrid
                                 ' example, 1.5 over an interval from 10.0 to 12.0 gives 1.5 / 2.0
                                 ' * 100 = 75. It is stored unrounded here, unlike the recalculate
                                 ' command.
-                                If UCase(DataGridView1.Columns.Item(cell.ColumnIndex).Name) = "RQDPERCENT" Then cell.Value = RQDLength / (DepthTo - DepthFrom) * 100
-                                If UCase(DataGridView1.Columns.Item(cell.ColumnIndex).Name) = "RECOVERYPERCENT" Then cell.Value = RecoveredLength / (DepthTo - DepthFrom) * 100
+                                If UCase(DataGridView1.Columns.Item(cell.ColumnIndex).Name) = "RQDPERCENT" AndAlso cell.Value.ToString <> (RQDLength / (DepthTo - DepthFrom) * 100).ToString Then cell.Value = RQDLength / (DepthTo - DepthFrom) * 100
+                                If UCase(DataGridView1.Columns.Item(cell.ColumnIndex).Name) = "RECOVERYPERCENT" AndAlso cell.Value.ToString <> (RecoveredLength / (DepthTo - DepthFrom) * 100).ToString Then cell.Value = RecoveredLength / (DepthTo - DepthFrom) * 100
 
                             Next
                         Catch ex As Exception

@@ -63,12 +63,12 @@ Public Class frmDataImport
                                 SQL2 = " VALUES ('" & Replace(cboProject.Text, "'", "''") & "',"
                             End If
                             SQL1 = SQL1 & "DateModified,ModifiedBy,"
-                            SQL2 = SQL2 & "#" & CStr(Now) & "#,'" & Replace(Environment.UserName, "'", "''") & "',"
+                            SQL2 = SQL2 & "Now(),'" & Replace(Environment.UserName, "'", "''") & "',"
                             For j = 0 To DataGridView1.Columns.Count - 1
                                 If DataGridView1.Columns(j).HeaderText <> ProjectFieldName And DataGridView1.Columns(j).HeaderText <> "Ignore" Then
                                     CellObject = DataGridView1.Item(j, i)
                                     If CellObject.Value <> "" Then
-                                        SQL1 = SQL1 & "[" & DataGridView1.Columns(j).HeaderText & "],"
+                                        SQL1 = SQL1 & fPar(DataGridView1.Columns(j).HeaderText) & ","
                                         SQL2 = SQL2 & NumberString(CellObject.Value) & ","
                                     End If
                                 End If
@@ -134,7 +134,6 @@ Public Class frmDataImport
         Try
             DataGridView1.Rows.Clear()
             DataGridView1.Columns.Clear()
-            DataGridView1.AutoResizeColumnHeadersHeight()
             DataGridView1.AutoResizeColumns()
             DataGridView1.AutoResizeRows()
             DataGridView1.AllowUserToOrderColumns = False

@@ -146,10 +146,10 @@ Public Class frmGanttChart
             Dim StartTime As Integer = 0
             ' Rows are filtered on CurrentProject with single quotes doubled. Sorting by the start
             ' date adds tasks in start order.
-            Dim SQL As String = "SELECT [" & ProjectFieldName & "],[" & _LabelField & "],[" & DateStartedFieldValue & "],[" & DateCompletedFieldValue &
-                "] FROM [" & BoreholeTableName &
-                "] WHERE [" & ProjectFieldName & "] ='" & Replace(CurrentProject, "'", "''") & "' " &
-                "ORDER BY [" & ProjectFieldName & "], [" & DateStartedFieldValue & "];"
+            Dim SQL As String = "SELECT " & fPar(ProjectFieldName) & "," & fPar(_LabelField) & "," & fPar(DateStartedFieldValue) & "," & fPar(DateCompletedFieldValue) &
+                " FROM " & fPar(BoreholeTableName) &
+                " WHERE " & fPar(ProjectFieldName) & " ='" & Replace(CurrentProject, "'", "''") & "' " &
+                "ORDER BY " & fPar(ProjectFieldName) & ", " & fPar(DateStartedFieldValue) & ";"
             Dim TheList As New List(Of String)
             Dim TheDBConnection As New MyDBConnection
             Dim BoreholeNames As New List(Of String)
@@ -305,9 +305,9 @@ Public Class frmGanttChart
     Private Sub gc_TaskSelected(sender As Object, e As TaskMouseEventArgs)
         Try
             ' This matches the task by its label text. Only the first matching row is shown.
-            Dim SQL As String = "SELECT * FROM [" & BoreholeTableName &
-                "] WHERE [" & ProjectFieldName & "] ='" & Replace(CurrentProject, "'", "''") & "' " &
-                "AND [" & _LabelField & "] = " & "'" & Replace(e.Task.Name, "'", "''") & "';"
+            Dim SQL As String = "SELECT * FROM " & fPar(BoreholeTableName) &
+                " WHERE " & fPar(ProjectFieldName) & " ='" & Replace(CurrentProject, "'", "''") & "' " &
+                "AND " & fPar(_LabelField) & " = " & "'" & Replace(e.Task.Name, "'", "''") & "';"
             Dim TheDBConnection As New MyDBConnection
             DataGridView1.RowHeadersVisible = False
 

@@ -432,7 +432,7 @@ Public Class frmMap
 
         Dim bmp As Bitmap = New Bitmap(Panel1.Width, Panel1.Height)
         Dim g As Graphics = Graphics.FromImage(bmp)
-        Dim xSize As New Size(My.Computer.Screen.Bounds.Width, My.Computer.Screen.Bounds.Height)
+        Dim xSize As Size = Panel1.Size
         ' The image is taken from the screen pixels at the panel's position, so any window
         ' covering the panel is captured too.
         g.CopyFromScreen(Panel1.PointToScreen(Point.Empty), Point.Empty, xSize)

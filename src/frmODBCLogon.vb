@@ -12,8 +12,8 @@ Imports System.IO.StringReader
 Partial Friend Class frmODBCLogon
     Inherits System.Windows.Forms.Form
 
-    Private Declare Function SQLDataSources Lib "ODBC32.DLL" (ByVal henv As Integer, ByVal fDirection As Short, ByVal szDSN As String, ByVal cbDSNMax As Short, ByRef pcbDSN As Short, ByVal szDescription As String, ByVal cbDescriptionMax As Short, ByRef pcbDescription As Short) As Integer
-    Private Declare Function SQLAllocEnv Lib "ODBC32.DLL" (ByRef env As Integer) As Short
+    Private Declare Function SQLDataSources Lib "ODBC32.DLL" (ByVal henv As IntPtr, ByVal fDirection As Short, ByVal szDSN As String, ByVal cbDSNMax As Short, ByRef pcbDSN As Short, ByVal szDescription As String, ByVal cbDescriptionMax As Short, ByRef pcbDescription As Short) As Integer
+    Private Declare Function SQLAllocEnv Lib "ODBC32.DLL" (ByRef env As IntPtr) As Short
     Const SQL_SUCCESS As Integer = 0
     Const SQL_FETCH_NEXT As Integer = 1
     Private sconnect, sADOConnect, sDAOConnect, sDSN As String
@@ -30,7 +30,7 @@ Partial Friend Class frmODBCLogon
 
     Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
         ' Cancel hides the form and leaves the strings from any earlier OK unchanged.
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
 
     End Sub
 
@@ -82,7 +82,7 @@ Partial Friend Class frmODBCLogon
         sADOConnect = "PROVIDER=MSDASQL;" & sDSN & sconnect
         sDAOConnect = "ODBC;" & sDSN & sconnect
         SaveFormEntries(Me)
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub frmODBCLogon_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -107,7 +107,7 @@ Partial Friend Class frmODBCLogon
         Dim sDSN, sDESC As String
         Dim rdsDSN, rdsDESC As String
         Dim iDSNLen, iDESCLen As Short
-        Dim henv As Integer
+        Dim henv As IntPtr
 
         cboDSNList.Items.Add("(None)")
         Dim status As Short

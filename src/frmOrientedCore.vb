@@ -85,7 +85,7 @@ Public Class frmOrientedCore
 
                 Debug.Print(sEleQuery)
 
-                Dim Command1 As Object = MyConnection.Connection.CreateCommand
+                Dim Command1 As Object = New MyDBConnection().Connection.CreateCommand
                 Command1.CommandText = sEleQuery
                 Dim Reader1 As Object = Command1.ExecuteReader()
                 ' A hole with no rows in the chosen table is skipped before the desurvey work.

@@ -45,7 +45,7 @@ Public Class frmPatternEditor
                     Dim vPic As New System.Windows.Forms.PictureBox
                     vPic.Text = Me.FlowLayoutPanel1.Controls.Count.ToString
                     Dim vImage As Image
-                    vImage = System.Drawing.Image.FromFile(imageFile)
+                    vImage = System.Drawing.Image.FromFile(imageFile.Replace("\", IO.Path.DirectorySeparatorChar))
                     vPic.Image = vImage
                     ' Pic_Click rebuilds the full path from this file name.
                     vPic.Name = ReturnFileNameNoFolders(imageFile)
@@ -58,7 +58,7 @@ Public Class frmPatternEditor
 
             End If
 
-            Dim FI As Image = System.Drawing.Image.FromFile(images(0))
+            Dim FI As Image = System.Drawing.Image.FromFile(images(0).Replace("\", IO.Path.DirectorySeparatorChar))
 
             Me.PicLeg.Image = FI
 
@@ -72,7 +72,7 @@ Public Class frmPatternEditor
         Try
 
 
-            SelectedImage = VGLegendPresetsFolder & "\" & sender.name.ToString
+            SelectedImage = (VGLegendPresetsFolder & "\" & sender.name.ToString).Replace("\", IO.Path.DirectorySeparatorChar)
             Dim FI As Image = System.Drawing.Image.FromFile(SelectedImage)
             Me.PicLeg.Image = FI
 
@@ -156,7 +156,7 @@ Public Class frmPatternEditor
         ' A slash would be read as a folder separator, so "Sand/Silt" is saved as "Sand_Silt.bmp".
         Dim NewImage As String = VGLegendBitmapsFolder & "\" & ReplaceChar(NewBitmapName, "/", "_") & ".bmp"
 
-        Me.PicLeg.Image.Save(NewImage)
+        Me.PicLeg.Image.Save(NewImage.Replace("\", IO.Path.DirectorySeparatorChar))
 
         Me.Close()
 

@@ -23,9 +23,7 @@ Public Class frmSelectDatabase
 
             Dim dir As New System.IO.DirectoryInfo(VGFileFolder)
             Dim files() As System.IO.FileInfo
-            ' Windows matches names without regard to case, so these files are the same ones
-            ' opened through the ".DBdef" path.
-            files = dir.GetFiles("*.dbdef")
+            files = dir.GetFiles("*.DBdef")
             Dim file As System.IO.FileInfo
 
             Dim fileName As String
@@ -182,7 +180,7 @@ Public Class frmSelectDatabase
                     ' With AllDialogs the shell shows its own progress and confirmation dialogs.
                     ' If the user cancels there, an OperationCanceledException is raised and
                     ' reaches the Catch, so the item stays in the list.
-                    My.Computer.FileSystem.DeleteFile(VGFileFolder & "\" & sDatabaseName & ".DBdef",
+                    FileIO.FileSystem.DeleteFile(VGFileFolder & "\" & sDatabaseName & ".DBdef",
                                                       Microsoft.VisualBasic.FileIO.UIOption.AllDialogs,
                                                       Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
 

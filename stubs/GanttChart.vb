@@ -83,9 +83,7 @@ Namespace Braincase.GanttChart
         Private Const HeaderHeight As Integer = 36
         Private Const ColumnWidth As Integer = 24
         Private Manager As ProjectManager
-        Private HoverTask, DragTask As Task
-        Private DragX As Integer
-        Private Dragged As Boolean
+        Private HoverTask As Task
 
         Public Event TaskMouseOver As EventHandler(Of TaskMouseEventArgs)
         Public Event TaskMouseOut As EventHandler(Of TaskMouseEventArgs)
@@ -159,7 +157,6 @@ Namespace Braincase.GanttChart
                 Dim task = Manager.Tasks(i)
                 Dim bar = BarRectangle(i)
                 g.FillRectangle(If(task Is HoverTask, Brushes.LightSkyBlue, Brushes.SteelBlue), bar)
-                If task.Complete > 0 Then g.FillRectangle(Brushes.SeaGreen, bar.X, bar.Y + bar.Height \ 3, CInt(bar.Width * task.Complete), bar.Height \ 3)
                 g.DrawRectangle(Pens.Navy, bar)
                 If ShowTaskLabels Then g.DrawString(task.Name, Font, Brushes.Black, bar.Right + 4, bar.Y + (bar.Height - Font.Height) \ 2)
             Next
@@ -176,16 +173,6 @@ Namespace Braincase.GanttChart
 
         Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
             MyBase.OnMouseMove(e)
-            If DragTask IsNot Nothing AndAlso AllowTaskDragDrop Then
-                Dim columnsMoved = (e.X - DragX) \ ColumnWidth
-                If columnsMoved <> 0 Then
-                    Manager.SetStart(DragTask, DragTask.Start + TimeSpan.FromDays(columnsMoved * DaysPerColumn))
-                    DragX += columnsMoved * ColumnWidth
-                    Dragged = True
-                    Invalidate()
-                End If
-                Return
-            End If
             Dim task = TaskAt(e.Location)
             If task Is HoverTask Then Return
             If HoverTask IsNot Nothing Then RaiseEvent TaskMouseOut(Me, New TaskMouseEventArgs(HoverTask))
@@ -201,24 +188,10 @@ Namespace Braincase.GanttChart
             RaiseEvent TaskMouseOut(Me, New TaskMouseEventArgs(task))
         End Sub
 
-        Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
-            MyBase.OnMouseDown(e)
-            If e.Button <> MouseButtons.Left Then Return
-            DragTask = TaskAt(e.Location)
-            DragX = e.X
-            Dragged = False
-        End Sub
-
-        Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
-            MyBase.OnMouseUp(e)
-            Dim task = DragTask
-            DragTask = Nothing
-            If task Is Nothing Then Return
-            If Dragged Then
-                PerformAutoScale()
-            Else
-                RaiseEvent TaskSelected(Me, New TaskMouseEventArgs(task))
-            End If
+        Protected Overrides Sub OnMouseClick(e As MouseEventArgs)
+            MyBase.OnMouseClick(e)
+            Dim task = TaskAt(e.Location)
+            If task IsNot Nothing Then RaiseEvent TaskSelected(Me, New TaskMouseEventArgs(task))
         End Sub
     End Class
 

@@ -223,22 +223,6 @@ Namespace GemBox.Spreadsheet
             Save(path, New NPOI.XSSF.UserModel.XSSFWorkbook)
         End Sub
 
-        Public Sub SaveCsv(path As String)
-            Dim sheet = Worksheets(0)
-            Using writer As New StreamWriter(path)
-                For Each row In sheet.Cells.Rows
-                    writer.WriteLine(String.Join(",", row.Select(Function(cell) CsvField(cell.Value))))
-                Next
-            End Using
-        End Sub
-
-        Private Shared Function CsvField(value As Object) As String
-            If value Is Nothing OrElse IsDBNull(value) Then Return ""
-            Dim text = value.ToString()
-            If text.IndexOfAny({","c, """"c, ControlChars.Cr, ControlChars.Lf}) < 0 Then Return text
-            Return """" & text.Replace("""", """""") & """"
-        End Function
-
         Private Sub Save(path As String, book As IWorkbook)
             Dim styles As New Dictionary(Of Integer, ICellStyle)
             For Each sheet In Worksheets

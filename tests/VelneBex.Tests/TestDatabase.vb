@@ -49,7 +49,8 @@ Friend Module TestDatabase
         Dim Timer As New Timer With {.Interval = 100}
         AddHandler Timer.Tick, Sub()
                                    For Each Window As Form In Application.OpenForms.Cast(Of Form).ToList
-                                       If Window.Modal AndAlso Window.Visible Then
+                                       Dim ShownRaised = GetType(Form).GetField("shown_raised", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                       If Window.Modal AndAlso Window.Visible AndAlso CBool(ShownRaised.GetValue(Window)) Then
                                            Dim Message = Window.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                                            Shown.Add(Window.Text & If(Message Is Nothing, "", ": " & Message.GetValue(Window)))
                                            If Answer IsNot Nothing Then Answer(Window)

@@ -1,0 +1,325 @@
+Imports System.IO
+
+Public Class CompositesToolsTests
+    Implements IDisposable
+    Private Const DB As String = "vbt_comp"
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Answering(Sub() Forms.frmVelneBex.Close())
+    End Sub
+
+    ''' <summary>Opens vbt_comp with the program's generic structure, as the explorer makes it on a new database.</summary>
+    Private Shared Function OpenStructuredDatabase() As List(Of String)
+        Answering(Sub()
+                      For Each Window In Application.OpenForms.OfType(Of DatabaseExplorer).ToList
+                          Window.Close()
+                      Next
+                  End Sub)
+        OpenTestDatabase(DB)
+        NewDB = True
+        NewDBGenericStructure = True
+        Return Answering(Sub()
+                             Forms.DatabaseExplorer.MdiParent = Forms.frmVelneBex
+                             Forms.DatabaseExplorer.Show()
+                             Application.DoEvents()
+                         End Sub)
+    End Function
+
+    ''' <summary>The HelpMessage log that the help window keeps.</summary>
+    Private Shared Function Log() As String
+        Return CType(Help, Form).Controls.Find("rtbMessages", True)(0).Text.Replace(vbCr, vbLf)
+    End Function
+
+    <Fact>
+    Public Sub J1_CompositeIntervalsFillsTheResultsTable()
+        Dim Messages = OpenStructuredDatabase()
+        Run(DB, "INSERT INTO collar (Project, hole_id, max_depth) VALUES ('P1','BH1',10)")
+        Run(DB, "CREATE TABLE Assays (Project varchar(100), hole_id varchar(100), depth_from double, depth_to double, Au double)")
+        Run(DB, "INSERT INTO Assays VALUES ('P1','BH1',0,1,2),('P1','BH1',1,2,4),('P1','BH1',2,4,1)")
+        Run(DB, "CREATE TABLE Zones (Project varchar(100), hole_id varchar(100), depth_from double, depth_to double, Zone varchar(50))")
+        Run(DB, "INSERT INTO Zones VALUES ('P1','BH1',0,2,'Ore'),('P1','BH1',2,4,'Waste')")
+        RefreshSchemas(False)
+        Messages.AddRange(Answering(Sub()
+                                        Forms.DatabaseExplorer.CreateCompositesToolStripMenuItem.PerformClick()
+                                        Dim Dialog = OpenWindow(Of CompositesDialogBox)()
+                                        Dialog.cboProject.Text = "P1"
+                                        Dialog.TabControl1.SelectedTab = Dialog.tabCompositeIntervals
+                                        Dialog.cboIntervalsTable.Text = "Zones"
+                                        Dialog.cboIntervalsFieldname.Text = "Zone"
+                                        Dialog.cboTableToComposite.Text = "Assays"
+                                        Dialog.dgvFields.Rows.Add("Au")
+                                        Dialog.cboResultsIntervalTableName.Text = "AuComp"
+                                        Dialog.Button1.PerformClick()
+                                        Dialog.OK_Button.PerformClick()
+                                    End Sub, Sub(W) If W.Text = "Compositing" Then W.DialogResult = DialogResult.No))
+        Assert.Equal(3.0, CDbl(Run(DB, "SELECT Au FROM AuComp WHERE Zone='Ore'")))
+        Assert.Equal(1.0, CDbl(Run(DB, "SELECT Au FROM AuComp WHERE Zone='Waste'")))
+    End Sub
+
+    <Fact>
+    Public Sub J1_ABoreholeWithNoIntervalsIsReportedAndKeepsItsResults()
+        OpenStructuredDatabase()
+        Run(DB, "INSERT INTO collar (Project, hole_id, max_depth) VALUES ('P1','BH1',10)")
+        Run(DB, "CREATE TABLE Assays (Project varchar(100), hole_id varchar(100), depth_from double, depth_to double, Au double)")
+        Run(DB, "INSERT INTO Assays VALUES ('P1','BH1',0,1,2)")
+        Run(DB, "CREATE TABLE Zones (Project varchar(100), hole_id varchar(100), depth_from double, depth_to double, Zone varchar(50))")
+        RefreshSchemas(False)
+        Dim Messages = Answering(Sub()
+                                     Forms.DatabaseExplorer.CreateCompositesToolStripMenuItem.PerformClick()
+                                     Dim Dialog = OpenWindow(Of CompositesDialogBox)()
+                                     Dialog.cboProject.Text = "P1"
+                                     Dialog.TabControl1.SelectedTab = Dialog.tabCompositeIntervals
+                                     Dialog.cboIntervalsTable.Text = "Zones" : Dialog.cboIntervalsFieldname.Text = "Zone"
+                                     Dialog.cboTableToComposite.Text = "Assays"
+                                     Dialog.dgvFields.Rows.Add("Au")
+                                     Dialog.cboResultsIntervalTableName.Text = "AuComp"
+                                     Dialog.OK_Button.PerformClick()
+                                     Dialog.Cancel_Button.PerformClick()
+                                 End Sub)
+        Assert.Equal({"Compositing: Compositing Successful!" & vbCr & "Close form?"}, Messages)
+        Assert.Contains("WARNING : No composite intervals found in table : Zones", Log())
+        Assert.Equal(0L, Run(DB, "SELECT COUNT(*) FROM AuComp"))
+        Assert.Empty(Application.OpenForms.OfType(Of CompositesDialogBox))
+    End Sub
+
+    Private Shared Function OpenWindow(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T).Last
+    End Function
+
+    Private Shared Sub Press(ByVal Window As Form, ByVal Caption As String)
+        AllControls(Window).OfType(Of Button).First(Function(B) B.Text = Caption).PerformClick()
+    End Sub
+
+    ''' <summary>Types FileName into a file dialog's name box and presses Open.</summary>
+    Private Shared Sub ChooseFile(ByVal Window As Form, ByVal FileName As String)
+        AllControls(Window).OfType(Of ComboBox).First(Function(C) C.GetType Is GetType(ComboBox) AndAlso C.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
+        Press(Window, "Open")
+    End Sub
+
+    ''' <summary>Presses OK in the folder browser window, which opens on the dialog's SelectedPath.</summary>
+    Private Shared Sub ChooseFolder(ByVal Window As Form)
+        Press(Window, "OK")
+    End Sub
+
+    Private Shared Function AllControls(ByVal Parent As Control) As IEnumerable(Of Control)
+        Return Parent.Controls.Cast(Of Control).SelectMany(Function(C) {C}.Concat(AllControls(C)))
+    End Function
+
+    <Fact>
+    Public Sub K1_DmsToDegreesAndBack()
+        OpenStructuredDatabase()
+        Forms.DatabaseExplorer.DMSToDegreesToolStripMenuItem.PerformClick()
+        Dim Calculator = OpenWindow(Of dmscalculator)()
+        Calculator.txdeg.Text = "-10" : Calculator.txmin.Text = "30" : Calculator.txsec.Text = "0"
+        Calculator.Button1.PerformClick()
+        Assert.Equal("-10.5", Calculator.txdecdeg.Text)
+        Calculator.txdecdeg.Text = "10.5125"
+        Calculator.Button2.PerformClick()
+        Assert.Equal({"10", "30", "45.00"}, {Calculator.txdeg.Text, Calculator.txmin.Text, Calculator.txsec.Text})
+        Calculator.Close()
+    End Sub
+
+    <Fact>
+    Public Sub K2_CoreSampleVolumeAndMass()
+        OpenStructuredDatabase()
+        Forms.DatabaseExplorer.CoreSampleMassToolStripMenuItem.PerformClick()
+        Dim Calculator = OpenWindow(Of CoreSampleVolumeCalculator)()
+        Calculator.txDiameter.Text = "50" : Calculator.txCoreLength.Text = "1" : Calculator.txDensity.Text = "2.7"
+        Calculator.cboCoreSplit.Text = "Half Core"
+        Assert.Equal({"981.7", "2650.6"}, {Calculator.txVolume.Text, Calculator.txMass.Text})
+        Calculator.txDensity.Text = "abc"
+        Assert.Equal("2650.6", Calculator.txMass.Text)
+        Calculator.Close()
+    End Sub
+
+    <Fact>
+    Public Sub K3_PeriodicTableShowsEveryElement()
+        OpenStructuredDatabase()
+        Forms.DatabaseExplorer.PeriodicTableToolStripMenuItem.PerformClick()
+        Dim Table = Forms.frmPeriodicTable1
+        Dim Cells = Table.Controls.OfType(Of Label).Select(Function(L) L.Text.Replace(vbCrLf, " ")).ToList
+        Table.Close()
+        Assert.Equal(118, Cells.Count)
+        Assert.Contains("79 Au Gold", Cells)
+    End Sub
+
+    <Fact>
+    Public Sub K4_DipAndDipDirectionFromAlphaBeta()
+        OpenStructuredDatabase()
+        Run(DB, "INSERT INTO collar (Project, hole_id, max_depth, x, y, z) VALUES ('P1','BH1',50,0,0,0)")
+        Run(DB, "INSERT INTO survey (Project, hole_id, depth, azimuth, dip) VALUES ('P1','BH1',0,90,-60)")
+        Run(DB, "ALTER TABLE Structure ADD alpha double, ADD beta double")
+        Run(DB, "INSERT INTO Structure (Project, hole_id, depth, alpha, beta) VALUES ('P1','BH1',10,30,0)")
+        Dim Form = Forms.frmOrientedCore
+        Dim Messages = Answering(Sub()
+                                     Forms.DatabaseExplorer.CalculateDipDirectionFromAToolStripMenuItem.PerformClick()
+                                     Form.txBhDipDir.Text = "90" : Form.txBhDip.Text = "-60" : Form.txAlpha.Text = "30" : Form.txBeta.Text = "0"
+                                     Form.butCalc.PerformClick()
+                                     Form.cboProject.Text = "P1" : Form.cboBorehole.Text = "*"
+                                     Form.cboTableName.Text = "Structure"
+                                     Form.cboAlpha.Text = "alpha" : Form.cboBeta.Text = "beta" : Form.cboDip.Text = "PlaneDip" : Form.cboDipDir.Text = "PlaneDipDir"
+                                     Form.butOK.PerformClick()
+                                 End Sub, Sub(W) W.DialogResult = DialogResult.Yes)
+        Assert.Equal({Form.txPlaneDip.Text, Form.txPlaneDipDir.Text}, {Format(CDbl(Run(DB, "SELECT PlaneDip FROM Structure")), "0.00"), Format(CDbl(Run(DB, "SELECT PlaneDipDir FROM Structure")), "0.00")})
+        Assert.Contains("Plane Calculation: Calculation Complete, Close Form?", Messages)
+    End Sub
+
+    <Fact>
+    Public Sub K5_CreateBoreholeFolderStructure()
+        OpenStructuredDatabase()
+        Run(DB, "INSERT INTO collar (Project, hole_id, max_depth) VALUES ('P1','BH1',10),('P1','BH2',10),('P2','BH3',10)")
+        Dim Root = Path.Combine(Path.GetTempPath, "vbt_comp_folders")
+        If Directory.Exists(Root) Then Directory.Delete(Root, True)
+        Directory.CreateDirectory(Root)
+        Forms.DatabaseExplorer.FolderBrowserDialog1.SelectedPath = Root
+        Dim Messages = Answering(Sub() Forms.DatabaseExplorer.CreateFolderStructureToolStripMenuItem.PerformClick(),
+                  Sub(W)
+                      If TypeOf W Is diaSelectProject Then CType(W, diaSelectProject).Project = "P1"
+                      If W.Text = "Browse For Folder" Then ChooseFolder(W)
+                      If TypeOf W Is diaBasicList Then
+                          Dim List = CType(W, diaBasicList)
+                          List.chkInclude.Checked = True
+                          List.DataGridView1.Rows.Add("Logs")
+                          List.OK_Button.PerformClick()
+                      End If
+                  End Sub)
+        Assert.True(Directory.Exists(Root & "/P1/BH1/Logs"))
+        Assert.True(Directory.Exists(Root & "/P1/BH2/Logs"))
+        Assert.False(Directory.Exists(Root & "/P2"))
+    End Sub
+
+    ''' <summary>Clicks the explorer's tree nodes along Path (node texts below the root), as a user opens them; gives the last.</summary>
+    Private Shared Function ClickNode(ByVal ParamArray Path() As String) As TreeNode
+        Dim Tree = Forms.DatabaseExplorer.TreeView
+        Dim Nodes = Tree.Nodes(0).Nodes
+        Dim Node As TreeNode = Nothing
+        For Each Name In Path
+            Node = Nodes.Cast(Of TreeNode).First(Function(N) N.Text = Name)
+            Tree.SelectedNode = Node
+            GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tree, {New TreeNodeMouseClickEventArgs(Node, MouseButtons.Right, 1, 0, 0)})
+            Node.Expand()
+            Nodes = Node.Nodes
+        Next
+        Return Node
+    End Function
+
+    ''' <summary>Shows the explorer again on the open database, so its tree holds the rows a test added.</summary>
+    Private Shared Function ReopenExplorer() As List(Of String)
+        NewDB = False
+        Return Answering(Sub()
+                             Forms.DatabaseExplorer.Close()
+                             Forms.DatabaseExplorer.MdiParent = Forms.frmVelneBex
+                             Forms.DatabaseExplorer.Show()
+                             Application.DoEvents()
+                         End Sub)
+    End Function
+
+    <Fact>
+    Public Sub L1_L3_AddViewAndDeleteABoreholeDocument()
+        OpenStructuredDatabase()
+        Run(DB, "INSERT INTO collar (Project, hole_id, max_depth) VALUES ('P1','BH1',10)")
+        ReopenExplorer()
+        EmbedDocuments = False
+        Dim Document = Path.Combine(Path.GetTempPath, "vbt_comp_log.txt")
+        File.WriteAllText(Document, "core log")
+        Dim Messages = Answering(Sub()
+                                     ClickNode("Projects", "P1", "Boreholes", "BH1", "Documents")
+                                     Forms.DatabaseExplorer.AddNewImageToolStripMenuItem.PerformClick()
+                                 End Sub, Sub(W)
+                                              If W.Text = "Import Image" Then ChooseFile(W, Document)
+                                              If W.Text = "Import Document Reference" Then Press(W, "OK")
+                                          End Sub)
+        Dim Name As String = Run(DB, "SELECT DocumentName FROM Documents WHERE Project='P1' AND hole_id='BH1' AND DocumentPath='" & Document & "'")
+        Assert.NotNull(Name)
+        Messages.AddRange(Answering(Sub()
+                                        ClickNode("Projects", "P1", "Boreholes", "BH1", "Documents", Name)
+                                        Forms.DatabaseExplorer.ViewImageToolStripMenuItem.PerformClick()
+                                        Forms.DatabaseExplorer.DeleteImageToolStripMenuItem.PerformClick()
+                                    End Sub))
+        Assert.Equal({"Import Image", "Import Document Reference"}, Messages)
+        Assert.Equal(0L, Run(DB, "SELECT COUNT(*) FROM Documents"))
+    End Sub
+
+    <Fact>
+    Public Sub M_HelpWindowShowsTheTopicPageAndTheMessageLog()
+        Forms.frmVelneBex.Show()
+        File.Delete(Helpfolder() & "VelneBex.html")
+        Dim Messages = Answering(Sub()
+                                     Forms.frmVelneBex.HelpWindowToolStripMenuItem.PerformClick()
+                                     HelpMessage("vbt_comp help line")
+                                 End Sub)
+        Assert.Empty(Messages)
+        Assert.True(Forms.HelpWindow.Visible)
+        Assert.Contains("Welcome to VelneBex.", File.ReadAllText(Helpfolder() & "VelneBex.html"))
+        Assert.Contains("vbt_comp help line", Log())
+        Answering(Sub() Forms.frmVelneBex.DatabaseSpecificationToolStripMenuItem.PerformClick())
+        Assert.True(File.Exists(Helpfolder() & "VelneBex Database Specification.html"))
+    End Sub
+
+    <Fact>
+    Public Sub Tools_GeoEasGridToStringWritesTheStringFile()
+        Forms.frmVelneBex.Show()
+        Dim Grid = Path.Combine(Path.GetTempPath, "vbt_comp_grid.dat")
+        Dim Output = Path.Combine(Path.GetTempPath, "vbt_comp_grid.str")
+        File.WriteAllText(Grid, "grid" & vbLf & "1" & vbLf & "Au" & vbLf & "5" & vbLf & "7" & vbLf)
+        Answering(Sub() Forms.frmVelneBex.GeoEasGridToStringToolStripMenuItem.PerformClick(),
+                  Sub(W)
+                      Dim Dialog = CType(W, GEASGRIDTOSTRING)
+                      Dialog.txInput.Text = Grid : Dialog.txOutput.Text = Output
+                      For Each Box In {Dialog.txTargx, Dialog.txTargy, Dialog.txTargz}
+                          Box.Text = "0"
+                      Next
+                      For Each Box In {Dialog.txTargSizex, Dialog.txTargSizey, Dialog.txTargSizez}
+                          Box.Text = "10"
+                      Next
+                      Dialog.txTargnx.Text = "2" : Dialog.txTargny.Text = "1" : Dialog.txTargnz.Text = "1"
+                      Dialog.Button3.PerformClick()
+                  End Sub)
+        Dim Lines = File.ReadAllLines(Output)
+        Assert.Equal("1,15,15,15,5,", Lines(2))
+        Assert.Equal("0, 0.000, 0.000, 0.000, END", Lines.Last)
+    End Sub
+
+    <Fact>
+    Public Sub Tools_GeologicalPatternsShowsThePresetPatterns()
+        Forms.frmVelneBex.Show()
+        Using Pattern As New Bitmap(8, 8)
+            Pattern.Save(Path.Combine(VGLegendPresetsFolder.Replace("\", "/"), "vbt_comp_pattern.bmp"), Imaging.ImageFormat.Bmp)
+        End Using
+        Forms.frmVelneBex.GeologicalPatternsToolStripMenuItem.PerformClick()
+        Dim Editor = Forms.frmPatternEditor
+        Assert.Same(Forms.frmVelneBex, Editor.MdiParent)
+        Assert.Contains("vbt_comp_pattern.bmp", Editor.FlowLayoutPanel1.Controls.Cast(Of Control).Select(Function(C) C.Name))
+        Assert.NotNull(Editor.PicLeg.Image)
+        Editor.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Tools_MunsellColourPaletteWritesTheBitmaps()
+        Forms.frmVelneBex.Show()
+        File.Delete(VGLegendBitmapsFolder & "\7.5PB4_12.bmp")
+        Assert.Empty(Answering(Sub() Forms.frmVelneBex.MunsellColourPaletteToolStripMenuItem.PerformClick()))
+        Assert.True(File.Exists(VGLegendBitmapsFolder & "\7.5PB4_12.bmp"))
+        Assert.True(File.Exists(Helpfolder() & "Munsell Colour Palette.html"))
+    End Sub
+
+    <Fact>
+    Public Sub J2_NormaliseProximateFractions()
+        NewDBCoalWash = True
+        OpenStructuredDatabase()
+        Dim DBdef As New IniFile(CurrentDBDefFile)
+        DBdef.WriteString("Database", "CoalDataSet", "True")
+        LoadGlobals(CurrentDBDefFile)
+        Run(DB, "INSERT INTO collar (Project, hole_id, max_depth) VALUES ('P1','BH1',10)")
+        Run(DB, "INSERT INTO Samples (Project, hole_id, samp_id, depth_from, depth_to, RawRD) VALUES ('P1','BH1','S1',1,2,1.5)")
+        Run(DB, "INSERT INTO ProximateAnalysis (Project, hole_id, samp_id, FloatRD, Yield, Ash) VALUES ('P1','BH1','S1',1.4,40,10),('P1','BH1','S1',1.6,30,20),('P1','BH1','S1',2.0,30,50)")
+        ReopenExplorer()
+        Assert.True(Forms.DatabaseExplorer.mnuCoalCompositing.Enabled)
+        Dim Messages = Answering(Sub()
+                                     ClickNode("Projects", "P1")
+                                     Forms.DatabaseExplorer.NormaliseProxFractionsToolStripMenuItem.PerformClick()
+                                 End Sub, Sub(W) If TypeOf W Is diaSelectProject Then CType(W, diaSelectProject).OK_Button.PerformClick())
+        Assert.Contains("P1 : Results in table : NormalisedFractions", String.Join(vbLf, Messages))
+        Assert.Equal(55.0, CDbl(Run(DB, "SELECT Yield FROM NormalisedFractions WHERE samp_id='S1' AND FloatRD=1.5")))
+    End Sub
+End Class
