@@ -1178,7 +1178,7 @@ Exit1:
                 For fldname = 6 To 14
                     If NullSafeString(Washdata(FracNum + ProductNumber, fldname), "Null") <> "Null" Then
                         If Washdata(FracNum + ProductNumber, fldname).ToString <> "-99" Then
-                            SQl_str = SQl_str & fPar(TableName) & "." & prefix & FieldNamesArray(fldname) & " = " & Format(Washdata(FracNum + ProductNumber, fldname), WashFieldFormat(fldname)) & ","
+                            SQl_str = SQl_str & fPar(TableName) & "." & fPar(prefix & FieldNamesArray(fldname)) & " = " & Format(Washdata(FracNum + ProductNumber, fldname), WashFieldFormat(fldname)) & ","
                         End If
                     End If
                 Next

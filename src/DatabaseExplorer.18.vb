@@ -179,7 +179,7 @@ Partial Public Class DatabaseExplorer
                     WaitCursor()
                     ' The same query runs twice. The first pass only counts rows to drive the
                     ' progress bar, and the second pass does the regrouping.
-                    SQLStr = "SELECT [" & Globals.ProjectFieldName & "],[" & Globals.BoreholeFieldName & "],[" & DiaSelectField.FieldName & "] FROM [" & Globals.BoreholeTableName & "];"
+                    SQLStr = "SELECT " & fPar(Globals.ProjectFieldName) & "," & fPar(Globals.BoreholeFieldName) & "," & fPar(DiaSelectField.FieldName) & " FROM " & fPar(Globals.BoreholeTableName) & ";"
                     Dim Conn As New Globals.MyDBConnection
                     Using Conn.Connection
                         With Conn.Connection
@@ -190,6 +190,7 @@ Partial Public Class DatabaseExplorer
                                         Incr(Cnt)
                                         ToolStripProgressBar1.Value = Cnt
                                     Loop
+                                    .Close()
                                 End With
                             End With
                         End With

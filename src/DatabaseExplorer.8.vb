@@ -173,6 +173,7 @@ Partial Public Class DatabaseExplorer
 
             ' The preview is shown non-modal, and any error opening it is ignored.
             Dim pp As New PrintPreviewDialog
+            PrintDocument1.PrintController = New StandardPrintController
             pp.Document = PrintDocument1
             pp.Show()
 
@@ -194,7 +195,7 @@ Partial Public Class DatabaseExplorer
             Dim IniFile As New IniFile(CurrentDBDefFile)
 
             Dim xRes, yRes As Object ' Resolution of Graphics object in dots per inch.
-            Dim HeightMM, WidthMM, MarginLeft, MarginTop As Object
+            Dim HeightMM, WidthMM, MarginLeft, MarginTop As Single
             ' From here on every coordinate, such as 20, 30, 55 and Y, is in millimetres.
             e.Graphics.PageUnit = GraphicsUnit.Millimeter
 

@@ -35,7 +35,7 @@ Partial Module DatabaseFunctions
                             ' Parameternames needs at least as many entries as ByteStreams. A
                             ' shorter list throws inside the Try, and the statement is reported as
                             ' failed.
-                            Cmd.Parameters.AddWithValue(Parameternames(i), MySqlDbType.VarBinary).Value = ByteStreams(i)
+                            Cmd.Parameters.Add(Parameternames(i), MySqlDbType.VarBinary).Value = ByteStreams(i)
                         Next
                     End If
                     Cmd.ExecuteNonQuery()
@@ -112,14 +112,14 @@ Partial Module DatabaseFunctions
             Debug.Print(SQLStr)
             ' Each call builds its own MyDBConnection and disposes it after the statement.
             ' ExecuteSQLOnConnection instead uses the caller's connection and never disposes it.
-            Dim cnConverted As New Globals.MyDBConnection
+            Using cnConverted As New Globals.MyDBConnection
             Select Case Globals.CurrentDBType
                 Case "MySQL"
                     Dim Cmd As New MySqlCommand(SQLStr, cnConverted.Connection)
                     Dim i As Integer
                     If Not IsNothing(ByteStreams) Then
                         For i = 0 To ByteStreams.Count - 1
-                            Cmd.Parameters.AddWithValue(Parameternames(i), MySqlDbType.VarBinary).Value = ByteStreams(i)
+                            Cmd.Parameters.Add(Parameternames(i), MySqlDbType.VarBinary).Value = ByteStreams(i)
                         Next
                     End If
                     Cmd.ExecuteNonQuery()
@@ -166,7 +166,7 @@ Partial Module DatabaseFunctions
                     Cmd.Dispose()
             End Select
 
-            cnConverted.Dispose()
+            End Using
             If ReportSuccess = True Then
                 GeneralFunctions.HelpMessage("Successfully executed SQL : " & SQLStr)
             End If

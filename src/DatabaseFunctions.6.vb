@@ -165,7 +165,7 @@ Partial Module DatabaseFunctions
 
         Select Case CurrentDBType
             Case "MySQL"
-                Return Format(InDate, "yyyy-MM-dd")
+                Return "'" & Format(InDate, "yyyy-MM-dd") & "'"
             Case "SQL Server"
                 Return Format(InDate, "yyyy-MM-dd")
             Case "MSAccess"
@@ -331,7 +331,7 @@ ExitFunction:
             Dim QuotedTable As String = fPar(SampleTable)
             ExecSQL = "UPDATE " & QuotedTable & " SET " & QuotedTable & "." & fPar(SampleField) & " = " & convResult & ","
             ExecSQL = ExecSQL & " " & QuotedTable & "." & fPar("ModifiedBy") & " = " & NumberString(Environment.UserName) & ","
-            ExecSQL = ExecSQL & " " & QuotedTable & "." & fPar("DateModified") & " = " & NumberString(Now())
+            ExecSQL = ExecSQL & " " & QuotedTable & "." & fPar("DateModified") & " = Now()"
             ExecSQL = ExecSQL & " WHERE " & QuotedTable & "." & fPar(ProjectFieldName) & " = " & NumberString(ProjectName) & " AND "
             ExecSQL = ExecSQL & QuotedTable & "." & fPar(SampleNumberFieldName) & " = '" & Replace(SampleNumber, "'", "''") & "'; "
             Debug.Print(ExecSQL)

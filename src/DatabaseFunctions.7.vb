@@ -34,6 +34,7 @@ Partial Module DatabaseFunctions
             End If
             Dim ProjectStatus As New ProjectStatus
             Dim mydb As New MyDBConnection
+            Dim mydbBH As New MyDBConnection
             Using mydb.Connection
                 Dim cmd As Object = mydb.Connection.CreateCommand
                 cmd.CommandText = sql
@@ -75,7 +76,7 @@ Partial Module DatabaseFunctions
                                 Debug.Print(sql)
 
 
-                                Dim cmdBH = mydb.Connection.CreateCommand
+                                Dim cmdBH = mydbBH.Connection.CreateCommand
                                 cmdBH.CommandText = sql
                                 Dim RdrBH = cmdBH.ExecuteReader()
                                 ' Rows are counted by reading every one, so the cost grows with
@@ -102,6 +103,7 @@ Partial Module DatabaseFunctions
                 End While
                 MyRdr.Close()
                 cmd.Dispose()
+                mydbBH.Dispose()
             End Using
             sw.Close()
             SummariseDataEntries = ReportFile
@@ -282,11 +284,11 @@ Partial Module DatabaseFunctions
     End Function
 
     Public Sub DeleteProjectFromtable(ByVal Projectname As String, ByVal TableName As String)
-        ' "DELETE * FROM" is Access syntax. SQL Server gets "DELETE table WHERE" instead.
+        ' "DELETE * FROM" is Access syntax. SQL Server and MySQL get "DELETE FROM table WHERE" instead.
         Dim sql As String = "DELETE * FROM " & fPar(TableName) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & " = '" & _
             Replace(Projectname, "'", "''") & "';"
-        If CurrentDBType = "SQL Server" Then
-            sql = "DELETE " & fPar(TableName) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & " = '" & _
+        If CurrentDBType = "SQL Server" Or CurrentDBType = "MySQL" Then
+            sql = "DELETE FROM " & fPar(TableName) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & " = '" & _
             Replace(Projectname, "'", "''") & "';"
         End If
         ExecuteSQL(sql, True, False, Nothing, Nothing)

@@ -116,8 +116,8 @@ Partial Module DatabaseFunctions
             ' Any existing row for the same project, borehole and start depth is removed first, so
             ' each interval start keeps only one image.
             SQL = "DELETE * FROM " & fPar(TableName) & " WHERE " & fPar(ProjectFieldName) & " = '" & Replace(Project, "'", "''") & "' AND " & fPar(BoreholeFieldName) & " = '" & Replace(Borehole, "'", "''") & "' AND " & fPar(DepthFromFieldName) & " = " & DepthFrom & ";"
-            ' SQL Server takes DELETE without the asterisk.
-            If CurrentDBType = "SQL Server" Then SQL = "DELETE  " & fPar(TableName) & " WHERE " & fPar(ProjectFieldName) & " = '" & Replace(Project, "'", "''") & "' AND " & fPar(BoreholeFieldName) & " = '" & Replace(Borehole, "'", "''") & "' AND " & fPar(DepthFromFieldName) & " = " & DepthFrom & ";"
+            ' SQL Server and MySQL take DELETE without the asterisk.
+            If CurrentDBType = "SQL Server" Or CurrentDBType = "MySQL" Then SQL = "DELETE FROM " & fPar(TableName) & " WHERE " & fPar(ProjectFieldName) & " = '" & Replace(Project, "'", "''") & "' AND " & fPar(BoreholeFieldName) & " = '" & Replace(Borehole, "'", "''") & "' AND " & fPar(DepthFromFieldName) & " = " & DepthFrom & ";"
             ExecuteSQL(SQL, True, False, Nothing, Nothing)
         Catch ex As Exception
             ' Errors occur if no image exists - this is ok
@@ -135,7 +135,7 @@ Partial Module DatabaseFunctions
                 ",DateModified,ModifiedBy," & fPar(Fieldname) & ") "
 
             ' Select Value   
-            SQL = SQL & "VALUES ('" & Replace(Project, "'", "''") & "','" & Replace(Borehole, "'", "''") & "'," & DepthFrom & "," & depthto & ",#" & Now() & "#,'" & Environment.UserName & "',?);"
+            SQL = SQL & "VALUES ('" & Replace(Project, "'", "''") & "','" & Replace(Borehole, "'", "''") & "'," & DepthFrom & "," & depthto & ",Now(),'" & Environment.UserName & "'," & If(CurrentDBType = "MSAccess" Or CurrentDBType = "ODBC", "?", "@Image") & ");"
 
 
             blist.Add(b)
@@ -151,7 +151,7 @@ Partial Module DatabaseFunctions
             If coretray <> "" Then
                 ' This matches the same key as the delete, so it updates the row inserted just
                 ' above.
-                SQL = "UPDATE " & fPar(TableName) & " SET [CoreBoxNumber] = '" & Replace(coretray, "'", "''") & "'  WHERE " & fPar(ProjectFieldName) & " = '" & Replace(Project, "'", "''") & "' AND " & fPar(BoreholeFieldName) & " = '" & Replace(Borehole, "'", "''") & "' AND " & fPar(DepthFromFieldName) & " = " & DepthFrom & ";"
+                SQL = "UPDATE " & fPar(TableName) & " SET " & fPar("CoreBoxNumber") & " = '" & Replace(coretray, "'", "''") & "'  WHERE " & fPar(ProjectFieldName) & " = '" & Replace(Project, "'", "''") & "' AND " & fPar(BoreholeFieldName) & " = '" & Replace(Borehole, "'", "''") & "' AND " & fPar(DepthFromFieldName) & " = " & DepthFrom & ";"
                 ExecuteSQL(SQL, True, False, Nothing, Nothing)
             End If
         Catch ex As Exception

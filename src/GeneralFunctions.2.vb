@@ -158,7 +158,7 @@ Partial Module GeneralFunctions
       If Mid(filename, i, 1) = "." Then
         PeriodPost = i
       End If
-      If Mid(filename, i, 1) = "\" Then
+      If Mid(filename, i, 1) = "\" Or Mid(filename, i, 1) = IO.Path.DirectorySeparatorChar Then
         j = i
       End If
     Next

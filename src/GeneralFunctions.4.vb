@@ -299,9 +299,9 @@ Partial Module GeneralFunctions
             End Using
 EndOfFile:
             ' Row 1 holds the headings and rows 2 to N+1 the data. Column 1 holds the borehole
-            ' name and columns 2 to H+1 the curves. Row 0 and column 0 stay empty. For example,
-            ' 100 data lines and 5 curves give a 102 by 7 array.
-            ReDim StringMatrix(NoOfDataLines + 1, NoOfHeaderFields + 1)
+            ' name and columns 2 to H+1 the curves. Row 0, row N+2 and column 0 stay empty, as in
+            ' ReadXLSintoArray. For example, 100 data lines and 5 curves give a 103 by 7 array.
+            ReDim StringMatrix(NoOfDataLines + 2, NoOfHeaderFields + 1)
             StringMatrix(1, 1) = BoreholeFieldName
             For FieldIndex = 1 To NoOfHeaderFields
                 StringMatrix(1, FieldIndex + 1) = HeaderFields(FieldIndex)

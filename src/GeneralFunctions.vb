@@ -70,6 +70,7 @@ Partial Module GeneralFunctions
             ' again for the loop. An empty source never enters the loop, so there is no division
             ' by zero.
             Dim Totalfiles As Long = My.Computer.FileSystem.GetFiles(folderFrom, FileIO.SearchOption.SearchAllSubDirectories, "*.*").Count
+            DatabaseExplorer.ToolStripProgressBar1.Maximum = 100
 
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(
                folderFrom, FileIO.SearchOption.SearchAllSubDirectories, "*.*")

@@ -46,4 +46,11 @@ Public Class ClsBackgroundSQL
 
     End Sub
 
+    ' A statement added while the finished worker still reported busy is run now.
+    Private Sub bgw_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgw.RunWorkerCompleted
+        SyncLock SQLList
+            If SQLList.Count > 0 And Not bgw.IsBusy Then bgw.RunWorkerAsync()
+        End SyncLock
+    End Sub
+
 End Class

@@ -180,6 +180,7 @@ Partial Public Class frmDataGrid
     Private Sub PrintToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintToolStripMenuItem.Click
         Try
             PrintDocument1.DocumentName = Text
+            PrintDocument1.PrintController = New StandardPrintController
             PrintDialog1.Document = PrintDocument1
             If PrintDialog1.ShowDialog = DialogResult.OK Then
                 PrintDocument1.Print()
@@ -210,6 +211,7 @@ Partial Public Class frmDataGrid
 
     Private Sub PrintPreviewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintPreviewToolStripMenuItem.Click
         Try
+            PrintDocument1.PrintController = New StandardPrintController
             PrintPreviewDialog1.Document = PrintDocument1
             PrintPreviewDialog1.ShowDialog()
         Catch ex As Exception

@@ -1069,7 +1069,7 @@ Public Class frmGraph
         ' covering the panel is copied as well.
         Dim bm As Bitmap = New Bitmap(CInt(PlotWidth), CInt(PlotHeight))
         Dim g As Graphics = Graphics.FromImage(bm)
-        Dim bmSize As New Size(My.Computer.Screen.Bounds.Width, My.Computer.Screen.Bounds.Height)
+        Dim bmSize As Size = Panel1.Size
         Dim locationOnForm As Point = Me.Panel1.PointToScreen(Point.Empty)
         g.CopyFromScreen(locationOnForm, New Point(0, 0), bmSize)
         Clipboard.SetData(DataFormats.Bitmap, bm)
@@ -1081,7 +1081,7 @@ Public Class frmGraph
         Try
             Dim ViewPortImage As New Bitmap(CInt(PlotWidth), CInt(PlotHeight))
             Dim g As Graphics = Graphics.FromImage(ViewPortImage)
-            Dim bmSize As New Size(My.Computer.Screen.Bounds.Width, My.Computer.Screen.Bounds.Height)
+            Dim bmSize As Size = Panel1.Size
             Dim locationOnForm As Point = Me.Panel1.PointToScreen(Point.Empty)
             g.CopyFromScreen(locationOnForm, New Point(0, 0), bmSize)
             ' The capture must be saved before the preview opens, because PrintDocument1_PrintPage

@@ -876,7 +876,7 @@ Public Class frmLabImportDataGrid
 ImportFinished:
             Call HelpMessage(DatabaseExplorer.BackGroundSQL.SQLInQueue & " queries to process.....")
             Try
-                DatabaseExplorer.BackGroundSQL.bgw.RunWorkerAsync()
+                If Not DatabaseExplorer.BackGroundSQL.bgw.IsBusy Then DatabaseExplorer.BackGroundSQL.bgw.RunWorkerAsync()
             Catch ex As Exception
                 FormatError(ex, " While trying to start backgroundworker", True, 0)
             End Try
@@ -967,7 +967,7 @@ ImportFinished:
         SQLstring = SQLstring & " WHERE AssayResults." & fPar(ProjectFieldName) & " = " & NumberString(ProjectName) & " AND "
         SQLstring = SQLstring & "AssayResults." & fPar(SampleNumberFieldName) & " = '" & SqlText(SampleNumber) & "' AND "
         SQLstring = SQLstring & "AssayResults.Type = " & NumberString(SampType) & ";"
-        Call ExecuteSQL(SQLstring, True, False, Nothing, Nothing)
+        Call DatabaseExplorer.BackGroundSQL.AddNewSQL(SQLstring)
     End Sub
     Private Sub UpdateAssaysValue(ByVal ProjectName As String, ByVal SampleNumber As String, ByVal SampleFields As List(Of String), ByVal Results As List(Of String), ByVal SampType As String)
         Dim SQLstring As String
@@ -1109,7 +1109,7 @@ ImportFinished:
             End If
             SQLstring = "UPDATE " & SampleTable & " SET " & SampleTable & "." & fPar(SampleField) & " = " & ResultString & ","
             SQLstring = SQLstring & " " & SampleTable & ".ModifiedBy = " & NumberString(Environment.UserName) & ","
-            SQLstring = SQLstring & " " & SampleTable & ".DateModified = " & NumberString(Now)
+            SQLstring = SQLstring & " " & SampleTable & ".DateModified = Now()"
             SQLstring = SQLstring & " WHERE " & SampleTable & "." & fPar(ProjectFieldName) & " = " & NumberString(ProjectName) & " AND "
             SQLstring = SQLstring & SampleTable & "." & fPar(SampleNumberFieldName) & " = '" & SqlText(SampleNumber) & "'; "
             Debug.Print(SQLstring)

@@ -774,6 +774,8 @@ LabelContinue:
 
             OldxDPI = UndoStack(UndoStackPointer).HorizontalResolution
             OldyDPI = UndoStack(UndoStackPointer).VerticalResolution
+            ' Mono gives a bitmap made in code 0 DPI (Windows: the screen's), which SetResolution rejects.
+            If OldxDPI = 0 Then OldxDPI = PictureBox1.CreateGraphics.DpiX : OldyDPI = PictureBox1.CreateGraphics.DpiY
 
             Dim OldWidthIN As Double = OldWidth / OldxDPI
             Dim OldHeightIN As Double = OldHeight / OldyDPI

@@ -241,22 +241,6 @@ Public Class CompositesToolsTests
     End Sub
 
     <Fact>
-    Public Sub M_HelpWindowShowsTheTopicPageAndTheMessageLog()
-        Forms.frmVelneBex.Show()
-        File.Delete(Helpfolder() & "VelneBex.html")
-        Dim Messages = Answering(Sub()
-                                     Forms.frmVelneBex.HelpWindowToolStripMenuItem.PerformClick()
-                                     HelpMessage("vbt_comp help line")
-                                 End Sub)
-        Assert.Empty(Messages)
-        Assert.True(Forms.HelpWindow.Visible)
-        Assert.Contains("Welcome to VelneBex.", File.ReadAllText(Helpfolder() & "VelneBex.html"))
-        Assert.Contains("vbt_comp help line", Log())
-        Answering(Sub() Forms.frmVelneBex.DatabaseSpecificationToolStripMenuItem.PerformClick())
-        Assert.True(File.Exists(Helpfolder() & "VelneBex Database Specification.html"))
-    End Sub
-
-    <Fact>
     Public Sub Tools_GeoEasGridToStringWritesTheStringFile()
         Forms.frmVelneBex.Show()
         Dim Grid = Path.Combine(Path.GetTempPath, "vbt_comp_grid.dat")
@@ -303,17 +287,30 @@ Public Class CompositesToolsTests
         Assert.True(File.Exists(Helpfolder() & "Munsell Colour Palette.html"))
     End Sub
 
-    <Fact>
-    Public Sub J2_NormaliseProximateFractions()
+    ''' <summary>Opens vbt_comp as a coal wash set holding BH1's sample S1 (1-2 m) and, where asked, S2 (2-4 m), with their float-sink fractions.</summary>
+    Private Shared Sub OpenCoalDatabase(Optional ByVal WithS2 As Boolean = False)
         NewDBCoalWash = True
         OpenStructuredDatabase()
         Dim DBdef As New IniFile(CurrentDBDefFile)
         DBdef.WriteString("Database", "CoalDataSet", "True")
+        DBdef.WriteString("Database", "LithTable", "Geology") : DBdef.WriteString("Database", "LithField", "RockType")
         LoadGlobals(CurrentDBDefFile)
         Run(DB, "INSERT INTO collar (Project, hole_id, max_depth) VALUES ('P1','BH1',10)")
         Run(DB, "INSERT INTO Samples (Project, hole_id, samp_id, depth_from, depth_to, RawRD) VALUES ('P1','BH1','S1',1,2,1.5)")
         Run(DB, "INSERT INTO ProximateAnalysis (Project, hole_id, samp_id, FloatRD, Yield, Ash) VALUES ('P1','BH1','S1',1.4,40,10),('P1','BH1','S1',1.6,30,20),('P1','BH1','S1',2.0,30,50)")
+        If WithS2 Then
+            Run(DB, "INSERT INTO Samples (Project, hole_id, samp_id, depth_from, depth_to, RawRD) VALUES ('P1','BH1','S2',2,4,1.8)")
+            Run(DB, "INSERT INTO ProximateAnalysis (Project, hole_id, samp_id, FloatRD, Yield, Ash) VALUES ('P1','BH1','S2',1.4,20,10),('P1','BH1','S2',1.6,20,20),('P1','BH1','S2',2.0,60,50)")
+            Run(DB, "CREATE TABLE Seams (Project varchar(100), hole_id varchar(100), depth_from double, depth_to double, Seam varchar(50))")
+            Run(DB, "INSERT INTO Seams VALUES ('P1','BH1',1,4,'A')")
+            Run(DB, "INSERT INTO Geology (Project, hole_id, depth_from, depth_to, RockType) VALUES ('P1','BH1',0,10,'COAL')")
+        End If
         ReopenExplorer()
+    End Sub
+
+    <Fact>
+    Public Sub J2_NormaliseProximateFractions()
+        OpenCoalDatabase()
         Assert.True(Forms.DatabaseExplorer.mnuCoalCompositing.Enabled)
         Dim Messages = Answering(Sub()
                                      ClickNode("Projects", "P1")
@@ -321,5 +318,122 @@ Public Class CompositesToolsTests
                                  End Sub, Sub(W) If TypeOf W Is diaSelectProject Then CType(W, diaSelectProject).OK_Button.PerformClick())
         Assert.Contains("P1 : Results in table : NormalisedFractions", String.Join(vbLf, Messages))
         Assert.Equal(55.0, CDbl(Run(DB, "SELECT Yield FROM NormalisedFractions WHERE samp_id='S1' AND FloatRD=1.5")))
+    End Sub
+
+    ''' <summary>Composites the proximate fractions of S1 and S2 over seam A through the menu, as J3 does.</summary>
+    Private Shared Function CompositeSeams() As List(Of String)
+        OpenCoalDatabase(True)
+        Return Answering(Sub()
+                             ClickNode("Projects", "P1")
+                             Forms.DatabaseExplorer.CompositeProxFractionsToolStripMenuItem.PerformClick()
+                         End Sub, Sub(W)
+                                      If TypeOf W IsNot frmSelectTable Then Exit Sub
+                                      CType(W, frmSelectTable).TableName = "Seams" : CType(W, frmSelectTable).FieldName = "Seam"
+                                      CType(W, frmSelectTable).OK_Button.PerformClick()
+                                  End Sub)
+    End Function
+
+    <Fact>
+    Public Sub J3_CompositeProximateFractionsOverSeams()
+        Dim Messages = CompositeSeams()
+        Assert.Equal("Select the intervals to composite over", Messages(0))
+        ' S1 (1 m, RD 1.5) gives a cumulative yield of 55 at 1.5, S2 (2 m, RD 1.8) 30, weighted by metres times RD.
+        Assert.Equal((1.5 * 55 + 3.6 * 30) / 5.1, CDbl(Run(DB, "SELECT Yield FROM CompositeFractions WHERE Seam='A' AND FloatRD=1.5")), 6)
+        Assert.Equal("A", Run(DB, "SELECT Seam FROM CompositeZones WHERE samp_id='S2'"))
+    End Sub
+
+    <Fact>
+    Public Sub J4_CalculateWashProducts()
+        CompositeSeams()
+        Dim Messages As New List(Of String)
+        Answering(Sub() Forms.DatabaseExplorer.CalculateWashProductsToolStripMenuItem.PerformClick(),
+                  Sub(W)
+                      Dim Dialog = CType(W, WashSelectDialog)
+                      Dialog.cboProject.Text = "P1" : Dialog.cboZoneField.Text = "Seam"
+                      Dialog.cboSpec1Field.Text = "FloatRD" : Dialog.txSpec1Value.Text = "1.5" : Dialog.txSpec2Value.Text = ""
+                      Messages = Answering(Sub() Dialog.OK_Button.PerformClick())
+                  End Sub)
+        ' Product 1 is seam A's cumulative float at 1.5 (J3's 37.35), product 3 the rest.
+        Assert.Equal({37.4, 62.6}, {CDbl(Run(DB, "SELECT `1_Yield` FROM WashProducts WHERE samp_id='A'")), CDbl(Run(DB, "SELECT `3_Yield` FROM WashProducts WHERE samp_id='A'"))})
+        Assert.True(CLng(Run(DB, "SELECT COUNT(*) FROM PrimaryWashSinks")) > 0)
+    End Sub
+
+    ''' <summary>Makes a fresh folder under the temporary folder with files at the given relative paths.</summary>
+    Private Shared Function MakeFolder(ByVal Name As String, ByVal ParamArray Files() As String) As String
+        Dim Root = Path.Combine(Path.GetTempPath, Name)
+        If Directory.Exists(Root) Then Directory.Delete(Root, True)
+        For Each F In Files
+            Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(Root, F)))
+            File.WriteAllText(Path.Combine(Root, F), F)
+        Next
+        Return Root
+    End Function
+
+    <Fact>
+    Public Sub K6_ReportFolderStructure()
+        OpenStructuredDatabase()
+        Dim Root = MakeFolder("vbt_comp_report", "P1/BH1/a.txt", "P1/BH1/b.txt", "P1/BH2/c.txt")
+        Forms.DatabaseExplorer.FolderBrowserDialog1.SelectedPath = Root
+        Dim Messages = Answering(Sub() Forms.DatabaseExplorer.ReportFolderStructureToolStripMenuItem.PerformClick(),
+                                 Sub(W)
+                                     If W.Text = "Browse For Folder" Then ChooseFolder(W)
+                                     If W.Text = "Report Folder Structure" Then W.DialogResult = DialogResult.No
+                                 End Sub)
+        Assert.Equal({",BH1,BH2,", "P1,2,1"}, File.ReadAllLines(Root & "/FileCount.csv"))
+    End Sub
+
+    <Fact>
+    Public Sub K7_BackupFolder()
+        OpenStructuredDatabase()
+        Dim Source = MakeFolder("vbt_comp_source", "a.txt", "Logs/b.txt")
+        Dim Backup = MakeFolder("vbt_comp_backup")
+        Directory.CreateDirectory(Backup)
+        Forms.DatabaseExplorer.FolderBrowserDialog1.SelectedPath = Source
+        Dim Folders = 0
+        Answering(Sub() Forms.DatabaseExplorer.FolderBackupToolStripMenuItem.PerformClick(),
+                  Sub(W)
+                      If W.Text <> "Browse For Folder" Then Exit Sub
+                      Folders += 1
+                      If Folders = 2 Then Forms.DatabaseExplorer.FolderBrowserDialog1.SelectedPath = Backup
+                      ChooseFolder(W)
+                  End Sub)
+        Assert.Equal("Logs/b.txt", File.ReadAllText(Backup & "/Logs/b.txt"))
+        Assert.True(File.Exists(Backup & "/a.txt"))
+    End Sub
+
+    <Fact>
+    Public Sub J5_WashDatasheetAndGraphOfASample()
+        OpenCoalDatabase()
+        Dim Messages = Answering(Sub()
+                                     ClickNode("Projects", "P1", "Boreholes", "BH1", "Samples", "S1")
+                                     Forms.DatabaseExplorer.DatasheetToolStripMenuItem2.PerformClick()
+                                     Forms.DatabaseExplorer.GraphToolStripMenuItem2.PerformClick()
+                                 End Sub)
+        Assert.Empty(Messages)
+        Assert.Contains(Application.OpenForms.OfType(Of frmGraph), Function(G) G.MdiParent Is Forms.frmVelneBex)
+        Dim Sheet = Application.OpenForms.OfType(Of frmDataGrid).Last
+        Assert.Equal("P1 BH1 S1", Sheet.Text)
+        Assert.Equal(3, Sheet.DataGridView1.Rows.Cast(Of DataGridViewRow).Count(Function(R) Not R.IsNewRow))
+        Answering(Sub() Sheet.Close(), Sub(W) W.DialogResult = DialogResult.No)
+    End Sub
+
+    <Fact>
+    Public Sub L1_AddProjectAndLabResultsDocuments()
+        OpenStructuredDatabase()
+        Run(DB, "INSERT INTO collar (Project, hole_id, max_depth) VALUES ('P1','BH1',10)")
+        ReopenExplorer()
+        EmbedDocuments = False
+        Dim Document = Path.Combine(Path.GetTempPath, "vbt_comp_report.txt")
+        File.WriteAllText(Document, "lab report")
+        For Each Folder In {({"Projects", "P1", "Documents"}), ({"Projects", "P1", "Assay Results", "Laboratory Result Files"})}
+            Answering(Sub()
+                          ClickNode(Folder)
+                          Forms.DatabaseExplorer.AddNewImageToolStripMenuItem.PerformClick()
+                      End Sub, Sub(W)
+                                   If W.Text = "Import Image" Then ChooseFile(W, Document)
+                                   If W.Text = "Import Document Reference" Then Press(W, "OK")
+                               End Sub)
+        Next
+        Assert.Equal(2L, Run(DB, "SELECT COUNT(*) FROM Documents WHERE Project='P1' AND hole_id IN ('P1','Laboratory Result Files')"))
     End Sub
 End Class

@@ -356,9 +356,19 @@ Public Class ExplorerGridTests
     <Fact>
     Public Sub PrintPreviewShowsTheGrid()
         Dim Grid = OpenGeology()
-        Dim Shown = Answering(Sub() Grid.PrintPreviewToolStripMenuItem.PerformClick())
-        Assert.Contains(Grid.PrintPreviewDialog1.Text, Shown)
-        Assert.DoesNotContain(Shown, Function(M) M.Contains("Print Preview to work"))
+        Dim Pages As Array = Nothing
+        Dim Shown = Answering(Sub() Grid.PrintPreviewToolStripMenuItem.PerformClick(),
+                              Sub(W)
+                                  Grid.PrintPreviewDialog1.PrintPreviewControl.Refresh()
+                                  Pages = GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Grid.PrintPreviewDialog1.PrintPreviewControl)
+                              End Sub)
+        Assert.Equal({Grid.PrintPreviewDialog1.Text}, Shown)
+        Assert.Equal(1, Pages.Length)
+        Dim Pdfs = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Dim Before = If(IO.Directory.Exists(Pdfs), IO.Directory.GetFiles(Pdfs).Length, 0)
+        Assert.Equal({"Print"}, Answering(Sub() Grid.PrintToolStripMenuItem.PerformClick(), Sub(W) W.AcceptButton.PerformClick()))
+        Assert.True(Threading.SpinWait.SpinUntil(Function() IO.Directory.Exists(Pdfs) AndAlso IO.Directory.GetFiles(Pdfs).Length > Before, 30000))
+        Assert.Equal({"Page Setup"}, Answering(Sub() Grid.PageSetupToolStripMenuItem.PerformClick()))
     End Sub
 
     <Fact>

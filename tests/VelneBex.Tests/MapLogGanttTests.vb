@@ -176,10 +176,12 @@ Public Class MapLogGanttTests
         MakeDatabase()
         WriteLayout("vbt_log")
         Dim List As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "Data", "maplog", "logs.csv"))
+        Dim Pdfs = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Dim Before = If(Directory.Exists(Pdfs), Directory.GetFiles(Pdfs).Length, 0)
         Dim Shown = Answering(Sub() Forms.DatabaseExplorer.PrintBoreholeLogsFromListToolStripMenuItem.PerformClick(),
                               Sub(W) Forms.DatabaseExplorer.OpenFileDialog1.FileName = List)
-        Assert.Equal("Print Borehole Logs From a List File .csv", Shown(0))
-        Assert.All(Shown.Skip(1), Sub(Message) Assert.EndsWith("while printing the log", Message))
+        Assert.Equal({"Print Borehole Logs From a List File .csv"}, Shown)
+        Assert.True(Threading.SpinWait.SpinUntil(Function() Directory.Exists(Pdfs) AndAlso Directory.GetFiles(Pdfs).Length > Before, 30000))
         Assert.Empty(Application.OpenForms.OfType(Of BoreholeLogViewer))
     End Sub
 
