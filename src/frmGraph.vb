@@ -1086,7 +1086,7 @@ Public Class frmGraph
             g.CopyFromScreen(locationOnForm, New Point(0, 0), bmSize)
             ' The capture must be saved before the preview opens, because PrintDocument1_PrintPage
             ' loads this file.
-            ViewPortImage.Save(TempFolder() & "\" & "PrintTemp.gif", System.Drawing.Imaging.ImageFormat.Gif)
+            ViewPortImage.Save(TempFolder() & "PrintTemp.gif", System.Drawing.Imaging.ImageFormat.Gif)
             Me.PrintPreviewDialog1.Document = Me.PrintDocument1
             Me.PrintPreviewDialog1.ShowDialog()
         Catch ex As Exception
@@ -1103,7 +1103,7 @@ Public Class frmGraph
 
             Dim g As Graphics = e.Graphics
 
-            Dim imagefile As Bitmap = CType(Image.FromFile(TempFolder() & "\PrintTemp.gif"), Bitmap)
+            Dim imagefile As Bitmap = CType(Image.FromFile(TempFolder() & "PrintTemp.gif"), Bitmap)
 
 
             Dim AdjustedW As Single
