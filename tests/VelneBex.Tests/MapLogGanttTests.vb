@@ -175,7 +175,7 @@ Public Class MapLogGanttTests
     Public Sub LogsArePrintedFromAList()
         MakeDatabase()
         WriteLayout("vbt_log")
-        Dim List As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "Data", "maplog", "logs.csv"))
+        Dim List As String = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(GetType(MapLogGanttTests).Assembly.Location), "..", "..", "..", "Data", "maplog", "logs.csv"))
         Dim Pdfs = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Dim Before = If(Directory.Exists(Pdfs), Directory.GetFiles(Pdfs).Length, 0)
         Dim Shown = Answering(Sub() Forms.DatabaseExplorer.PrintBoreholeLogsFromListToolStripMenuItem.PerformClick(),
