@@ -193,14 +193,14 @@ Module CoalWashFunctions
     ''' depth from.
     ''' </summary>
     Public Sub CreateWashResultsTable(tablename As String)
-        Dim sql_str As String, fld As Integer
+        Dim fld As Integer
         Try
 
             'Create a table to store the results of the wash product samples
             CreateIntervalTable(tablename)
+            AddField(tablename, SampleNumberFieldName, "VARCHAR", True, True, False)
+            AddField(tablename, RawRDField, "DOUBLE", True, True, False)
             For fld = 1 To 3
-                AddField(tablename, SampleNumberFieldName, "VARCHAR", True, True, False)
-                AddField(tablename, RawRDField, "DOUBLE", True, True, False)
                 AddField(tablename, fld & "_" & WashField, "DOUBLE", True, True, False)
                 AddField(tablename, fld & "_" & YieldField, "DOUBLE", True, True, False)
                 AddField(tablename, fld & "_" & MoistureField, "DOUBLE", True, True, False)
@@ -214,9 +214,6 @@ Module CoalWashFunctions
             CreateIndex(tablename, ProjectFieldName, False)
             CreateIndex(tablename, BoreholeFieldName, False)
             CreateIndex(tablename, SampleNumberFieldName, False)
-            sql_str = "ALTER TABLE " & fPar(tablename) & " ADD CONSTRAINT PK" & RemoveSpaces(tablename) & " PRIMARY KEY (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & "," & fPar(DepthFromFieldName) & ")"
-            Debug.Print(sql_str)
-            ExecuteSQL(sql_str, True)
         Catch ex As Exception
             FormatError(ex)
         End Try
@@ -1036,6 +1033,7 @@ Exit1:
 
         Try
 
+            GetFieldNamesArray()
             ' Existing rows for Project are deleted first, so a rerun does not collide with the
             ' primary keys.
             If CheckIfTableExists("PrimaryWashSinks") = False Then CreatePrimaryWashSinksTable("PrimaryWashSinks")

@@ -61,6 +61,10 @@ Partial Public Class CompositesDialogBox
                     If Not CheckIfTableExists(CompositeResultsTable) Then
                         CreateIntervalTable((CompositeResultsTable))
                     End If
+                    AddField(CompositeResultsTable, cboDesigFieldname.Text, "VARCHAR", True, True, True)
+                    For I = 1 To dgvDesig.Rows.Count - 1
+                        AddField(CompositeResultsTable, dgvDesig(0, I - 1).Value.ToString, "DOUBLE", True, True, True)
+                    Next
                 Case "Classify by Value"
                     ' No table is created for this mode; the destination table must already exist.
                     CompositeResultsTable = cboDestTable.Text
@@ -159,6 +163,7 @@ Partial Public Class CompositesDialogBox
 
                     Select Case CompositeType
                         Case "Classify by Value"
+                            Composite = New Intervals
                             'create classified interval information
                             If IsIntervalTable((cboInpTable.Text)) Then
                                 ClassifySQL = "SELECT " & fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & "," &
@@ -263,6 +268,7 @@ Partial Public Class CompositesDialogBox
                                 Next
 
                                 'composite sampgrades with description
+                                DeleteBoreholeDataFromTable(myReader(0), myReader(1), cboDesigResultsTable.Text, False, False)
                                 SampleAmounts.LoadUGChannel(CurrentConnectionString, cboDesigTablename.Text, cboDesigFieldname.Text, cboDesigCompositeTable.Text, ClassNames, cboDesigResultsTable.Text, ProjectName, BoreholeName)
                             Case "Composite Intervals"
                                 Dim GetIntervals As String
@@ -279,7 +285,7 @@ Partial Public Class CompositesDialogBox
 
                                 For i = 1 To Fields
                                     GetSamples = GetSamples & "," & fPar(cboTableToComposite.Text) & "." & fPar(dgvFields(0, i - 1).Value.ToString)
-                                    AddField(cboResultsIntervalTableName.Text, dgvFields(0, i - 1).Value.ToString, "DOUBLE", True, True, False)
+                                    AddField(cboResultsIntervalTableName.Text, dgvFields(0, i - 1).Value.ToString, "DOUBLE", True, True, True)
                                 Next
                                 GetSamples = GetSamples & " FROM " & fPar(cboTableToComposite.Text) & " WHERE " & fPar(ProjectFieldName) & " = '" & SafeProject & "' AND  " &
                             fPar(BoreholeFieldName) & " = '" & SafeBorehole & "'  ORDER BY " & fPar(DepthFromFieldName) & "; "
@@ -384,7 +390,7 @@ Partial Public Class CompositesDialogBox
 
                             For i = 1 To Fields
                                 GetSamples = GetSamples & "," & fPar(cboFixedCompTableName.Text) & "." & fPar(dgvFixedWidth(0, i - 1).Value.ToString)
-                                AddField(cboFixedWidthResultsTable.Text, dgvFixedWidth(0, i - 1).Value.ToString, "DOUBLE", True, True, False)
+                                AddField(cboFixedWidthResultsTable.Text, dgvFixedWidth(0, i - 1).Value.ToString, "DOUBLE", True, True, True)
                             Next
                             GetSamples = GetSamples & " FROM " & fPar(cboFixedCompTableName.Text) & " WHERE " & fPar(ProjectFieldName) & " = '" & SafeProject & "' AND  " &
                         fPar(BoreholeFieldName) & " = '" & SafeBorehole & "'  ORDER BY " & fPar(DepthFromFieldName) & "; "

@@ -163,17 +163,18 @@ Partial Module GeneralFunctions
                 Next
                 Do
                     line = rd.ReadLine()
+                    If line Is Nothing Then Exit Do
                     linenum = linenum + 1
                     Dim r As Long
                     r = linenum
                     Dim ix, iy, iz As Long
                     iz = 1 + Int((r - 1) / (nx * ny))
-                    iy = 1 + Int((r - ((iz - 1) * nx * ny)) / nx)
+                    iy = 1 + Int((r - 1 - ((iz - 1) * nx * ny)) / nx)
                     ix = r - (((iz - 1) * nx * ny)) - (iy - 1) * nx
                     Dim x, y, z As Double
-                    z = zorig + (iz) * zsize + (zsize / 2)
-                    x = xorig + (ix) * xsize + (xsize / 2)
-                    y = yorig + (iy) * ysize + (ysize / 2)
+                    z = zorig + (iz - 1) * zsize + (zsize / 2)
+                    x = xorig + (ix - 1) * xsize + (xsize / 2)
+                    y = yorig + (iy - 1) * ysize + (ysize / 2)
                     ' Each record starts with 1, then Y before X, then Z, then the input fields.
                     readln = "1" & "," & Val(y) & "," & Val(x) & "," & Val(z) & ","
                     For i = 1 To nofields

@@ -339,7 +339,11 @@ NextInterval:
         Try
             Dim iCount As Integer
             For iCount = 1 To InIntervals.count()
+                If InIntervals.Froms(iCount) > mindepth Then Intervals1.AddIntervalWithData(mindepth, InIntervals.Froms(iCount), "", Field1, field2, "")
+                Intervals1.AddIntervalWithData(InIntervals.Froms(iCount), InIntervals.Tos(iCount), InIntervals.Samp_ids(iCount), InIntervals.Field1(iCount), InIntervals.Field2(iCount), InIntervals.Flag(iCount))
+                mindepth = InIntervals.Tos(iCount)
             Next
+            If max_depth > mindepth Then Intervals1.AddIntervalWithData(mindepth, max_depth, "", Field1, field2, "")
             Return Intervals1
         Catch ex As Exception
             InsertDummyIntervals = Nothing

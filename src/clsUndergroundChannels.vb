@@ -95,17 +95,38 @@ Public Class clsUndergroundChannels
             End Get
         End Property
 
-        Public Sub Calculate()
+        Public Sub Calculate(ByVal ResultsTableName As String, ByVal DesignationFieldName As String, ByVal AssayFields() As String)
             Dim i As Integer
             Dim UGSamples(SamplesFieldsCount) As Intervals
             For i = 1 To SamplesFieldsCount
                 ' Each assay set is padded with "0" intervals from 0 to the borehole's maximum
                 ' depth before merging, so the union with the rock-type intervals spans the whole
                 ' channel.
-                Samples(i) = Samples(i).InsertDummyIntervals(Samples(i), "0", "0", 0, DatabaseFunctions.GetMaxDepth(hole_id, Project, False))
+                Samples(i) = Samples(i).InsertDummyIntervals(Samples(i), "0", "0", 0, DatabaseFunctions.GetMaxDepth(Project, hole_id, False))
                 UGSamples(i) = New Intervals
                 UGSamples(i) = UGSamples(i).UnionIntervals(Samples(i), Designations)
             Next
+            ' Every assay set holds the same intervals, so each row takes its depths and
+            ' designation from the first set and one value from each set.
+            Dim myConnection As New MyDBConnection
+            For j As Integer = 1 To UGSamples(1).count
+                Dim SQLstring As String = "INSERT INTO " & DatabaseFunctions.fPar(ResultsTableName) & " (" & DatabaseFunctions.fPar(ProjectFieldName) & "," & DatabaseFunctions.fPar(BoreholeFieldName) & "," & DatabaseFunctions.fPar(DepthFromFieldName) & "," & DatabaseFunctions.fPar(DepthToFieldName) & "," & DatabaseFunctions.fPar(DesignationFieldName)
+                Dim ValueString As String = ") VALUES (@Project,@Borehole,@From,@To,@Designation"
+                Dim myCmd As Object = myConnection.Connection.CreateCommand
+                For i = 1 To SamplesFieldsCount
+                    SQLstring = SQLstring & "," & DatabaseFunctions.fPar(AssayFields(i))
+                    ValueString = ValueString & ",@Value" & i
+                    myCmd.Parameters.AddWithValue("@Value" & i, UGSamples(i).Field1(j))
+                Next
+                myCmd.CommandText = SQLstring & ValueString & ");"
+                myCmd.Parameters.AddWithValue("@Project", Project)
+                myCmd.Parameters.AddWithValue("@Borehole", hole_id)
+                myCmd.Parameters.AddWithValue("@From", UGSamples(1).Froms(j))
+                myCmd.Parameters.AddWithValue("@To", UGSamples(1).Tos(j))
+                myCmd.Parameters.AddWithValue("@Designation", UGSamples(1).Field2(j))
+                myCmd.ExecuteNonQuery()
+            Next
+            myConnection.Dispose()
         End Sub
         ''' <summary>
         ''' Builds a new channel rather than filling this instance. Project and borehole are bound
@@ -160,7 +181,7 @@ Public Class clsUndergroundChannels
                 myChannel.SamplesFieldsCount = UBound(AssayFields)
                 myChannel.Samples = myAssay
                 LoadUGChannel = myChannel
-                LoadUGChannel.Calculate()
+                LoadUGChannel.Calculate(ResultsTableName, DesignationFieldName, AssayFields)
             Catch ex As Exception
                 Call FormatError(ex, "While retrieving data for channel" & BoreholeName, True, 0)
             End Try

@@ -30,30 +30,92 @@ Public Class CompositesToolsTests
         Return CType(Help, Form).Controls.Find("rtbMessages", True)(0).Text.Replace(vbCr, vbLf)
     End Function
 
-    <Fact>
-    Public Sub J1_CompositeIntervalsFillsTheResultsTable()
-        Dim Messages = OpenStructuredDatabase()
-        Run(DB, "INSERT INTO collar (Project, hole_id, max_depth) VALUES ('P1','BH1',10)")
+    ''' <summary>Opens vbt_comp with boreholes BH1 and BH2 (10 m), each with the Au assays 0-1 m 2, 1-2 m 4 and 2-4 m 1.</summary>
+    Private Shared Sub OpenAssayDatabase()
+        OpenStructuredDatabase()
+        Run(DB, "INSERT INTO collar (Project, hole_id, max_depth) VALUES ('P1','BH1',10),('P1','BH2',10)")
         Run(DB, "CREATE TABLE Assays (Project varchar(100), hole_id varchar(100), depth_from double, depth_to double, Au double)")
-        Run(DB, "INSERT INTO Assays VALUES ('P1','BH1',0,1,2),('P1','BH1',1,2,4),('P1','BH1',2,4,1)")
+        Run(DB, "INSERT INTO Assays VALUES ('P1','BH1',0,1,2),('P1','BH1',1,2,4),('P1','BH1',2,4,1),('P1','BH2',0,1,2),('P1','BH2',1,2,4),('P1','BH2',2,4,1)")
+    End Sub
+
+    Private Const Done As String = "Compositing: Compositing Successful!" & vbCr & "Close form?"
+
+    <Fact>
+    Public Sub J1_CompositeIntervalsAndFixedLengthFillTheResultsTables()
+        OpenAssayDatabase()
         Run(DB, "CREATE TABLE Zones (Project varchar(100), hole_id varchar(100), depth_from double, depth_to double, Zone varchar(50))")
-        Run(DB, "INSERT INTO Zones VALUES ('P1','BH1',0,2,'Ore'),('P1','BH1',2,4,'Waste')")
+        Run(DB, "INSERT INTO Zones VALUES ('P1','BH1',0,2,'Ore'),('P1','BH1',2,4,'Waste'),('P1','BH2',0,2,'Ore'),('P1','BH2',2,4,'Waste')")
         RefreshSchemas(False)
-        Messages.AddRange(Answering(Sub()
-                                        Forms.DatabaseExplorer.CreateCompositesToolStripMenuItem.PerformClick()
-                                        Dim Dialog = OpenWindow(Of CompositesDialogBox)()
-                                        Dialog.cboProject.Text = "P1"
-                                        Dialog.TabControl1.SelectedTab = Dialog.tabCompositeIntervals
-                                        Dialog.cboIntervalsTable.Text = "Zones"
-                                        Dialog.cboIntervalsFieldname.Text = "Zone"
-                                        Dialog.cboTableToComposite.Text = "Assays"
-                                        Dialog.dgvFields.Rows.Add("Au")
-                                        Dialog.cboResultsIntervalTableName.Text = "AuComp"
-                                        Dialog.Button1.PerformClick()
-                                        Dialog.OK_Button.PerformClick()
-                                    End Sub, Sub(W) If W.Text = "Compositing" Then W.DialogResult = DialogResult.No))
-        Assert.Equal(3.0, CDbl(Run(DB, "SELECT Au FROM AuComp WHERE Zone='Ore'")))
-        Assert.Equal(1.0, CDbl(Run(DB, "SELECT Au FROM AuComp WHERE Zone='Waste'")))
+        Dim Messages = Answering(Sub()
+                                     Forms.DatabaseExplorer.CreateCompositesToolStripMenuItem.PerformClick()
+                                     Dim Dialog = OpenWindow(Of CompositesDialogBox)()
+                                     Dialog.cboProject.Text = "P1"
+                                     Dialog.TabControl1.SelectedTab = Dialog.tabCompositeIntervals
+                                     Dialog.cboIntervalsTable.Text = "Zones"
+                                     Dialog.cboIntervalsFieldname.Text = "Zone"
+                                     Dialog.cboTableToComposite.Text = "Assays"
+                                     Dialog.dgvFields.Rows.Add("Au")
+                                     Dialog.cboResultsIntervalTableName.Text = "AuComp"
+                                     Dialog.Button1.PerformClick()
+                                     Dialog.OK_Button.PerformClick()
+                                     Dialog.TabControl1.SelectedTab = Dialog.tabFixedIntervals
+                                     Dialog.chkIntervals.Checked = False
+                                     Dialog.cboFixedCompTableName.Text = "Assays"
+                                     Dialog.dgvFixedWidth.Rows.Add("Au")
+                                     Dialog.txIntervalWidth.Text = "2" : Dialog.txMinimumWidth.Text = "1"
+                                     Dialog.cboFixedWidthResultsTable.Text = "AuFixed"
+                                     Dialog.OK_Button.PerformClick()
+                                 End Sub, Sub(W) If W.Text = "Compositing" Then W.DialogResult = DialogResult.No)
+        ' Each result field is added once, for the first borehole, with no error box for the second.
+        Assert.Equal({Done, Done}, Messages)
+        Assert.Equal(3.0, CDbl(Run(DB, "SELECT Au FROM AuComp WHERE hole_id='BH2' AND Zone='Ore'")))
+        Assert.Equal(1.0, CDbl(Run(DB, "SELECT Au FROM AuComp WHERE hole_id='BH2' AND Zone='Waste'")))
+        Assert.Equal("3,1", Run(DB, "SELECT GROUP_CONCAT(Au ORDER BY depth_from) FROM AuFixed WHERE hole_id='BH2' AND depth_to<=4"))
+    End Sub
+
+    <Fact>
+    Public Sub J1_ClassifyByValueWritesTheClassIntervals()
+        OpenAssayDatabase()
+        RefreshSchemas(False)
+        Dim Messages = Answering(Sub()
+                                     Forms.DatabaseExplorer.CreateCompositesToolStripMenuItem.PerformClick()
+                                     Dim Dialog = OpenWindow(Of CompositesDialogBox)()
+                                     Dialog.cboProject.Text = "P1"
+                                     Dialog.TabControl1.SelectedTab = Dialog.tabClassifyNumeric
+                                     Dialog.cboInpTable.Text = "Assays" : Dialog.cboInpField.Text = "Au"
+                                     Dialog.cboDestTable.Text = "AuClass" : Dialog.cboDestField.Text = "Class"
+                                     Dialog.butCreateTable.PerformClick() : Dialog.butCreateField.PerformClick()
+                                     Dialog.DataGridView1.Rows.Add("0", "1", "Low")
+                                     Dialog.DataGridView1.Rows.Add("1", "10", "High")
+                                     Dialog.OK_Button.PerformClick()
+                                 End Sub, Sub(W) If W.Text = "Compositing" Then W.DialogResult = DialogResult.Yes)
+        Assert.Equal({Done}, Messages)
+        ' Au 2 and 4 are over 1 and join as one High interval; Au 1 is Low.
+        For Each Borehole In {"BH1", "BH2"}
+            Assert.Equal("0-2 High,2-4 Low", Run(DB, "SELECT GROUP_CONCAT(depth_from,'-',depth_to,' ',Class ORDER BY depth_from) FROM AuClass WHERE hole_id='" & Borehole & "'"))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub J1_CompositeByReefDesignationWritesTheDesignatedIntervals()
+        OpenAssayDatabase()
+        Run(DB, "CREATE TABLE Reefs (Project varchar(100), hole_id varchar(100), depth_from double, depth_to double, Reef varchar(50))")
+        Run(DB, "INSERT INTO Reefs VALUES ('P1','BH1',0.5,2,'Reef'),('P1','BH1',2,5,'Footwall')")
+        RefreshSchemas(False)
+        Dim Messages = Answering(Sub()
+                                     Forms.DatabaseExplorer.CreateCompositesToolStripMenuItem.PerformClick()
+                                     Dim Dialog = OpenWindow(Of CompositesDialogBox)()
+                                     Dialog.cboProject.Text = "P1"
+                                     Dialog.TabControl1.SelectedTab = Dialog.TabReef
+                                     Dialog.cboDesigTablename.Text = "Reefs" : Dialog.cboDesigFieldname.Text = "Reef"
+                                     Dialog.cboDesigCompositeTable.Text = "Assays"
+                                     Dialog.dgvDesig.Rows.Add("Au")
+                                     Dialog.cboDesigResultsTable.Text = "ReefComp"
+                                     Dialog.OK_Button.PerformClick()
+                                 End Sub, Sub(W) If W.Text = "Compositing" Then W.DialogResult = DialogResult.Yes)
+        Assert.Equal({Done}, Messages)
+        ' The assays, padded with 0 to the end of the hole, cut at the designations' depths.
+        Assert.Equal("0.5-1 Reef 2,1-2 Reef 4,2-4 Footwall 1,4-5 Footwall 0", Run(DB, "SELECT GROUP_CONCAT(depth_from,'-',depth_to,' ',Reef,' ',Au ORDER BY depth_from) FROM ReefComp WHERE hole_id='BH1'"))
     End Sub
 
     <Fact>
@@ -76,7 +138,7 @@ Public Class CompositesToolsTests
                                      Dialog.OK_Button.PerformClick()
                                      Dialog.Cancel_Button.PerformClick()
                                  End Sub)
-        Assert.Equal({"Compositing: Compositing Successful!" & vbCr & "Close form?"}, Messages)
+        Assert.Equal({Done}, Messages)
         Assert.Contains("WARNING : No composite intervals found in table : Zones", Log())
         Assert.Equal(0L, Run(DB, "SELECT COUNT(*) FROM AuComp"))
         Assert.Empty(Application.OpenForms.OfType(Of CompositesDialogBox))
@@ -245,23 +307,19 @@ Public Class CompositesToolsTests
         Forms.frmVelneBex.Show()
         Dim Grid = Path.Combine(Path.GetTempPath, "vbt_comp_grid.dat")
         Dim Output = Path.Combine(Path.GetTempPath, "vbt_comp_grid.str")
-        File.WriteAllText(Grid, "grid" & vbLf & "1" & vbLf & "Au" & vbLf & "5" & vbLf & "7" & vbLf)
+        File.WriteAllText(Grid, "grid" & vbLf & "1" & vbLf & "Au" & vbLf & "1" & vbLf & "2" & vbLf & "3" & vbLf & "4" & vbLf & "5" & vbLf & "6" & vbLf)
         Answering(Sub() Forms.frmVelneBex.GeoEasGridToStringToolStripMenuItem.PerformClick(),
                   Sub(W)
                       Dim Dialog = CType(W, GEASGRIDTOSTRING)
                       Dialog.txInput.Text = Grid : Dialog.txOutput.Text = Output
-                      For Each Box In {Dialog.txTargx, Dialog.txTargy, Dialog.txTargz}
-                          Box.Text = "0"
-                      Next
-                      For Each Box In {Dialog.txTargSizex, Dialog.txTargSizey, Dialog.txTargSizez}
-                          Box.Text = "10"
-                      Next
-                      Dialog.txTargnx.Text = "2" : Dialog.txTargny.Text = "1" : Dialog.txTargnz.Text = "1"
+                      Dialog.txTargx.Text = "100" : Dialog.txTargy.Text = "200" : Dialog.txTargz.Text = "0"
+                      Dialog.txTargSizex.Text = "10" : Dialog.txTargSizey.Text = "20" : Dialog.txTargSizez.Text = "5"
+                      Dialog.txTargnx.Text = "3" : Dialog.txTargny.Text = "2" : Dialog.txTargnz.Text = "1"
                       Dialog.Button3.PerformClick()
                   End Sub)
-        Dim Lines = File.ReadAllLines(Output)
-        Assert.Equal("1,15,15,15,5,", Lines(2))
-        Assert.Equal("0, 0.000, 0.000, 0.000, END", Lines.Last)
+        ' Cell centres, x running fastest: records give 1, then Y, X, Z and the value.
+        Assert.Equal({"1,210,105,2.5,1,", "1,210,115,2.5,2,", "1,210,125,2.5,3,", "1,230,105,2.5,4,", "1,230,115,2.5,5,", "1,230,125,2.5,6,",
+                      "0, 0.000, 0.000, 0.000,", "0, 0.000, 0.000, 0.000, END"}, File.ReadAllLines(Output).Skip(2))
     End Sub
 
     <Fact>
@@ -345,6 +403,8 @@ Public Class CompositesToolsTests
     <Fact>
     Public Sub J4_CalculateWashProducts()
         CompositeSeams()
+        ' As in a new session, where no job has filled the field names yet.
+        Array.Clear(FieldNamesArray, 0, FieldNamesArray.Length)
         Dim Messages As New List(Of String)
         Answering(Sub() Forms.DatabaseExplorer.CalculateWashProductsToolStripMenuItem.PerformClick(),
                   Sub(W)
@@ -356,6 +416,7 @@ Public Class CompositesToolsTests
         ' Product 1 is seam A's cumulative float at 1.5 (J3's 37.35), product 3 the rest.
         Assert.Equal({37.4, 62.6}, {CDbl(Run(DB, "SELECT `1_Yield` FROM WashProducts WHERE samp_id='A'")), CDbl(Run(DB, "SELECT `3_Yield` FROM WashProducts WHERE samp_id='A'"))})
         Assert.True(CLng(Run(DB, "SELECT COUNT(*) FROM PrimaryWashSinks")) > 0)
+        Assert.DoesNotContain(Messages, Function(M) M.StartsWith("Error:"))
     End Sub
 
     ''' <summary>Makes a fresh folder under the temporary folder with files at the given relative paths.</summary>
