@@ -107,7 +107,7 @@ Public Class frmGraph
 
     ''' <summary>
     ''' Each axis setter also raises its flag, which makes Panel1_Paint use the matching filter
-    ''' bound for that axis.
+    ''' bound for that axis; the y setters set that bound to the axis value.
     ''' </summary>
     Public Property xAxisMaximum() As Double
         Get
@@ -125,6 +125,7 @@ Public Class frmGraph
         End Get
         Set(ByVal value As Double)
             YScaleMax = value
+            yFilterMax = value
             YScaleMaxFlag = True
         End Set
     End Property
@@ -145,6 +146,7 @@ Public Class frmGraph
         End Get
         Set(ByVal value As Double)
             YScaleMin = value
+            yFilterMin = value
             YSCaleMinFlag = True
         End Set
     End Property
@@ -1231,23 +1233,23 @@ Public Class frmGraph
             Dim regressionc As Double = (ytotal - regressionm * xtotal) / maxfiltered
             Dim r2 As Double
             r2 = 1 - sstotal / ysquaredtotal
-            'ssxx=(sum of x^2 - (sum of x^2/n))/n
-            Dim ssxx As Double = (xsquaredtotal - xtotal ^ 2 / maxfiltered) / maxfiltered - 1
-            'ssyy=(sum of y^2 - (sum of y^2/n))/n
-            Dim ssyy As Double = (ysquaredtotal - ytotal ^ 2 / maxfiltered) / maxfiltered - 1
+            'ssxx=(sum of x^2 - (sum of x)^2/n)/(n-1)
+            Dim ssxx As Double = (xsquaredtotal - xtotal ^ 2 / maxfiltered) / (maxfiltered - 1)
+            'ssyy=(sum of y^2 - (sum of y)^2/n)/(n-1)
+            Dim ssyy As Double = (ysquaredtotal - ytotal ^ 2 / maxfiltered) / (maxfiltered - 1)
 
-            'ssxy=(sum of the x product of y - (sum of x * sum of y)/n)/n
-            Dim ssxy As Double = (xytotal - xtotal * ytotal / maxfiltered) / maxfiltered - 1
+            'ssxy=(sum of the x product of y - (sum of x * sum of y)/n)/(n-1)
+            Dim ssxy As Double = (xytotal - xtotal * ytotal / maxfiltered) / (maxfiltered - 1)
 
-            regressionm = Math.Sqrt(Math.Abs(ssxx)) / Math.Sqrt(Math.Abs(ssyy))
-            regressionc = (ytotal - regressionm * xtotal) / maxfiltered
+            regressionm = Math.Sqrt(Math.Abs(ssyy)) / Math.Sqrt(Math.Abs(ssxx))
 
-            If xytotal > 0 Then
+            If ssxy > 0 Then
                 ydirection = 1
             Else
                 ydirection = -1
                 regressionm = regressionm * ydirection
             End If
+            regressionc = (ytotal - regressionm * xtotal) / maxfiltered
 
 
             HelpMessage("RMA Equation : y=" & SigFig(regressionm, 3) & "x + " & SigFig(regressionc, 3))
@@ -1486,7 +1488,7 @@ Public Class frmGraph
                             setb = GraphRanges(1).YValues(i)
                             setasum = setasum + seta
                             setbsum = setbsum + setb
-                            sum = sum + 2 * Math.Abs(seta - setb) / (seta + setb) * Math.Sqrt(2)
+                            sum = 2 * Math.Abs(seta - setb) / (seta + setb) * Math.Sqrt(2)
                             ssum = ssum + sum ^ 2
                             carryover = carryover + 1
                         End If

@@ -245,11 +245,12 @@ Public Class AssayQCTests
         Assert.Single(Messages)
         Assert.Same(Graph.PrintDocument1, Previewed)
         Assert.True(Clipboard.ContainsImage)
-        Assert.Equal({"Parity (x=y)", "Regression : y=0.84x + 0.2 r2 = 0.981", "RMA Line : y=0.84x + 0.2"}, Graph.GraphRanges.Skip(2).Select(Function(r) r.Name))
+        Assert.Equal({"Parity (x=y)", "Regression : y=0.84x + 0.2 r2 = 0.981", "RMA Line : y=0.85x + 0.19"}, Graph.GraphRanges.Skip(2).Select(Function(r) r.Name))
         Dim Notes = Opened(Of NoteDialogBox)().rtx1.Text
         Assert.Contains("All pairs : n = 3", Notes)
         Assert.Contains("Average Original Assay : 1.0333", Notes)
         Assert.Contains("Average Duplicate Assay : 1.0667", Notes)
+        Assert.Contains("Coefficient of Variation : 0.5707", Notes)
         Messages = Answering(Sub() Graph.FilterDataToolStripMenuItem.PerformClick(), Sub(Window)
                                                                                         If TypeOf Window Is frmGraphFilterData Then
                                                                                             CType(Window, frmGraphFilterData).TXTxMin.Text = "0.5"
@@ -257,5 +258,10 @@ Public Class AssayQCTests
                                                                                         End If
                                                                                     End Sub)
         Assert.Equal(0.5, Graph.xFilterMinimum)
+        ' Pairs (0.1, 2.0), (1.0, 1.2), (2.0, 0.2) fall, so the RMA slope is negative.
+        Run(Db, "UPDATE AssayResults SET Au=IF(samp_id='D2','0.2','2.0') WHERE samp_id IN ('D2','D3')")
+        Dim Falling = DuplicatesGraph(Forms.DatabaseExplorer.XYGraphToolStripMenuItem)
+        Answering(Sub() Falling.ToolStripMenuRMA.PerformClick())
+        Assert.Equal("RMA Line : y=-0.95x + 2.11", Falling.GraphRanges(2).Name)
     End Sub
 End Class
