@@ -348,9 +348,10 @@ Partial Public Class DatabaseExplorer
                 b = ReadCSVIntoArray(s, 0)
 
                 Dim Cntr As Integer
-                ' The loop starts at 1, so row 0 of the array is not printed. Columns 1 to 4 hold
-                ' project, borehole, layout file and scale.
-                For Cntr = 1 To UBound(b)
+                ' The loop starts at 1, so row 0 of the array is not printed, and stops before the
+                ' empty last row that ReadCSVIntoArray leaves. Columns 1 to 4 hold project,
+                ' borehole, layout file and scale.
+                For Cntr = 1 To UBound(b) - 1
                     Dim tmpBorehole As New BoreholeLogViewer
 
                     tmpBorehole.MdiParent = frmVelneBex

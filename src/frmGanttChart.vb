@@ -118,13 +118,14 @@ Public Class frmGanttChart
     ''' </summary>
     Public Sub PopulateGantt()
         Try
-            ' VB treats Nothing as equal to "", so any unset setting opens the setup dialog. That
-            ' dialog's handler calls PopulateGantt itself before this call carries on.
+            ' VB treats Nothing as equal to "", so any unset setting opens the setup dialog. On OK
+            ' that dialog's handler calls PopulateGantt itself, so this call stops here.
             If ProjectValue = "" _
            Or _LabelField = "" _
            Or DateStartedFieldValue = "" _
            Or DateCompletedFieldValue = "" Then
                 SetupToolStripMenuItem.PerformClick()
+                Exit Sub
             End If
 
             UseWaitCursor = True
@@ -184,9 +185,9 @@ Public Class frmGanttChart
                     End If
                     If FinishDate > EndDate Then
                         EndDate = FinishDate
-                        If BeginDate < StartDate Then
-                            StartDate = BeginDate
-                        End If
+                    End If
+                    If BeginDate < StartDate Then
+                        StartDate = BeginDate
                     End If
 
                 End While
@@ -234,9 +235,9 @@ Public Class frmGanttChart
                     ' whole day.
                     Dim myStart As Integer = CInt(BeginDate.ToOADate - StartDate.ToOADate)
                     Dim myEnd As Double = CDbl(FinishDate.ToOADate - StartDate.ToOADate)
-                    ' Offsets of zero or less are skipped, so a row that begins on or before
-                    ' StartDate gets no bar.
-                    If myStart <= 0 Or myEnd <= 0 Then
+                    ' Negative offsets are skipped, so a row that begins before StartDate gets no
+                    ' bar.
+                    If myStart < 0 Or myEnd < 0 Then
                         Continue While
                     End If
                     Dim ProjectIndex As Integer
@@ -400,9 +401,8 @@ Public Class frmGanttChart
         Dim DiaGantt As New DiaGantt
         DiaGantt.Project = CurrentProject
         DiaGantt.LabelField = BoreholeFieldName
-        ' The dialog result is not checked. Its values are copied back and the chart is rebuilt
-        ' either way.
-        DiaGantt.ShowDialog()
+        ' Only OK copies the values back and rebuilds the chart.
+        If DiaGantt.ShowDialog() <> DialogResult.OK Then Exit Sub
         Project = DiaGantt.Project
         ' Bypassing LabelField here has the same effect as setting it.
         _LabelField = DiaGantt.LabelField

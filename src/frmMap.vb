@@ -130,8 +130,8 @@ Public Class frmMap
         Try
             g.PageUnit = GraphicsUnit.Pixel
 
-            FormCentreX = Me.Width / 2
-            FormCentreY = Me.Height / 2
+            FormCentreX = Panel1.Width / 2
+            FormCentreY = Panel1.Height / 2
 
             g.Clear(Color.White)
             If ViewBoreholesToolStripMenuItem.Checked Then
@@ -291,12 +291,12 @@ Public Class frmMap
             If ElevationField = "" Or EastingField = "" Or NorthingField = "" Then
                 frmQuickMapOptions.ShowDialog()
             End If
-            MinX = 1
-            MinY = 1
-            MinZ = 1
-            MaxX = -1
-            MaxY = -1
-            MaxZ = -1
+            MinX = Double.MaxValue
+            MinY = Double.MaxValue
+            MinZ = Double.MaxValue
+            MaxX = Double.MinValue
+            MaxY = Double.MinValue
+            MaxZ = Double.MinValue
             Dim qstring As String = "SELECT " & fPar(BoreholeTableName) & "." & fPar(BoreholeFieldName) & "," & fPar(BoreholeTableName) & "." & fPar(NorthingField) & "," & fPar(BoreholeTableName) & "." & fPar(EastingField) & "," & fPar(BoreholeTableName) & "." & fPar(ColourbyField) & "," & fPar(BoreholeTableName) & "." & fPar(ElevationField) & "," & fPar(SurveyTableName) & "." & fPar(SurveyDepthField) & ", " & fPar(SurveyTableName) & "." & fPar(SurveyAzimuthField) & "," & fPar(SurveyTableName) & "." & fPar(SurveyDipField) & "," & fPar(BoreholeTableName) & "." & fPar(MaxDepthFieldName) & "," & fPar(BoreholeTableName) & "." & fPar(ProjectFieldName) & " "
             ' A LEFT JOIN keeps holes that have no survey rows. Their survey columns are then null
             ' and are stored as the -1 sentinels below.
@@ -417,13 +417,16 @@ Public Class frmMap
     Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
         'zoom to data extents
         Call ReloadBoreholeData()
-        MapScale = MaxX - MinX
+        CentreX = (MinX + MaxX) / 2
+        CentreY = (MinY + MaxY) / 2
+        MapScale = (MaxX - MinX) / Panel1.Width
 
-        If MaxY - MinY > MapScale Then
-            MapScale = MaxY - MinY
+        If (MaxY - MinY) / Panel1.Height > MapScale Then
+            MapScale = (MaxY - MinY) / Panel1.Height
         End If
-        ' Example: a 5000-unit extent on a 500-pixel-wide form gives 5000 / 500 / 10 = 1.
-        MapScale = MapScale / Me.Width / 10
+        ' The extents fill four fifths of the panel, leaving a margin for the points and labels.
+        ' Example: a 5000-unit extent on a 500-pixel-wide panel gives 5000 / 500 * 1.25 = 12.5.
+        MapScale = MapScale * 1.25
 
         Me.Invalidate()
     End Sub

@@ -54,7 +54,10 @@ Public Class MapLogGanttTests
             Map.ToolStripButton3.PerformClick()
             Assert.Equal(Before / 1.5, Field(Of Double)(Map, "MapScale"), 6)
             Map.ToolStripButton2.PerformClick()
-            Assert.Equal((Field(Of Double)(Map, "MaxY") - Field(Of Double)(Map, "MinY")) / Map.Width / 10, Field(Of Double)(Map, "MapScale"), 6)
+            ' The extents (x 1000 to 1200, y 2000 to 2100) are centred and fill four fifths of the panel.
+            Dim Pixel = Function(Scale As String, V As Double) CDbl(GetType(frmMap).GetMethod(Scale, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Map, {V}))
+            Assert.Equal({0.1, 0.9}, {Pixel("ScaleX", 1000), Pixel("ScaleX", 1200)}.Select(Function(X) Math.Round(X / Map.Panel1.Width, 6)))
+            Assert.Equal(Map.Panel1.Height / 2, Pixel("ScaleY", 2050), 6)
             Map.CopyToClipboardToolStripMenuItem.PerformClick()
         Finally
             Map.Close()
@@ -182,16 +185,21 @@ Public Class MapLogGanttTests
                               Sub(W) Forms.DatabaseExplorer.OpenFileDialog1.FileName = List)
         Assert.Equal({"Print Borehole Logs From a List File .csv"}, Shown)
         Assert.True(Threading.SpinWait.SpinUntil(Function() Directory.Exists(Pdfs) AndAlso Directory.GetFiles(Pdfs).Length > Before, 30000))
+        Assert.False(Threading.SpinWait.SpinUntil(Function() Directory.GetFiles(Pdfs).Length > Before + 1, 5000))
         Assert.Empty(Application.OpenForms.OfType(Of BoreholeLogViewer))
     End Sub
 
     <Fact>
-    Public Sub GanttOfAProjectWithNoDrillingDatesSaysSo()
+    Public Sub GanttOfAProjectWithNoDrillingDatesSaysSoAndWithNoProjectAsksOnce()
         MakeDatabase()
         CurrentProject = "P9"
         Dim Shown = Answering(Sub() Forms.DatabaseExplorer.GanToolStripMenuItem.PerformClick())
         Application.OpenForms.OfType(Of frmGanttChart).Last.Close()
         Assert.EndsWith(" Gantt Chart", Shown.Single)
+        CurrentProject = ""
+        Shown = Answering(Sub() Forms.DatabaseExplorer.GanToolStripMenuItem.PerformClick())
+        Application.OpenForms.OfType(Of frmGanttChart).Last.Close()
+        Assert.Equal({"Gantt Chart Setup"}, Shown)
     End Sub
 
     <Fact>
@@ -204,10 +212,9 @@ Public Class MapLogGanttTests
             Assert.Empty(Shown)
             Dim Manager As ProjectManager = Field(Of ProjectManager)(Gantt.Chart1, "Manager")
             Assert.Equal(New Date(2026, 3, 1), Manager.Start)
-            Dim Bar = Manager.Tasks.Single
-            Assert.Equal("H2", Bar.Name)
-            Assert.Equal(4, Bar.Start.TotalDays)
-            Assert.Equal(7, Bar.Duration.TotalDays)
+            Assert.Equal({"H1", "H2"}, Manager.Tasks.Select(Function(Bar) Bar.Name))
+            Assert.Equal({0.0, 4.0}, Manager.Tasks.Select(Function(Bar) Bar.Start.TotalDays))
+            Assert.Equal({3.0, 7.0}, Manager.Tasks.Select(Function(Bar) Bar.Duration.TotalDays))
             Gantt.DaysToolStripMenuItem.PerformClick()
             Assert.Equal(TimeResolution.Day, Gantt.Chart1.TimeResolution)
             Gantt.PrintToolStripMenuItem.PerformClick()
