@@ -425,10 +425,10 @@ Partial Public Class DatabaseExplorer
         If response = vbYes Then
             response = MsgBox("Delete table " & fParse(ClickedNode.FullPath, 3, "\") & ". Are you VERY SURE????", vbCritical + vbOKCancel)
             If response = vbOK Then
-                HelpMessage("Backing up " & fParse(ClickedNode.FullPath, 3, "\") & " to " & VGBackupsFolder & fParse(ClickedNode.FullPath, 3, "\") & ".csv")
+                HelpMessage("Backing up " & fParse(ClickedNode.FullPath, 3, "\") & " to " & VGBackupsFolder & "/" & fParse(ClickedNode.FullPath, 3, "\") & ".csv")
                 ' The backup is written before DeleteTable runs, under the table's own name in
                 ' VGBackupsFolder.
-                ExportTableToSpreadsheet(fParse(ClickedNode.FullPath, 3, "\"), VGBackupsFolder & fParse(ClickedNode.FullPath, 3, "\") & ".csv", "*")
+                ExportTableToSpreadsheet(fParse(ClickedNode.FullPath, 3, "\"), VGBackupsFolder & "/" & fParse(ClickedNode.FullPath, 3, "\") & ".csv", "*")
                 DeleteTable(fParse(ClickedNode.FullPath, 3, "\"), True)
                 HelpMessage("Deleted Table " & fParse(ClickedNode.FullPath, 3, "\"))
                 RefreshTreeView()

@@ -121,7 +121,7 @@ Partial Public Class DatabaseExplorer
                 ' dropped, because the deletion cannot be undone. The file name holds only the
                 ' table and the day, so two deletions from one table on the same day aim at the
                 ' same file name.
-                ExportTableToSpreadsheet(TableName, VGBackupsFolder & "/" & fPar(TableName) & " Deleted " & Format(Now(), "dd-MMMM-yyyy") & ".csv", "*")
+                ExportTableToSpreadsheet(TableName, VGBackupsFolder & "/" & TableName & " Deleted " & Format(Now(), "dd-MMMM-yyyy") & ".csv", "*")
                 ' When the delete fails, the message is shown and the handler returns before the
                 ' success message. The tree is not refreshed on this path.
                 If DeleteField(TableName, FieldName, True) = False Then

@@ -446,7 +446,7 @@ Partial Module DatabaseFunctions
                 ' Schema column 2 holds the table name and column 3 the field name. Header order
                 ' follows the schema and is expected to match the SELECT * column order.
                 If row.Item(2) = Tablename Then
-                    If row.Item(3) = ProjectFieldName Then ProjectFieldFound = True
+                    If UCase(row.Item(3)) = UCase(ProjectFieldName) Then ProjectFieldFound = True
 
                     fieldlist &= row.Item(3) & ","
                     'Filter and enter fieldnames as header
@@ -466,7 +466,7 @@ Partial Module DatabaseFunctions
                 Dim CurrentDatabaseColumns = CurrentDatabaseViewsSchema
                 For Each row As DataRow In CurrentDatabaseFieldsSchema.Rows
                     If row.Item(2) = Tablename Then
-                        If row.Item(3) = ProjectFieldName Then ProjectFieldFound = True
+                        If UCase(row.Item(3)) = UCase(ProjectFieldName) Then ProjectFieldFound = True
 
                         fieldlist &= row.Item(3) & ","
                         'Filter and enter fieldnames as header

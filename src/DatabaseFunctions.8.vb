@@ -172,7 +172,9 @@ Partial Module DatabaseFunctions
                         InsertUpdateDataSQLServer(cmd)
 
                     Case "MySQL"
-                        MsgBox("Not yet implemeted!")
+                        ' The date and the file's bytes go as parameters too, @p6 and @p7.
+                        sqlstring = "INSERT INTO Documents (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & ",DocumentName,DocumentDescription,DocumentPath,ModifiedBy,DateModified,EmbeddedDocument) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7);"
+                        ExecuteParameterSQL(sqlstring, CurrentProject, Borehole, DocumentAlias, Description, DocumentFileName, Environment.UserName(), Now(), IO.File.ReadAllBytes(DocumentFileName))
                 End Select
             Else
 ' **************************************************************************************************************************** '

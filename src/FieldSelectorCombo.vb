@@ -48,6 +48,6 @@ Public Class FieldSelectorCombo
     End Sub
 
     Private Sub cboField_Validated(sender As Object, e As System.EventArgs) Handles cboField.Validated
-        Me.Close()
+        Me.DialogResult = DialogResult.OK
     End Sub
 End Class

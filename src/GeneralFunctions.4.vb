@@ -279,9 +279,9 @@ Partial Module GeneralFunctions
                                     GoTo EndOfFile
                                 Else
                                     If VB.Left(CurrentLine, 1) <> "#" Then
-                                        ' Runs of the delimiter collapse to one, but a leading run
-                                        ' is kept as a single delimiter rather than removed.
-                                        CurrentLine = RemoveConsecutiveCharacters(CurrentLine, LineDelim)
+                                        ' Leading blanks are dropped, then runs of the delimiter
+                                        ' collapse to one.
+                                        CurrentLine = RemoveConsecutiveCharacters(RemoveLeadingChars(CurrentLine, " "), LineDelim)
                                         NoOfDataLines = NoOfDataLines + 1
                                         ReDim Preserve DataLine(NoOfDataLines)
                                         DataLine(NoOfDataLines) = CurrentLine

@@ -55,9 +55,8 @@ Public Class frmBXFImport
         dgvTables.Rows.Clear()
 
         For Each bxfTable As String In bxfFileReader.bxfTables
-            ' Each table starts unticked with Merge. The Import All box only writes to rows when
-            ' its state changes.
-            dgvTables.Rows.Add(bxfTable, False, "Merge")
+            ' Each table starts ticked as the Import All box is, with Merge.
+            dgvTables.Rows.Add(bxfTable, chkImportAll.Checked, "Merge")
         Next
 
     End Sub

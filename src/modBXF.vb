@@ -395,6 +395,7 @@ Module modBXF
                 If itm.FieldName = PointDepthFieldName Then
                     Dim dsql As String
                     dsql = "DELETE * FROM " & fPar(bxfTable.Tablename) & " WHERE " & fPar(ProjectFieldName) & "='" & Replace(Projectname, "'", "''") & "' AND " & fPar(BoreholeFieldName) & "='" & Replace(Boreholename, "'", "''") & "' AND " & fPar(PointDepthFieldName) & "=" & itm.Value & ";"
+                    If CurrentDBType <> "MSAccess" Then dsql = Replace(dsql, "DELETE * FROM", "DELETE FROM")
                     Debug.Print(dsql)
                     ExecuteSQL(dsql, True, False, Nothing, Nothing)
                 End If

@@ -276,12 +276,14 @@ Public Class CompositesToolsTests
                          End Sub)
     End Function
 
-    <Fact>
-    Public Sub L1_L3_AddViewAndDeleteABoreholeDocument()
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub L1_L3_AddViewAndDeleteABoreholeDocument(Embed As Boolean)
         OpenStructuredDatabase()
         Run(DB, "INSERT INTO collar (Project, hole_id, max_depth) VALUES ('P1','BH1',10)")
         ReopenExplorer()
-        EmbedDocuments = False
+        EmbedDocuments = Embed
         Dim Document = Path.Combine(Path.GetTempPath, "vbt_comp_log.txt")
         File.WriteAllText(Document, "core log")
         Dim Messages = Answering(Sub()
@@ -293,12 +295,14 @@ Public Class CompositesToolsTests
                                           End Sub)
         Dim Name As String = Run(DB, "SELECT DocumentName FROM Documents WHERE Project='P1' AND hole_id='BH1' AND DocumentPath='" & Document & "'")
         Assert.NotNull(Name)
+        If Embed Then File.Delete(Document)
         Messages.AddRange(Answering(Sub()
                                         ClickNode("Projects", "P1", "Boreholes", "BH1", "Documents", Name)
                                         Forms.DatabaseExplorer.ViewImageToolStripMenuItem.PerformClick()
                                         Forms.DatabaseExplorer.DeleteImageToolStripMenuItem.PerformClick()
                                     End Sub))
         Assert.Equal({"Import Image", "Import Document Reference"}, Messages)
+        Assert.Equal("core log", File.ReadAllText(Document))
         Assert.Equal(0L, Run(DB, "SELECT COUNT(*) FROM Documents"))
     End Sub
 

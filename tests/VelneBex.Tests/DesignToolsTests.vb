@@ -200,6 +200,16 @@ Public Class DesignToolsTests
         Answering(Sub() E.DeleteTableToolStripMenuItem.PerformClick(), Typing("Geology", "OK"))
         Assert.Equal(0L, CLng(Value("SELECT COUNT(*) FROM information_schema.TABLES WHERE TABLE_SCHEMA='vbt_design' AND TABLE_NAME='Geology'")))
         Assert.True(File.Exists(VGBackupsFolder & "/Geology Deleted " & Format(Now, "dd-MMMM-yyyy") & ".csv"))
+        File.Delete(VGBackupsFolder & "/Photos.csv")
+        Answering(Sub()
+                      ExecuteSQL("CREATE TABLE Photos (hole_id varchar(20))")
+                      RefreshSchemas(False)
+                      E.RefreshTreeView()
+                  End Sub)
+        RightClick("Tables", "Photos")
+        Dim Answers As New Queue(Of DialogResult)({DialogResult.Yes, DialogResult.OK})
+        Answering(Sub() E.DeleteTableToolStripMenuItem1.PerformClick(), Sub(W) W.DialogResult = Answers.Dequeue)
+        Assert.True(File.Exists(VGBackupsFolder & "/Photos.csv"))
     End Sub
 
     <Fact>
@@ -220,7 +230,10 @@ Public Class DesignToolsTests
 
     <Fact>
     Public Sub E5_DeleteFieldDropsTheColumn()
+        Dim Backup = VGBackupsFolder & "/Geology Deleted " & Format(Now, "dd-MMMM-yyyy") & ".csv"
+        File.Delete(Backup)
         Answering(Sub() E.DeleteFieldFromTableToolStripMenuItem.PerformClick(), Typing("Geology|modifiedby", "Yes", "OK"))
+        Assert.True(File.Exists(Backup))
         Assert.Equal(0L, CLng(Value("SELECT COUNT(*) FROM information_schema.COLUMNS WHERE TABLE_SCHEMA='vbt_design' AND TABLE_NAME='Geology' AND COLUMN_NAME='modifiedby'")))
     End Sub
 

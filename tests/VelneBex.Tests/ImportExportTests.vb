@@ -29,8 +29,8 @@ Public Class ImportExportTests
         Forms.frmVelneBex.Close()
     End Sub
 
-    ''' <summary>Opens the read rows in frmDataImport as the menu handler does, takes the first row as field names and presses OK on table lith.</summary>
-    Private Shared Function ImportIntoLith(Data As Array, Answer As Action(Of Form)) As List(Of String)
+    ''' <summary>Opens the read rows in frmDataImport as the menu handler does, takes the first row as field names, clicks the header of column HeaderClicked (when given) and presses OK on table lith.</summary>
+    Private Shared Function ImportIntoLith(Data As Array, Answer As Action(Of Form), Optional HeaderClicked As Integer = -1) As List(Of String)
         Return Answering(Sub()
                              Forms.frmDataImport.ImportData = Data
                              Forms.frmDataImport.Show()
@@ -38,6 +38,7 @@ Public Class ImportExportTests
                              Forms.frmDataImport.cboProject.Text = "P1"
                              Forms.frmDataImport.chkFieldNames.Checked = True
                              GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Forms.frmDataImport.chkFieldNames, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
+                             If HeaderClicked >= 0 Then GetType(DataGridView).GetMethod("OnColumnHeaderMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Forms.frmDataImport.DataGridView1, {New DataGridViewCellMouseEventArgs(HeaderClicked, -1, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))})
                              Forms.frmDataImport.OK_Button.PerformClick()
                          End Sub, Answer)
     End Function
@@ -57,6 +58,14 @@ Public Class ImportExportTests
         Assert.Contains(Shown, Function(s) s.Contains("The field colour does not exist"))
         Assert.Contains("Import: Successful Import!", Shown)
         Assert.Equal("Sand/Brown;Clay/Grey", Run(Db, "SELECT GROUP_CONCAT(CONCAT(rock, '/', colour) ORDER BY depth_from SEPARATOR ';') FROM lith WHERE Project = 'P1' AND hole_id = 'BH1'"))
+    End Sub
+
+    <Fact>
+    Public Sub F1_ColumnMappedByItsHeader()
+        NewDatabase()
+        Dim Shown = ImportIntoLith(ReadXLSintoArray(Path.Combine(DataFolder, "lith.csv"), False), Sub(Window) If Window Is Forms.FieldSelectorCombo Then Forms.FieldSelectorCombo.cboField.SelectedItem = "Ignore", 4)
+        Assert.Equal({"Form4", "Import: Successful Import!"}, Shown)
+        Assert.Equal(2L, Run(Db, "SELECT COUNT(*) FROM lith WHERE rock IS NOT NULL"))
     End Sub
 
     <Fact>
@@ -132,6 +141,7 @@ Public Class ImportExportTests
     Public Sub G2_ExportProjectTablesToFolder()
         NewDatabase()
         Run(Db, "INSERT INTO lith (Project, hole_id, depth_from, depth_to, rock) VALUES ('P1', 'BH1', 0, 1.5, 'Sand'), ('P2', 'BH9', 0, 2, 'Clay')")
+        Run(Db, "INSERT INTO collar (project, hole_id) VALUES ('P2', 'BH9')")
         Dim Shown = Answering(Sub()
                                   ExportProjectToFolderCSV("P1", Work)
                                   ExportProjectToFolderXLS("P1", Work)
@@ -143,6 +153,9 @@ Public Class ImportExportTests
         For Each Extension In {"xls", "xlsx"}
             Using Stream As New FileStream(Path.Combine(Work, "P1", "lith." & Extension), FileMode.Open)
                 Assert.Equal("Sand", WorkbookFactory.Create(Stream).GetSheet("lith").GetRow(1).GetCell(4).StringCellValue)
+            End Using
+            Using Stream As New FileStream(Path.Combine(Work, "P1", "collar." & Extension), FileMode.Open)
+                Assert.Equal(1, WorkbookFactory.Create(Stream).GetSheet("collar").LastRowNum)
             End Using
         Next
     End Sub
@@ -158,7 +171,7 @@ Public Class ImportExportTests
                              Forms.frmBXFExport.MdiParent = Forms.frmVelneBex
                              Forms.frmBXFExport.Show()
                              For Each Row As DataGridViewRow In Forms.frmBXFExport.dgvTables.Rows
-                                 If Row.Cells(0).Value = "collar" Then Row.Cells(2).Value = True
+                                 If Row.Cells(0).Value = "collar" OrElse Row.Cells(0).Value = "survey" Then Row.Cells(2).Value = True
                              Next
                              Forms.frmBXFExport.butExport.PerformClick()
                          End Sub)
@@ -179,8 +192,10 @@ Public Class ImportExportTests
     Public Sub F2_ImportBoreholeFromBxfReplacesTable()
         NewDatabase()
         Dim FileName = Path.Combine(Work, "BH1.bxf")
+        Run(Db, "INSERT INTO survey (project, hole_id, depth, azimuth, dip) VALUES ('P1', 'BH1', 0, 90, -90)")
         ExportBH1(FileName)
         Run(Db, "UPDATE lith SET rock = 'Changed'")
+        Run(Db, "UPDATE survey SET azimuth = 45")
         Run(Db, "INSERT INTO lith (Project, hole_id, depth_from, depth_to, rock) VALUES ('P1', 'BH1', 5, 6, 'Extra')")
         Dim Preview As frmBXFTablePreview = Nothing
         Dim Shown = Answering(Sub()
@@ -189,7 +204,6 @@ Public Class ImportExportTests
                                   Forms.frmBXFImport.Show()
                                   Dim Grid = Forms.frmBXFImport.dgvTables
                                   For Each Row As DataGridViewRow In Grid.Rows
-                                      Row.Cells(1).Value = True
                                       Row.Cells(2).Value = If(Row.Cells(0).Value.ToString.Contains("lith"), "Replace", "Merge")
                                   Next
                                   Dim Lith = Grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(0).Value.ToString.Contains("lith")).Index
@@ -201,6 +215,7 @@ Public Class ImportExportTests
         Assert.Contains(": Complete import of BH1", Shown.Last)
         Assert.True(File.Exists(VGBackupsFolder & "\BH1.bxf"))
         Assert.Equal("Sand", Run(Db, "SELECT GROUP_CONCAT(rock) FROM lith WHERE hole_id = 'BH1'"))
+        Assert.Equal("90", Run(Db, "SELECT GROUP_CONCAT(azimuth) FROM survey WHERE hole_id = 'BH1'"))
     End Sub
     ''' <summary>Fills in a Mono file dialog with FileName and presses Save, as a user would (its create/overwrite prompts, which a timer tick cannot answer, are taken as yes).</summary>
     Private Shared Sub ChooseFile(Dialog As FileDialog, FileName As String)
@@ -336,6 +351,8 @@ Public Class ImportExportTests
                                   Tuple.Create("btnStandards", {({0, 4})}),
                                   Tuple.Create("btnDuplicates", {({0, 5})})})
         Assert.Contains(Shown, Function(s) s.Contains("not found in the destination table : Au Cu"))
+        Assert.DoesNotContain(Shown, Function(s) s.Contains("Not yet"))
+        Assert.Equal(New FileInfo(FileName).Length, Run(Db, "SELECT LENGTH(EmbeddedDocument) FROM Documents WHERE hole_id = 'Laboratory Result Files'"))
         Assert.Equal("BLK-A/BLANK1/<0.01/2;S001/DUPLICATE1/" & If(Extension = "xlsx", "0.5", "0.50") & "/118;S001/RESULT1/0.52/120/BH1;S002/RESULT1/<0.01/85/BH1;STD-1/STANDARD1/1.05/500",
                      Run(Db, "SELECT GROUP_CONCAT(CONCAT_WS('/', samp_id, Type, Au, Cu, hole_id) ORDER BY samp_id, Type SEPARATOR ';') FROM AssayResults WHERE Batch = 'B1'"))
         Assert.Equal("S001/0.52/120/lab." & Extension & ";S002/0.005/85/lab." & Extension, Run(Db, "SELECT GROUP_CONCAT(CONCAT_WS('/', samp_id, Au, Cu, LabFileName) ORDER BY samp_id SEPARATOR ';') FROM Samples WHERE Batch = 'B1'"))

@@ -10,5 +10,5 @@ NULL.   -999.25 : NULL VALUE
 DEPT.M        : Depth
 GR.API        : Gamma Ray
 ~A
-1.0 45.5
-1.5 -999.25
+   1.0   45.5
+   1.5   -999.25
