@@ -187,6 +187,7 @@ Partial Module DatabaseFunctions
 
 
             objCmd.Dispose()
+            MyConnection.Dispose()
         Catch ex As Exception
             ErrorHandling.FormatError(ex, "", True, 0)
         End Try
