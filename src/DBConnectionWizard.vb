@@ -327,6 +327,12 @@ Public Class DBConnectionWizard
                         LoadGlobals(CurrentDBDefFile)
                         CurrentConnectionString = "Driver={Microsoft Access Driver (*.mdb)};Dbq=" & strCurrentDBPath & ";Uid=Admin;Pwd=;"
                         CurrentDBType = "MSAccess"
+                        CurrentDBPath = strCurrentDBPath
+                        Dim iniFile1 As New IniFile(CurrentDBDefFile)
+                        iniFile1.WriteString("Name", "Name", CurrentDBDefName)
+                        iniFile1.WriteString("Database", "Type", CurrentDBType)
+                        iniFile1.WriteString("Database", "ConnectionString", CurrentConnectionString)
+                        iniFile1.WriteString("Database", "Path", CurrentDBPath)
                         ' Jumps past the Data Source tab. ConfigureForm then shows Configuration,
                         ' and the next Next reaches Case 5.
                         WizStep = 4
