@@ -240,10 +240,13 @@ Module modValidation
 
             SQL = "DELETE * FROM " & fPar("ValidationErrors") & " WHERE " & fPar("ValidationErrors") & "." & fPar(ProjectFieldName) & "='" & Replace(Project, "'", "''") & "' AND " &
                 fPar("ValidationErrors") & "." & fPar(BoreholeFieldName) & "='" & Replace(Borehole, "'", "''") & "'"
-            ' SQL Server does not accept DELETE * FROM, so it gets the DELETE-table form instead.
+            ' Only Access takes DELETE * FROM: SQL Server gets the DELETE-table form, MySQL and ODBC
+            ' the plain DELETE FROM.
             If CurrentDBType = "SQL Server" Then
                 SQL = "DELETE " & fPar("ValidationErrors") & " WHERE " & fPar("ValidationErrors") & "." & fPar(ProjectFieldName) & "='" & Replace(Project, "'", "''") & "' AND " &
                     fPar("ValidationErrors") & "." & fPar(BoreholeFieldName) & "='" & Replace(Borehole, "'", "''") & "'"
+            ElseIf CurrentDBType = "MySQL" Or CurrentDBType = "ODBC" Then
+                SQL = Replace(SQL, "DELETE * FROM", "DELETE FROM", 1, 1)
             End If
             DeleteValidationErrors = DatabaseFunctions.ExecuteSQL(SQL, True, False, Nothing, Nothing)
             Exit Function

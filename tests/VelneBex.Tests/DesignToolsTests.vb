@@ -113,11 +113,20 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub D4_ValidateBoreholeRecordsTheOverlapAndFlagsTheNode()
+    Public Sub D4_ValidateBoreholeRecordsTheOverlapFlagsTheNodeAndClearsItOnceMended()
         Dim Node = RightClick("Projects", "P1", "Boreholes", "BH1")
-        Answering(Sub() E.ValidateBoreholeToolStripMenuItem.PerformClick(), Typing("Validate"))
-        Assert.True(CLng(Value("SELECT COUNT(*) FROM ValidationErrors WHERE hole_id='BH1'")) > 0)
+        Dim Errors = Function()
+                         Answering(Sub() E.ValidateBoreholeToolStripMenuItem.PerformClick(), Typing("Validate"))
+                         Threading.SpinWait.SpinUntil(Function()
+                                                          Application.DoEvents()
+                                                          Return Not E.BackGroundSQL.bgw.IsBusy
+                                                      End Function, 10000)
+                         Return CLng(Value("SELECT COUNT(*) FROM ValidationErrors WHERE hole_id='BH1'"))
+                     End Function
+        Assert.True(Errors() > 0)
         Assert.Equal(5, Node.ImageIndex)
+        Value("UPDATE Geology SET depth_from=6 WHERE depth_from=5")
+        Assert.Equal(0L, Errors())
     End Sub
 
     <Fact>
