@@ -119,6 +119,16 @@ Public Class frmSavedSQL
         GridEdited = True
     End Sub
 
+    Private Sub DataGridView1_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellClick
+        ' The Run Now button (column 2) runs the SQL of its row (column 3), as the explorer runs
+        ' saved SQL when the database opens or closes.
+        If e.ColumnIndex = 2 And e.RowIndex >= 0 Then
+            Dim SQLStatement As String = DataGridView1.Item(3, e.RowIndex).EditedFormattedValue.ToString
+            HelpMessage("Executing Saved SQL Statement : " & SQLStatement)
+            ExecuteSQL(SQLStatement, True, False, Nothing, Nothing)
+        End If
+    End Sub
+
     Private Sub SaveToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SaveToolStripMenuItem.Click
         SaveSQl()
     End Sub

@@ -192,6 +192,20 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
+    Public Sub D18_RunNowRunsTheSQLOfItsRow()
+        E.RunSavedSQLStatementToolStripMenuItem.PerformClick()
+        Dim Saved = Forms.frmVelneBex.MdiChildren.OfType(Of frmSavedSQL).Single
+        Saved.DataGridView1.Item(3, 0).Value = "UPDATE collar SET max_depth=66"
+        Dim Button = Saved.DataGridView1.GetCellDisplayRectangle(2, 0, False)
+        Dim Mouse As New MouseEventArgs(MouseButtons.Left, 1, Button.X + Button.Width \ 2, Button.Y + Button.Height \ 2, 0)
+        For Each Method In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+            GetType(DataGridView).GetMethod(Method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Saved.DataGridView1, {Mouse})
+        Next
+        Saved.Close()
+        Assert.Equal(66.0, CDbl(Value("SELECT max_depth FROM collar")))
+    End Sub
+
+    <Fact>
     Public Sub E1_NewTableFromTemplatesCreatesTheTables()
         Answering(Sub()
                       E.IntervalTableToolStripMenuItem.PerformClick()
