@@ -245,9 +245,10 @@ Partial Public Class frmDataGrid
             Dim PrintPenThin As New System.Drawing.Pen(Color.Gray, 1)
 
             'Calculate the theoretical print area of the paper based on the height and width less margins
+            ' (given in hundredths of an inch, so times 0.72 to make points)
             With PrintDocument1.DefaultPageSettings
-                PrintAreaHeight = .PaperSize.Height - .Margins.Top - .Margins.Bottom
-                PrintAreaWidth = .PaperSize.Width - .Margins.Left - .Margins.Right
+                PrintAreaHeight = (.PaperSize.Height - .Margins.Top - .Margins.Bottom) * 0.72
+                PrintAreaWidth = (.PaperSize.Width - .Margins.Left - .Margins.Right) * 0.72
                 marginLeft = .Margins.Left
                 marginTop = .Margins.Top
             End With
@@ -339,6 +340,18 @@ Partial Public Class frmDataGrid
                     e.HasMorePages = True
                 End If
 
+            Next
+
+            ' This page's rows go under the column headers, one line of the detail font each.
+            Dim RowHeight As Double = e.Graphics.MeasureString("XX", DetailFont).Height
+            Dim RowsPerPage As Integer = Int(DetailPageHeight / RowHeight)
+            Dim RowNo As Integer
+            For RowNo = (CurrentPageNo - 1) * RowsPerPage To Math.Min(CurrentPageNo * RowsPerPage, rowcnt) - 1
+                Dim intrightmargin As Double = 0
+                For columnnumber = 1 To colcnt
+                    intrightmargin = intrightmargin + colWidth(columnnumber)
+                    e.Graphics.DrawString(CStr(DataGridView1(columnnumber - 1, RowNo).FormattedValue), DetailFont, Brushes.Black, CSng(intrightmargin), CSng(HeaderHeight + (RowNo - (CurrentPageNo - 1) * RowsPerPage) * RowHeight))
+                Next
             Next
 
         Catch ex As Exception
@@ -548,7 +561,7 @@ Partial Public Class frmDataGrid
     End Sub
 
     Private Sub PrintToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintToolStripButton.Click
-
+        PrintToolStripMenuItem.PerformClick()
     End Sub
 
     Private Sub CopyToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopyToolStripMenuItem.Click

@@ -372,6 +372,22 @@ Public Class ExplorerGridTests
     End Sub
 
     <Fact>
+    Public Sub TheToolbarPrintsTheRows()
+        Dim Grid = OpenGeology()
+        Dim Pdfs = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        IO.Directory.CreateDirectory(Pdfs)
+        Dim Before = IO.Directory.GetFiles(Pdfs)
+        Answering(Sub() Grid.PrintToolStripButton.PerformClick(), Sub(W) W.AcceptButton.PerformClick())
+        Dim Rows = Function()
+                       Dim Pdf = IO.Directory.GetFiles(Pdfs).Except(Before).FirstOrDefault
+                       If Pdf Is Nothing Then Return ""
+                       Dim Text = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & Pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd
+                       Return String.Join(",", Text.Split(ControlChars.Lf).Where(Function(L) L.Contains("BH1") And Not L.Contains("Geology")).Select(Function(L) L.Split({" "c}, StringSplitOptions.RemoveEmptyEntries).Last))
+                   End Function
+        Assert.True(Threading.SpinWait.SpinUntil(Function() Rows() = "SST,SH,SST", 30000), Rows())
+    End Sub
+
+    <Fact>
     Public Sub ViewOptionsChangeTheGrid()
         Dim Grid = OpenGeology()
         Dim Size = Grid.DataGridView1.Font.Size
