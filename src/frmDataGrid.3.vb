@@ -311,7 +311,10 @@ Partial Public Class frmDataGrid
     Private Sub frmDataGrid_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' The grid is bound to bindingSource1 after GetData sets the source's DataSource, so
-            ' the grid makes its columns from the filled table.
+            ' the grid makes its columns from the filled table. The edit mode is set first: bound
+            ' in the designer's EditOnEnter, the grid would edit its first cell and commit it,
+            ' unchanged, as a changed value when the form is shown.
+            DataGridView1.EditMode = DataGridViewEditMode.EditOnKeystroke
             GetData(SQLstring)
             DataGridView1.DataSource = bindingSource1
             DataGridView1.AutoResizeColumnHeadersHeight()
@@ -324,7 +327,6 @@ Partial Public Class frmDataGrid
                 .ForeColor = Color.Brown
             End With
             DataGridView1.AlternatingRowsDefaultCellStyle = alternatingCellStyle
-            DataGridView1.EditMode = DataGridViewEditMode.EditOnKeystroke
             DataGridView1.AllowUserToOrderColumns = True
             ' View-only grids hide every button that would change or save data.
             If booViewOnly Then

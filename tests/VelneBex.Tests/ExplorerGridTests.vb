@@ -388,6 +388,12 @@ Public Class ExplorerGridTests
     End Sub
 
     <Fact>
+    Public Sub AnUntouchedDatasheetClosesWithoutAsking()
+        Dim Grid = OpenGeology()
+        Assert.Empty(Answering(Sub() Grid.Close()))
+    End Sub
+
+    <Fact>
     Public Sub ViewOptionsChangeTheGrid()
         Dim Grid = OpenGeology()
         Dim Size = Grid.DataGridView1.Font.Size
