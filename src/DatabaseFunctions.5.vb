@@ -20,6 +20,7 @@ Partial Module DatabaseFunctions
 
             Dim Sqlstring As String = "DELETE * FROM " & fPar(TableName) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "' AND "
             Sqlstring = Sqlstring & fPar(DepthFromFieldName) & ">=" & DepthFrom & " AND " & fPar(DepthToFieldName) & "<=" & DepthTo & ";"
+            If CurrentDBType <> "MSAccess" Then Sqlstring = Replace(Sqlstring, "DELETE * FROM", "DELETE FROM")
             Debug.Print(Sqlstring)
             ExecuteSQL(Sqlstring, False, False, Nothing, Nothing)
 

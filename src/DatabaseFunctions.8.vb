@@ -78,6 +78,7 @@ Partial Module DatabaseFunctions
             If EmbedDocuments Then
 ' First delete any record with the same document alias
                 sqlstring = "DELETE * from Documents WHERE Documents." & fPar(ProjectFieldName) & " = " & ParamMarker(0) & " AND  Documents.DocumentName = " & ParamMarker(1) & " ;"
+                If CurrentDBType <> "MSAccess" Then sqlstring = Replace(sqlstring, "DELETE * from", "DELETE FROM")
                 Try
                     ExecuteParameterSQL(sqlstring, CurrentProject, DocumentAlias)
                 Catch ex As Exception

@@ -29,6 +29,10 @@ Partial Class DiaGantt
         Me.Label2 = New System.Windows.Forms.Label
         Me.cboDateFrom = New System.Windows.Forms.ComboBox
         Me.cboDateTo = New System.Windows.Forms.ComboBox
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.cboProject = New System.Windows.Forms.ComboBox
+        Me.cboLabelField = New System.Windows.Forms.ComboBox
         Me.TableLayoutPanel1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -40,7 +44,7 @@ Partial Class DiaGantt
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
-        Me.TableLayoutPanel1.Location = New System.Drawing.Point(156, 73)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(156, 127)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 1
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
@@ -69,7 +73,7 @@ Partial Class DiaGantt
         'Label1
         '
         Me.Label1.AutoSize = True
-        Me.Label1.Location = New System.Drawing.Point(12, 15)
+        Me.Label1.Location = New System.Drawing.Point(12, 69)
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(77, 13)
         Me.Label1.Text = "Date Started :"
@@ -77,7 +81,7 @@ Partial Class DiaGantt
         'Label2
         '
         Me.Label2.AutoSize = True
-        Me.Label2.Location = New System.Drawing.Point(12, 42)
+        Me.Label2.Location = New System.Drawing.Point(12, 96)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(90, 13)
         Me.Label2.Text = "Date Completed :"
@@ -85,18 +89,50 @@ Partial Class DiaGantt
         'cboDateFrom
         '
         Me.cboDateFrom.FormattingEnabled = True
-        Me.cboDateFrom.Location = New System.Drawing.Point(110, 12)
+        Me.cboDateFrom.Location = New System.Drawing.Point(110, 66)
         Me.cboDateFrom.Name = "cboDateFrom"
         Me.cboDateFrom.Size = New System.Drawing.Size(192, 21)
-        Me.cboDateFrom.TabIndex = 0
+        Me.cboDateFrom.TabIndex = 2
         '
         'cboDateTo
         '
         Me.cboDateTo.FormattingEnabled = True
-        Me.cboDateTo.Location = New System.Drawing.Point(110, 39)
+        Me.cboDateTo.Location = New System.Drawing.Point(110, 93)
         Me.cboDateTo.Name = "cboDateTo"
         Me.cboDateTo.Size = New System.Drawing.Size(192, 21)
-        Me.cboDateTo.TabIndex = 1
+        Me.cboDateTo.TabIndex = 3
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Location = New System.Drawing.Point(12, 15)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(46, 13)
+        Me.Label3.Text = "Project :"
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.Location = New System.Drawing.Point(12, 42)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(68, 13)
+        Me.Label4.Text = "Label Field :"
+        '
+        'cboProject
+        '
+        Me.cboProject.FormattingEnabled = True
+        Me.cboProject.Location = New System.Drawing.Point(110, 12)
+        Me.cboProject.Name = "cboProject"
+        Me.cboProject.Size = New System.Drawing.Size(192, 21)
+        Me.cboProject.TabIndex = 0
+        '
+        'cboLabelField
+        '
+        Me.cboLabelField.FormattingEnabled = True
+        Me.cboLabelField.Location = New System.Drawing.Point(110, 39)
+        Me.cboLabelField.Name = "cboLabelField"
+        Me.cboLabelField.Size = New System.Drawing.Size(192, 21)
+        Me.cboLabelField.TabIndex = 1
         '
         'DiaGantt
         '
@@ -104,7 +140,11 @@ Partial Class DiaGantt
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.Cancel_Button
-        Me.ClientSize = New System.Drawing.Size(314, 114)
+        Me.ClientSize = New System.Drawing.Size(314, 168)
+        Me.Controls.Add(Me.cboLabelField)
+        Me.Controls.Add(Me.cboProject)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.cboDateTo)
         Me.Controls.Add(Me.cboDateFrom)
         Me.Controls.Add(Me.Label2)
@@ -129,5 +169,9 @@ Partial Class DiaGantt
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents cboDateFrom As System.Windows.Forms.ComboBox
     Friend WithEvents cboDateTo As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cboProject As System.Windows.Forms.ComboBox
+    Friend WithEvents cboLabelField As System.Windows.Forms.ComboBox
 
 End Class

@@ -16,11 +16,16 @@ Public Class DiaGantt
     End Property
 
     Private Sub DiaGantt_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        AddProjectsToCombo(cboProject, False, Project)
+        AddFieldNamesAsItems(cboLabelField, BoreholeTableName)
+        cboLabelField.Text = LabelField
         AddFieldNamesAsItems(cboDateFrom, BoreholeTableName)
         AddFieldNamesAsItems(cboDateTo, BoreholeTableName)
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        Project = cboProject.Text
+        LabelField = cboLabelField.Text
         DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub

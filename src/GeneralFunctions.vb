@@ -285,8 +285,11 @@ Partial Module GeneralFunctions
         ' CInt rounds the digit count of the integer part. For 3.14159 with 3 digits, Log10 is
         ' 0.497, +1 gives 1.497, CInt gives 1, and the value rounds to 2 decimals: 3.14. For
         ' 0.012345 with 2 digits it rounds to 3 decimals: 0.012. Zero gives Log10 of negative
-        ' infinity, which CInt cannot convert. Math.Round accepts only 0 to 15 decimals.
-        SigFig = New Decimal(Math.Round(number, digits - CInt(Math.Log10(Math.Abs(number)) + 1.0)))
+        ' infinity, which CInt cannot convert. Math.Round accepts only 0 to 15 decimals, so a
+        ' negative count rounds to tens, hundreds and so on: SigFig(1234, 3) gives 1230.
+        Dim Decimals As Integer = digits - CInt(Math.Log10(Math.Abs(number)) + 1.0)
+        If Decimals < 0 Then Return New Decimal(Math.Round(number / 10 ^ -Decimals) * 10 ^ -Decimals)
+        SigFig = New Decimal(Math.Round(number, Decimals))
     End Function
     Public Function ColourBlend(ByVal Colour1 As Color, ByVal Colour2 As Color) As Color
         Try

@@ -23,13 +23,13 @@ Partial Public Class frmDataGrid
                 Dim cell As DataGridViewCell
                 For iCol = 0 To DataGridView1.ColumnCount - 1
                     cell = DataGridView1.Item(iCol, e.RowIndex)
-                    If DataGridView1.Columns.Item(cell.ColumnIndex).Name = "DateModified" Then
+                    If UCase(DataGridView1.Columns.Item(cell.ColumnIndex).Name) = "DATEMODIFIED" Then
                         ' The timestamp is only written when its text differs. Writing a cell
                         ' raises CellValueChanged again, so the repeat call within the same second
                         ' stops here.
                         If cell.Value.ToString <> Now.ToString Then cell.Value = Now()
                     End If
-                    If DataGridView1.Columns.Item(cell.ColumnIndex).Name = "ModifiedBy" Then
+                    If UCase(DataGridView1.Columns.Item(cell.ColumnIndex).Name) = "MODIFIEDBY" Then
                         If cell.Value.ToString <> Environment.UserName Then cell.Value = Environment.UserName
                     End If
                     If DataGridView1.Columns.Item(cell.ColumnIndex).GetType.ToString = "System.DBNull" Then

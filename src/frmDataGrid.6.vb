@@ -289,10 +289,11 @@ Partial Public Class frmDataGrid
             ' divide total number of rows by the rows per page to get 
             ' the number of pages to print
             Dim pageNumOfRows As Long
-            ' Rows times line height, divided by the usable page height, plus one. For example,
-            ' 110 rows of 12 points over 600 points gives 2.2 + 1 = 3.2, and assigning it to a
-            ' Long rounds this to 3.
-            pageNumOfRows = (rowcnt) * e.Graphics.MeasureString("XX", DetailFont).Height / DetailPageHeight + 1
+            ' A page holds the whole rows that fit under its headers, as they are drawn below:
+            ' 130 rows at 44 a page give 3 pages.
+            Dim RowHeight As Double = e.Graphics.MeasureString("XX", DetailFont).Height
+            Dim RowsPerPage As Integer = Int(DetailPageHeight / RowHeight)
+            pageNumOfRows = Math.Max(1, Math.Ceiling(rowcnt / RowsPerPage))
 
             'get column widths
             Dim colWidth(colcnt) As Double
@@ -343,8 +344,6 @@ Partial Public Class frmDataGrid
             Next
 
             ' This page's rows go under the column headers, one line of the detail font each.
-            Dim RowHeight As Double = e.Graphics.MeasureString("XX", DetailFont).Height
-            Dim RowsPerPage As Integer = Int(DetailPageHeight / RowHeight)
             Dim RowNo As Integer
             For RowNo = (CurrentPageNo - 1) * RowsPerPage To Math.Min(CurrentPageNo * RowsPerPage, rowcnt) - 1
                 Dim intrightmargin As Double = 0

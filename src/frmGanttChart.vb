@@ -145,11 +145,11 @@ Public Class frmGanttChart
             Date.TryParse("2099-aug-01", StartDate)
             'Read the Project From the Table and Cast the Data TYpes
             Dim StartTime As Integer = 0
-            ' Rows are filtered on CurrentProject with single quotes doubled. Sorting by the start
+            ' Rows are filtered on the chart's project with single quotes doubled. Sorting by the start
             ' date adds tasks in start order.
             Dim SQL As String = "SELECT " & fPar(ProjectFieldName) & "," & fPar(_LabelField) & "," & fPar(DateStartedFieldValue) & "," & fPar(DateCompletedFieldValue) &
                 " FROM " & fPar(BoreholeTableName) &
-                " WHERE " & fPar(ProjectFieldName) & " ='" & Replace(CurrentProject, "'", "''") & "' " &
+                " WHERE " & fPar(ProjectFieldName) & " ='" & Replace(ProjectValue, "'", "''") & "' " &
                 "ORDER BY " & fPar(ProjectFieldName) & ", " & fPar(DateStartedFieldValue) & ";"
             Dim TheList As New List(Of String)
             Dim TheDBConnection As New MyDBConnection
@@ -307,7 +307,7 @@ Public Class frmGanttChart
         Try
             ' This matches the task by its label text. Only the first matching row is shown.
             Dim SQL As String = "SELECT * FROM " & fPar(BoreholeTableName) &
-                " WHERE " & fPar(ProjectFieldName) & " ='" & Replace(CurrentProject, "'", "''") & "' " &
+                " WHERE " & fPar(ProjectFieldName) & " ='" & Replace(ProjectValue, "'", "''") & "' " &
                 "AND " & fPar(_LabelField) & " = " & "'" & Replace(e.Task.Name, "'", "''") & "';"
             Dim TheDBConnection As New MyDBConnection
             DataGridView1.RowHeadersVisible = False

@@ -264,4 +264,16 @@ Public Class AssayQCTests
         Answering(Sub() Falling.ToolStripMenuRMA.PerformClick())
         Assert.Equal("RMA Line : y=-0.95x + 2.11", Falling.GraphRanges(2).Name)
     End Sub
+
+    <Fact>
+    Public Sub EquationsOfPairsInTheHundredsAreShownAndDrawn()
+        Prepare()
+        Run(Db, "UPDATE AssayResults SET Au = Au * 2000 WHERE Au NOT LIKE '<%'")
+        Dim Graph = DuplicatesGraph(Forms.DatabaseExplorer.XYGraphToolStripMenuItem)
+        Assert.Empty(Answering(Sub()
+                                   Graph.AddRegressionLineToolStripMenuItem.PerformClick()
+                                   Graph.ToolStripMenuRMA.PerformClick()
+                               End Sub))
+        Assert.Equal({"Regression : y=0.8x + 533.27 r2 = 0.975", "RMA Line : y=0.81x + 516.69"}, Graph.GraphRanges.Skip(2).Select(Function(r) r.Name))
+    End Sub
 End Class

@@ -276,23 +276,33 @@ Public Class CompositesToolsTests
                          End Sub)
     End Function
 
-    <Theory>
-    <InlineData(False)>
-    <InlineData(True)>
-    Public Sub L1_L3_AddViewAndDeleteABoreholeDocument(Embed As Boolean)
+    ''' <summary>Opens vbt_comp with the borehole P1/BH1, documents embedded or not as Embed says.</summary>
+    Private Shared Sub OpenWithBH1(ByVal Embed As Boolean)
         OpenStructuredDatabase()
         Run(DB, "INSERT INTO collar (Project, hole_id, max_depth) VALUES ('P1','BH1',10)")
         ReopenExplorer()
         EmbedDocuments = Embed
+    End Sub
+
+    ''' <summary>Adds Document under the tree node at Node with Add New Image, choosing the file and pressing OK as the user does.</summary>
+    Private Shared Function AddDocument(ByVal Document As String, ByVal ParamArray Node() As String) As List(Of String)
+        Return Answering(Sub()
+                             ClickNode(Node)
+                             Forms.DatabaseExplorer.AddNewImageToolStripMenuItem.PerformClick()
+                         End Sub, Sub(W)
+                                      If W.Text = "Import Image" Then ChooseFile(W, Document)
+                                      If W.Text = "Import Document Reference" Then Press(W, "OK")
+                                  End Sub)
+    End Function
+
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub L1_L3_AddViewAndDeleteABoreholeDocument(Embed As Boolean)
+        OpenWithBH1(Embed)
         Dim Document = Path.Combine(Path.GetTempPath, "vbt_comp_log.txt")
         File.WriteAllText(Document, "core log")
-        Dim Messages = Answering(Sub()
-                                     ClickNode("Projects", "P1", "Boreholes", "BH1", "Documents")
-                                     Forms.DatabaseExplorer.AddNewImageToolStripMenuItem.PerformClick()
-                                 End Sub, Sub(W)
-                                              If W.Text = "Import Image" Then ChooseFile(W, Document)
-                                              If W.Text = "Import Document Reference" Then Press(W, "OK")
-                                          End Sub)
+        Dim Messages = AddDocument(Document, "Projects", "P1", "Boreholes", "BH1", "Documents")
         Dim Name As String = Run(DB, "SELECT DocumentName FROM Documents WHERE Project='P1' AND hole_id='BH1' AND DocumentPath='" & Document & "'")
         Assert.NotNull(Name)
         If Embed Then File.Delete(Document)
@@ -304,6 +314,17 @@ Public Class CompositesToolsTests
         Assert.Equal({"Import Image", "Import Document Reference"}, Messages)
         Assert.Equal("core log", File.ReadAllText(Document))
         Assert.Equal(0L, Run(DB, "SELECT COUNT(*) FROM Documents"))
+    End Sub
+
+    <Fact>
+    Public Sub L1_ADocumentAddedAgainUnderItsNameReplacesTheFirst()
+        OpenWithBH1(True)
+        Dim Document = Path.Combine(Path.GetTempPath, "vbt_comp_log.txt")
+        For Each Content In {"first log", "second log"}
+            File.WriteAllText(Document, Content)
+            AddDocument(Document, "Projects", "P1", "Boreholes", "BH1", "Documents")
+        Next
+        Assert.Equal("second log", Run(DB, "SELECT GROUP_CONCAT(CAST(EmbeddedDocument AS CHAR)) FROM Documents"))
     End Sub
 
     <Fact>
@@ -484,20 +505,11 @@ Public Class CompositesToolsTests
 
     <Fact>
     Public Sub L1_AddProjectAndLabResultsDocuments()
-        OpenStructuredDatabase()
-        Run(DB, "INSERT INTO collar (Project, hole_id, max_depth) VALUES ('P1','BH1',10)")
-        ReopenExplorer()
-        EmbedDocuments = False
+        OpenWithBH1(False)
         Dim Document = Path.Combine(Path.GetTempPath, "vbt_comp_report.txt")
         File.WriteAllText(Document, "lab report")
         For Each Folder In {({"Projects", "P1", "Documents"}), ({"Projects", "P1", "Assay Results", "Laboratory Result Files"})}
-            Answering(Sub()
-                          ClickNode(Folder)
-                          Forms.DatabaseExplorer.AddNewImageToolStripMenuItem.PerformClick()
-                      End Sub, Sub(W)
-                                   If W.Text = "Import Image" Then ChooseFile(W, Document)
-                                   If W.Text = "Import Document Reference" Then Press(W, "OK")
-                               End Sub)
+            AddDocument(Document, Folder)
         Next
         Assert.Equal(2L, Run(DB, "SELECT COUNT(*) FROM Documents WHERE Project='P1' AND hole_id IN ('P1','Laboratory Result Files')"))
     End Sub

@@ -16,7 +16,7 @@ Public Class ExplorerGridTests
     Private Shared Function OpenExplorer() As List(Of String)
         OpenTestDatabase("vbt_grid")
         For Each Statement In {"CREATE TABLE collar (Project VARCHAR(100), hole_id VARCHAR(100), x DOUBLE, y DOUBLE, z DOUBLE, max_depth DOUBLE, DateModified DATETIME, ModifiedBy VARCHAR(100), PRIMARY KEY (Project, hole_id))",
-                         "CREATE TABLE Geology (Project VARCHAR(100), hole_id VARCHAR(100), depth_from DOUBLE, depth_to DOUBLE, rocktype VARCHAR(255), DateModified DATETIME, ModifiedBy VARCHAR(100), PRIMARY KEY (Project, hole_id, depth_from))",
+                         "CREATE TABLE Geology (Project VARCHAR(100), hole_id VARCHAR(100), depth_from DOUBLE, depth_to DOUBLE, rocktype VARCHAR(255), datemodified DATETIME, modifiedby VARCHAR(100), PRIMARY KEY (Project, hole_id, depth_from))",
                          "CREATE TABLE AssayResults (Project VARCHAR(100), samp_id VARCHAR(100), type VARCHAR(100), batch VARCHAR(100))",
                          "CREATE TABLE ValidationErrors (Project VARCHAR(255), hole_id VARCHAR(255), Error VARCHAR(255))",
                          "CREATE TABLE LoggingCodes (Type VARCHAR(100), Code VARCHAR(100), Description VARCHAR(255), PRIMARY KEY (Type, Code))",
@@ -221,7 +221,7 @@ Public Class ExplorerGridTests
         Assert.Empty(Shown)
         Assert.Equal("GRN", Run("vbt_grid", "SELECT rocktype FROM Geology WHERE depth_from = 0"))
         Assert.Equal(Environment.UserName, Run("vbt_grid", "SELECT ModifiedBy FROM Geology WHERE depth_from = 0"))
-        Assert.Equal(1L, Run("vbt_grid", "SELECT COUNT(*) FROM Geology WHERE DateModified IS NOT NULL"))
+        Assert.Equal(1L, Run("vbt_grid", "SELECT COUNT(*) FROM Geology WHERE DATE(DateModified) = CURDATE()"))
     End Sub
 
     <Fact>
@@ -353,9 +353,8 @@ Public Class ExplorerGridTests
         Assert.True(String.IsNullOrEmpty(Grid.DataGridView1.Item("depth_to", 2).ErrorText))
     End Sub
 
-    <Fact>
-    Public Sub PrintPreviewShowsTheGrid()
-        Dim Grid = OpenGeology()
+    ''' <summary>Shows the grid's print preview and returns the number of pages it holds.</summary>
+    Private Shared Function PreviewPages(ByVal Grid As frmDataGrid) As Integer
         Dim Pages As Array = Nothing
         Dim Shown = Answering(Sub() Grid.PrintPreviewToolStripMenuItem.PerformClick(),
                               Sub(W)
@@ -363,12 +362,26 @@ Public Class ExplorerGridTests
                                   Pages = GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Grid.PrintPreviewDialog1.PrintPreviewControl)
                               End Sub)
         Assert.Equal({Grid.PrintPreviewDialog1.Text}, Shown)
-        Assert.Equal(1, Pages.Length)
+        Return Pages.Length
+    End Function
+
+    <Fact>
+    Public Sub PrintPreviewShowsTheGrid()
+        Dim Grid = OpenGeology()
+        Assert.Equal(1, PreviewPages(Grid))
         Dim Pdfs = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Dim Before = If(IO.Directory.Exists(Pdfs), IO.Directory.GetFiles(Pdfs).Length, 0)
         Assert.Equal({"Print"}, Answering(Sub() Grid.PrintToolStripMenuItem.PerformClick(), Sub(W) W.AcceptButton.PerformClick()))
         Assert.True(Threading.SpinWait.SpinUntil(Function() IO.Directory.Exists(Pdfs) AndAlso IO.Directory.GetFiles(Pdfs).Length > Before, 30000))
         Assert.Equal({"Page Setup"}, Answering(Sub() Grid.PageSetupToolStripMenuItem.PerformClick()))
+    End Sub
+
+    <Fact>
+    Public Sub A128RowGridPrintsOnThreePages()
+        OpenExplorer()
+        Run("vbt_grid", "INSERT INTO Geology (Project, hole_id, depth_from, depth_to) SELECT 'P1', 'BH1', seq, seq + 1 FROM seq_10_to_134")
+        Click("Projects\P1\Boreholes\BH1\Datasheets")
+        Assert.Equal(3, PreviewPages(DoubleClick("Projects\P1\Boreholes\BH1\Datasheets\Geology")))
     End Sub
 
     <Fact>
@@ -416,7 +429,7 @@ Public Class ExplorerGridTests
                                                                                    Forms.Listbox_reorderable.butUp.PerformClick()
                                                                                    Forms.Listbox_reorderable.OK_Button.PerformClick()
                                                                                End Sub)
-        Assert.Equal("Project,hole_id,depth_from,depth_to,rocktype,DateModified,ModifiedBy", Listed)
+        Assert.Equal("Project,hole_id,depth_from,depth_to,rocktype,datemodified,modifiedby", Listed)
     End Sub
 
     <Fact>

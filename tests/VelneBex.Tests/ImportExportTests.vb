@@ -217,6 +217,27 @@ Public Class ImportExportTests
         Assert.Equal("Sand", Run(Db, "SELECT GROUP_CONCAT(rock) FROM lith WHERE hole_id = 'BH1'"))
         Assert.Equal("90", Run(Db, "SELECT GROUP_CONCAT(azimuth) FROM survey WHERE hole_id = 'BH1'"))
     End Sub
+
+    <Fact>
+    Public Sub F2_MergeIntoAnIntervalTableReplacesTheIntervalsTheFileCovers()
+        NewDatabase()
+        Dim FileName = Path.Combine(Work, "BH1.bxf")
+        Run(Db, "ALTER TABLE lith ADD PRIMARY KEY (Project, hole_id, depth_from)")
+        ExportBH1(FileName)
+        Run(Db, "UPDATE lith SET rock = 'Changed'")
+        Run(Db, "INSERT INTO lith (Project, hole_id, depth_from, depth_to, rock) VALUES ('P1', 'BH1', 5, 6, 'Extra')")
+        Dim Shown = Answering(Sub()
+                                  Forms.frmBXFImport.FilePath = FileName
+                                  Forms.frmBXFImport.MdiParent = Forms.frmVelneBex
+                                  Forms.frmBXFImport.Show()
+                                  For Each Row As DataGridViewRow In Forms.frmBXFImport.dgvTables.Rows
+                                      Row.Cells(2).Value = "Merge"
+                                  Next
+                                  Forms.frmBXFImport.btImport.PerformClick()
+                              End Sub)
+        Assert.Contains(": Complete import of BH1", Shown.Single)
+        Assert.Equal("Sand,Extra", Run(Db, "SELECT GROUP_CONCAT(rock ORDER BY depth_from) FROM lith WHERE hole_id = 'BH1'"))
+    End Sub
     ''' <summary>Fills in a Mono file dialog with FileName and presses Save, as a user would (its create/overwrite prompts, which a timer tick cannot answer, are taken as yes).</summary>
     Private Shared Sub ChooseFile(Dialog As FileDialog, FileName As String)
         If TypeOf Dialog Is SaveFileDialog Then

@@ -190,16 +190,29 @@ Public Class MapLogGanttTests
     End Sub
 
     <Fact>
-    Public Sub GanttOfAProjectWithNoDrillingDatesSaysSoAndWithNoProjectAsksOnce()
+    Public Sub GanttOfAProjectWithNoDrillingDatesSaysSoAndWithNoProjectLetsOneBeChosen()
         MakeDatabase()
         CurrentProject = "P9"
         Dim Shown = Answering(Sub() Forms.DatabaseExplorer.GanToolStripMenuItem.PerformClick())
         Application.OpenForms.OfType(Of frmGanttChart).Last.Close()
         Assert.EndsWith(" Gantt Chart", Shown.Single)
         CurrentProject = ""
-        Shown = Answering(Sub() Forms.DatabaseExplorer.GanToolStripMenuItem.PerformClick())
-        Application.OpenForms.OfType(Of frmGanttChart).Last.Close()
+        Dim Offered = ""
+        Shown = Answering(Sub() Forms.DatabaseExplorer.GanToolStripMenuItem.PerformClick(),
+                          Sub(W)
+                              Dim Setup = TryCast(W, DiaGantt)
+                              If Setup Is Nothing Then Return
+                              Offered = Setup.cboLabelField.Text & ":" & String.Join(",", Setup.cboProject.Items.Cast(Of String))
+                              Setup.cboProject.Text = "P1"
+                              Setup.cboDateFrom.Text = "datestarted"
+                              Setup.cboDateTo.Text = "datecompleted"
+                              Setup.OK_Button.PerformClick()
+                          End Sub)
+        Dim Gantt = Application.OpenForms.OfType(Of frmGanttChart).Last
+        Gantt.Close()
         Assert.Equal({"Gantt Chart Setup"}, Shown)
+        Assert.Equal("hole_id:P1,P2", Offered)
+        Assert.Equal({"H1", "H2"}, Field(Of ProjectManager)(Gantt.Chart1, "Manager").Tasks.Select(Function(Bar) Bar.Name))
     End Sub
 
     <Fact>
