@@ -558,13 +558,14 @@ Partial Public Class DatabaseExplorer
         OpenFileDialog1.DefaultExt = "*.bxf"
         OpenFileDialog1.FileName = ""
         OpenFileDialog1.ShowDialog()
-        ' Several files may be picked. Each one is passed in turn to the shared import form, and
-        ' empty names are skipped.
+        ' Several files may be picked. Each one gets an import form of its own, and empty names
+        ' are skipped.
         For Each DataFileName As String In OpenFileDialog1.FileNames
             If DataFileName <> "" Then
-                frmBXFImport.FilePath = DataFileName
-                frmBXFImport.MdiParent = frmVelneBex
-                frmBXFImport.Show()
+                Dim ImportForm As New frmBXFImport
+                ImportForm.FilePath = DataFileName
+                ImportForm.MdiParent = frmVelneBex
+                ImportForm.Show()
             End If
         Next
     End Sub

@@ -56,6 +56,7 @@ Partial Module DatabaseFunctions
                     ExecuteSQL(Sqlstring, False, False, Nothing, Nothing)
                     Sqlstring = "SELECT * INTO " & fPar(NewTableName) & " FROM " & fPar(TableName) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "' AND "
                     Sqlstring = Sqlstring & fPar(DepthFromFieldName) & "=" & cDepthFrom & " AND " & fPar(DepthToFieldName) & "=" & DepthFrom & ";"
+                    If CurrentDBType = "MySQL" Then Sqlstring = Replace(Sqlstring, "SELECT * INTO " & fPar(NewTableName) & " FROM", "CREATE TABLE " & fPar(NewTableName) & " SELECT * FROM")
                     Debug.Print(Sqlstring)
                     ExecuteSQL(Sqlstring, False, False, Nothing, Nothing)
                     Sqlstring = "UPDATE " & fPar(NewTableName) & " SET " & fPar(DepthFromFieldName) & " = " & DepthTo & "," & fPar(DepthToFieldName) & " = " & cDepthTo

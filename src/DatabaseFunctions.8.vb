@@ -76,11 +76,11 @@ Partial Module DatabaseFunctions
             If Not CheckIfTableExists("Documents") Then CreateDocumentTable(True)
             If Not CheckIfFieldExists("Documents", "EmbeddedDocument") Then AddField("Documents", "EmbeddedDocument", "OLEOBJECT", True, True, False)
             If EmbedDocuments Then
-' First delete any record with the same document alias
-                sqlstring = "DELETE * from Documents WHERE Documents." & fPar(ProjectFieldName) & " = " & ParamMarker(0) & " AND  Documents.DocumentName = " & ParamMarker(1) & " ;"
+' First delete any record of this borehole with the same document alias
+                sqlstring = "DELETE * from Documents WHERE Documents." & fPar(ProjectFieldName) & " = " & ParamMarker(0) & " AND Documents." & fPar(BoreholeFieldName) & " = " & ParamMarker(1) & " AND  Documents.DocumentName = " & ParamMarker(2) & " ;"
                 If CurrentDBType <> "MSAccess" Then sqlstring = Replace(sqlstring, "DELETE * from", "DELETE FROM")
                 Try
-                    ExecuteParameterSQL(sqlstring, CurrentProject, DocumentAlias)
+                    ExecuteParameterSQL(sqlstring, CurrentProject, Borehole, DocumentAlias)
                 Catch ex As Exception
                     Debug.Print(ex.Message)
                 End Try

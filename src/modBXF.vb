@@ -271,7 +271,7 @@ Module modBXF
             bitem_Value = RemoveChars(bitem_Value, "'")
         End If
 
-        If bitem_FieldType = "DATETIME" And CurrentDBType = "MySQL" Then
+        If (bitem_FieldType = "DATETIME" Or bitem_FieldType = "DATE") And CurrentDBType = "MySQL" Then
             bitem_Value = "'" & FormatBXFDateToMySQL(bitem_Value) & "'"
         End If
 
@@ -605,7 +605,7 @@ Module modBXF
                                     value = Nothing
                                 Case "VARCHAR"
                                     exp.WriteLine(dw.GetName(i - 1).ToString & "|" & NumberString(dw(i - 1).ToString) & "|" & dw.GetDataTypeName(i - 1).ToString)
-                                Case "DATETIME"
+                                Case "DATETIME", "DATE"
                                     'DATETIME 
                                     exp.WriteLine(dw.GetName(i - 1).ToString & "|" & ExportDateFormat(dw(i - 1)).ToString & "|" & dw.GetDataTypeName(i - 1).ToString)
                                 Case Else
@@ -728,7 +728,7 @@ Module modBXF
             If FieldTypB = "BIT" Then
                 FieldValB = RemoveChars(FieldValB, "'")
             End If
-            If FieldTypB = "DATETIME" And CurrentDBType = "MySQL" Then
+            If (FieldTypB = "DATETIME" Or FieldTypB = "DATE") And CurrentDBType = "MySQL" Then
                 FieldValB = "'" & FormatBXFDateToMySQL(FieldValB) & "'"
             End If
             If FieldTypB = "DATETIME" And CurrentDBType = "SQL Server" Then

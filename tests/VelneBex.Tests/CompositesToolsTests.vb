@@ -317,14 +317,16 @@ Public Class CompositesToolsTests
     End Sub
 
     <Fact>
-    Public Sub L1_ADocumentAddedAgainUnderItsNameReplacesTheFirst()
+    Public Sub L1_ADocumentAddedAgainUnderItsNameReplacesOnlyThatBoreholes()
         OpenWithBH1(True)
+        Run(DB, "INSERT INTO collar (Project, hole_id, max_depth) VALUES ('P1','BH2',10)")
+        ReopenExplorer()
         Dim Document = Path.Combine(Path.GetTempPath, "vbt_comp_log.txt")
-        For Each Content In {"first log", "second log"}
+        For Each Content In {"BH1 first", "BH2 only", "BH1 second"}
             File.WriteAllText(Document, Content)
-            AddDocument(Document, "Projects", "P1", "Boreholes", "BH1", "Documents")
+            AddDocument(Document, "Projects", "P1", "Boreholes", Content.Split(" "c)(0), "Documents")
         Next
-        Assert.Equal("second log", Run(DB, "SELECT GROUP_CONCAT(CAST(EmbeddedDocument AS CHAR)) FROM Documents"))
+        Assert.Equal("BH1 second,BH2 only", Run(DB, "SELECT GROUP_CONCAT(CAST(EmbeddedDocument AS CHAR) ORDER BY hole_id) FROM Documents"))
     End Sub
 
     <Fact>

@@ -160,9 +160,9 @@ Public Class ImportExportTests
         Next
     End Sub
 
-    ''' <summary>G3 as the menu handler's frmBXFExport does it, for the collar and lith tables of P1/BH1.</summary>
-    Private Shared Function ExportBH1(FileName As String) As List(Of String)
-        Run(Db, "INSERT INTO lith (Project, hole_id, depth_from, depth_to, rock) VALUES ('P1', 'BH1', 0, 1.5, 'Sand')")
+    ''' <summary>G3 as the menu handler's frmBXFExport does it, for the collar, survey and lith tables of P1/BH1, after adding the lith Rows.</summary>
+    Private Shared Function ExportBH1(FileName As String, Optional Rows As String = "('P1', 'BH1', 0, 1.5, 'Sand')") As List(Of String)
+        Run(Db, "INSERT INTO lith (Project, hole_id, depth_from, depth_to, rock) VALUES " & Rows)
         Return Answering(Sub()
                              Forms.frmBXFExport.Project = "P1"
                              Forms.frmBXFExport.Borehole = "BH1"
@@ -226,17 +226,69 @@ Public Class ImportExportTests
         ExportBH1(FileName)
         Run(Db, "UPDATE lith SET rock = 'Changed'")
         Run(Db, "INSERT INTO lith (Project, hole_id, depth_from, depth_to, rock) VALUES ('P1', 'BH1', 5, 6, 'Extra')")
-        Dim Shown = Answering(Sub()
-                                  Forms.frmBXFImport.FilePath = FileName
-                                  Forms.frmBXFImport.MdiParent = Forms.frmVelneBex
-                                  Forms.frmBXFImport.Show()
-                                  For Each Row As DataGridViewRow In Forms.frmBXFImport.dgvTables.Rows
-                                      Row.Cells(2).Value = "Merge"
-                                  Next
-                                  Forms.frmBXFImport.btImport.PerformClick()
-                              End Sub)
-        Assert.Contains(": Complete import of BH1", Shown.Single)
+        Assert.Contains(": Complete import of BH1", ImportFile(FileName, "Merge").Single)
         Assert.Equal("Sand,Extra", Run(Db, "SELECT GROUP_CONCAT(rock ORDER BY depth_from) FROM lith WHERE hole_id = 'BH1'"))
+    End Sub
+
+    ''' <summary>Imports FileName as the menu handler does, with Action on every table; gives the windows shown.</summary>
+    Private Shared Function ImportFile(FileName As String, Action As String) As List(Of String)
+        Return Answering(Sub()
+                             Forms.frmBXFImport.FilePath = FileName
+                             Forms.frmBXFImport.MdiParent = Forms.frmVelneBex
+                             Forms.frmBXFImport.Show()
+                             For Each Row As DataGridViewRow In Forms.frmBXFImport.dgvTables.Rows
+                                 Row.Cells(2).Value = Action
+                             Next
+                             Forms.frmBXFImport.btImport.PerformClick()
+                         End Sub)
+    End Function
+
+    <Fact>
+    Public Sub F2_MergeInsideOneIntervalSplitsIt()
+        NewDatabase()
+        Dim FileName = Path.Combine(Work, "BH1.bxf")
+        ExportBH1(FileName, "('P1', 'BH1', 40, 50, 'Sand'), ('P1', 'BH1', 50, 60, 'Clay')")
+        Run(Db, "DELETE FROM lith")
+        Run(Db, "INSERT INTO lith (Project, hole_id, depth_from, depth_to, rock) VALUES ('P1', 'BH1', 0, 100, 'Rock')")
+        Assert.Equal({"VelneBex: Complete import of BH1"}, ImportFile(FileName, "Merge"))
+        Assert.Equal("0-40 Rock,40-50 Sand,50-60 Clay,60-100 Rock", Run(Db, "SELECT GROUP_CONCAT(CONCAT(depth_from, '-', depth_to, ' ', rock) ORDER BY depth_from) FROM lith"))
+    End Sub
+
+    <Theory>
+    <InlineData("Merge")>
+    <InlineData("Replace")>
+    Public Sub F2_DatesComeBackAsTheyWere(Action As String)
+        NewDatabase()
+        Dim FileName = Path.Combine(Work, "BH1.bxf")
+        Run(Db, "ALTER TABLE lith MODIFY datemodified DATE")
+        Run(Db, "UPDATE collar SET DateStarted = '2019-05-06'")
+        Run(Db, "INSERT INTO survey (project, hole_id, depth, azimuth, dip, DateModified) VALUES ('P1', 'BH1', 0, 90, -90, '2020-01-02')")
+        Run(Db, "INSERT INTO lith (Project, hole_id, depth_from, depth_to, rock, datemodified) VALUES ('P1', 'BH1', 2, 3, 'Clay', '2021-02-03')")
+        ExportBH1(FileName)
+        Run(Db, "UPDATE collar SET DateStarted = NULL")
+        Run(Db, "UPDATE survey SET azimuth = 45, DateModified = NULL")
+        Run(Db, "UPDATE lith SET rock = 'Changed', datemodified = NULL")
+        Assert.Equal("VelneBex: Complete import of BH1", ImportFile(FileName, Action).Last)
+        Assert.Equal("2019-05-06", Run(Db, "SELECT CAST(DateStarted AS CHAR) FROM collar WHERE hole_id = 'BH1'"))
+        Assert.Equal("90 2020-01-02", Run(Db, "SELECT GROUP_CONCAT(CONCAT_WS(' ', azimuth, DateModified)) FROM survey WHERE hole_id = 'BH1'"))
+        Assert.Equal("Sand,Clay 2021-02-03", Run(Db, "SELECT GROUP_CONCAT(CONCAT_WS(' ', rock, datemodified) ORDER BY depth_from) FROM lith WHERE hole_id = 'BH1'"))
+    End Sub
+
+    <Fact>
+    Public Sub F2_TwoFilesPickedAtOnceAreBothImported()
+        NewDatabase()
+        Dim FileName = Path.Combine(Work, "BH1.bxf")
+        ExportBH1(FileName)
+        File.WriteAllText(Path.Combine(Work, "BH2.bxf"), File.ReadAllText(FileName).Replace("BH1", "BH2"))
+        Run(Db, "DELETE FROM lith")
+        Dim Shown = Answering(Sub()
+                                  Forms.DatabaseExplorer.BoreholeFromFileToolStripMenuItem.PerformClick()
+                                  For Each Import In Application.OpenForms.OfType(Of frmBXFImport).ToList
+                                      Import.btImport.PerformClick()
+                                  Next
+                              End Sub, Sub(Window) If Window.Text = "Import borehole from .bxf" Then ChooseFile(Forms.DatabaseExplorer.OpenFileDialog1, """" & FileName & """ """ & Path.Combine(Work, "BH2.bxf") & """"))
+        Assert.Equal({"Import borehole from .bxf", "VelneBex: Complete import of BH1", "VelneBex: Complete import of BH2"}, Shown)
+        Assert.Equal("BH1 Sand,BH2 Sand", Run(Db, "SELECT GROUP_CONCAT(CONCAT(hole_id, ' ', rock) ORDER BY hole_id) FROM lith"))
     End Sub
     ''' <summary>Fills in a Mono file dialog with FileName and presses Save, as a user would (its create/overwrite prompts, which a timer tick cannot answer, are taken as yes).</summary>
     Private Shared Sub ChooseFile(Dialog As FileDialog, FileName As String)
