@@ -134,7 +134,7 @@ Module CoalWashFunctions
                 Dta.Close()
                 convconn.Dispose()
             Else
-                Dim frac As Double
+                Dim frac As Decimal
                 For frac = FracFrom To FracTo Step FracStep
                     WashFractionCount = WashFractionCount + 1
                     ReDim Preserve WashFractionArray(WashFractionCount)
@@ -292,6 +292,7 @@ Module CoalWashFunctions
 
         ' creates normalised fractions for raw data from samples between the chosen depths ( a table defined sampleNumber intervals)
         Dim depthfrom, depthto, rawrd As Double
+        Dim convconn As MyDBConnection = Nothing
         Try
             NormaliseFractions = True
             GetFieldNamesArray()
@@ -334,7 +335,7 @@ Module CoalWashFunctions
             Dim col2, Col1 As Long
             Dim frac, fld As Integer
             Dim NextItem As Object
-            Dim convconn As New MyDBConnection
+            convconn = New MyDBConnection
             Dim MyCommand = convconn.Connection.CreateCommand()
 
             MyCommand.CommandText = sql_str
@@ -444,6 +445,7 @@ Label1:
             If Not EndOFFractions Then GoTo Label1
             convconn.Dispose()
         Catch ex As Exception
+            If convconn IsNot Nothing Then convconn.Dispose()
             If ex.Message <> "No data exists for the row/column." Then
                 FormatError(ex)
                 NormaliseFractions = False
@@ -464,7 +466,7 @@ Label1:
             prefix = CStr(ProductNumber) & "_"
             SQl_str = "UPDATE " & fPar(Tablename) & " SET "
             For fldname = 6 To 14
-                If NullSafeString(Washdata(FractionCount + ProductNumber, fldname), "Null") <> "Null" And Washdata(FractionCount + ProductNumber, fldname).ToString <> "-99" Then
+                If NullSafeString(Washdata(FractionCount + ProductNumber, fldname), "Null") <> "Null" AndAlso Washdata(FractionCount + ProductNumber, fldname).ToString <> "-99" Then
                     SQl_str = SQl_str & fPar(Tablename) & "." & prefix & FieldNamesArray(fldname) & " = " & Format(Washdata(FractionCount + ProductNumber, fldname), WashFieldFormat(fldname)) & ","
                 End If
             Next
@@ -754,7 +756,7 @@ Exit1:
             Dim sql_str As String
 
             Dim Fractions As Decimal()
-            Dim frac1 As Double
+            Dim frac1 As Decimal
             For frac1 = FracFrom To FracTo Step FracStep
                 numfracs = numfracs + 1
                 ReDim Preserve Fractions(numfracs)
@@ -817,10 +819,11 @@ Exit1:
                     ' interval's raw RD. It stays 0 when no defaults are read.
                     depth = Dta.Item(2)
                     fldno = Col + 3
-                    ' Only non-null values are copied, so a null leaves whatever the cell already
-                    ' held.
+                    ' Only non-null values are copied, and a null clears the cell.
                     If NullSafeString(Dta.Item(Col), "Null") <> "Null" Then
                         Washdata(rowsofdefaults, fldno) = Dta.Item(Col)
+                    Else
+                        Washdata(rowsofdefaults, fldno) = Nothing
                     End If
                 Next
             Loop
@@ -946,6 +949,7 @@ Exit1:
                     TMicroGrowth = Dta.Item(5)
                     For wash = 0 To 14
                         fractions(wash) = 0
+                        fractionnull(wash) = False
                     Next
                 End If
 
@@ -967,7 +971,7 @@ Exit1:
 
             Loop
             ' This writes the last group, because no later change of wash value closes it.
-            WriteComposite(Project, Borehole, CompZone, compfrom, compto, (tot / length), depfr, (tcv / tot), (fractions(8) / tcv), (fractions(9) / tcv), (fractions(10) / tcv), (fractions(11) / tcv), (fractions(12) / tcv), (fractions(13) / tcv), (fractions(14) / tcv), compField, fractionnull)
+            If first = False Then WriteComposite(Project, Borehole, CompZone, compfrom, compto, (tot / length), depfr, (tcv / tot), (fractions(8) / tcv), (fractions(9) / tcv), (fractions(10) / tcv), (fractions(11) / tcv), (fractions(12) / tcv), (fractions(13) / tcv), (fractions(14) / tcv), compField, fractionnull)
             convconn.Dispose()
 
         Catch ex As Exception
@@ -1163,7 +1167,7 @@ Exit1:
                 SQl_str = "INSERT INTO " & fPar(TableName) & " ("
                 strAppendValues = " VALUES ("
                 For fldname = 0 To 14
-                    If NullSafeString(Washdata(FracNum + ProductNumber, fldname), "Null") <> "Null" And Washdata(FracNum + ProductNumber, fldname).ToString <> "-99" Then
+                    If NullSafeString(Washdata(FracNum + ProductNumber, fldname), "Null") <> "Null" AndAlso Washdata(FracNum + ProductNumber, fldname).ToString <> "-99" Then
 
                         If fldname > 5 Then SQl_str = SQl_str & prefix & FieldNamesArray(fldname) & "," Else SQl_str = SQl_str & FieldNamesArray(fldname) & ","
                         strAppendValues = strAppendValues & NumberString(Format((Washdata(FracNum + ProductNumber, fldname)), WashFieldFormat(fldname))) & ","
