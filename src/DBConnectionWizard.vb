@@ -123,6 +123,7 @@ Public Class DBConnectionWizard
                 TabControl1.SelectedTab = tabDone
                 btNext.Text = "Finish"
         End Select
+        ButtClick = False
 
     End Sub
 
@@ -143,8 +144,9 @@ Public Class DBConnectionWizard
             .DefaultExt = ".mdb"
             .FileName = "*.mdb"
             .Title = "Select MS Access .mdb file"
-            .ShowDialog()
-            str = .FileName
+            If .ShowDialog() = DialogResult.OK Then
+                str = .FileName
+            End If
         End With
 
         Return str
@@ -158,8 +160,9 @@ Public Class DBConnectionWizard
             .DefaultExt = ".mdb"
             .FileName = "*.mdb"
             .Title = "Select MS Access .mdb file"
-            .ShowDialog()
-            str = .FileName
+            If .ShowDialog() = DialogResult.OK Then
+                str = .FileName
+            End If
         End With
 
         Return str
@@ -185,6 +188,7 @@ Public Class DBConnectionWizard
         Select Case CurrentDBType
             Case "MSAccess"
                 strDatabaseFilePath = GetAccessPath()
+                If strDatabaseFilePath = "" Then Exit Sub
                 ' CurrentDBPath is set only in the Access branch. For other types it keeps any
                 ' earlier value, which is later written to the settings file.
                 CurrentDBPath = strDatabaseFilePath
@@ -236,7 +240,7 @@ Public Class DBConnectionWizard
     End Sub
 
     Private Sub btNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btNext.Click
-        ButtClick = True
+        ButtClick = False
 
         'Skip to next WizStep
         WizStep = WizStep + 1
@@ -312,6 +316,11 @@ Public Class DBConnectionWizard
 
                     If rbNewDatabase.Checked Then
                         Dim strCurrentDBPath As String = SaveAccessPath()
+                        If strCurrentDBPath = "" Then
+                            WizStep = 2
+                            DefaultCursor1()
+                            Exit Sub
+                        End If
 
                         CreateEmptyMDB(strCurrentDBPath)
 
@@ -377,7 +386,7 @@ Public Class DBConnectionWizard
                         Dim iniFile1 As New IniFile(CurrentDBDefFile)
                         iniFile1.WriteString("Name", "Name", CurrentDBDefName)
                         iniFile1.WriteString("Database", "Type", cboDSType.Text)
-                        iniFile1.WriteString("Database", "ConnectionString", lbldsn.Text)
+                        iniFile1.WriteString("Database", "ConnectionString", CurrentConnectionString)
                         iniFile1.WriteString("Database", "Path", CurrentDBPath)
                         iniFile1.WriteString("Database", "Database", CurrentDatabase)
 
@@ -565,7 +574,7 @@ Public Class DBConnectionWizard
 
     End Sub
 
-    Private Sub chkSkip_MouseCaptureChanged(sender As Object, e As EventArgs) Handles chkSkip.MouseCaptureChanged
+    Private Sub chkSkip_MouseCaptureChanged(sender As Object, e As EventArgs) Handles chkSkip.MouseCaptureChanged, chkSkip.CheckedChanged
         Dim object1 As New IniFile(DefaultsFileName)
         object1.WriteString("Wizard", "SkipWelcome", chkSkip.Checked.ToString)
 
