@@ -111,7 +111,7 @@ Partial Public Class DatabaseExplorer
                         Exit Sub
                     Else
                         While drd.Read()
-                            If IsNumeric(RemoveSpaces(drd.Item(0))) Then
+                            If IsNumeric(CalculateHalfBDL(RemoveSpaces(drd.Item(0)))) Then
                                 Counter = Counter + 1
                                 ReDim Preserve GraphRanges(1).XValues(Counter)
                                 ReDim Preserve GraphRanges(1).YValues(Counter)
