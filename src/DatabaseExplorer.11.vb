@@ -155,8 +155,8 @@ Partial Public Class DatabaseExplorer
             End If
             If fParse(ClickedNode.FullPath, 5, "\") = "Laboratory Duplicates" Then
                 sSQLPairs = "SELECT AssayResults." & fPar(SampleNumberFieldName) & ", AssayResults." & fPar(fParse(ClickedNode.FullPath, 6, "\")) & ", AssayResults_1." & fPar(SampleNumberFieldName) & ", AssayResults_1." & fPar(fParse(ClickedNode.FullPath, 6, "\")) & " FROM AssayResults AS AssayResults_1 INNER JOIN AssayResults ON (AssayResults_1." & fPar(SampleNumberFieldName) & " = AssayResults." & fPar(SampleNumberFieldName) & ") AND (AssayResults_1." & fPar(ProjectFieldName) & " = AssayResults." & fPar(ProjectFieldName) & ") WHERE (((AssayResults.Type)='" & "Result1" & "') AND ((AssayResults_1.Type)='" & "DUPLICATE1" & "')) AND AssayResults." & fPar(fParse(ClickedNode.FullPath, 6, "\")) & " IS NOT NULL AND AssayResults_1." & fPar(fParse(ClickedNode.FullPath, 6, "\")) & " IS NOT NULL AND (AssayResults." & fPar(ProjectFieldName) & " ='" & Replace(CurrentProject, "'", "''") & "');"
-                iColOne = 1
-                iColTwo = 3
+                iColOne = 3
+                iColTwo = 1
                 iColLabel = 0
                 Ranges(1).Name = fParse(ClickedNode.FullPath, 6, "\")
                 frmG.Title = "Laboratory Duplicates XY Plot - " & fParse(ClickedNode.FullPath, 6, "\")
