@@ -31,7 +31,7 @@ Partial Public Class DatabaseExplorer
 				' Path segment 5 picks the duplicate kind, segment 6 the duplicate type and
 				' segment 7 the assay column. Text values have single quotes doubled, and column
 				' names go through fPar.
-				MySQL = "SELECT SubmittedDuplicates.DuplicateType,AssayResults." & fPar(SampleNumberFieldName) & ", AssayResults." & fPar(GeneralFunctions.fParse(ClickedNode.FullPath, 7, "\")) & ", AssayResults_1." & fPar(fPar(SampleNumberFieldName)) & ", AssayResults_1." & fPar(GeneralFunctions.fParse(ClickedNode.FullPath, 7, "\")) & " " & _
+				MySQL = "SELECT SubmittedDuplicates.DuplicateType,AssayResults." & fPar(SampleNumberFieldName) & ", AssayResults." & fPar(GeneralFunctions.fParse(ClickedNode.FullPath, 7, "\")) & ", AssayResults_1." & fPar(SampleNumberFieldName) & ", AssayResults_1." & fPar(GeneralFunctions.fParse(ClickedNode.FullPath, 7, "\")) & " " & _
 										"FROM (SubmittedDuplicates INNER JOIN AssayResults AS AssayResults_1 ON (SubmittedDuplicates.Original_" & SampleNumberFieldName & "=AssayResults_1." & fPar(SampleNumberFieldName) & ") AND (SubmittedDuplicates." & fPar(ProjectFieldName) & "=AssayResults_1." & fPar(ProjectFieldName) & ")) INNER JOIN AssayResults ON (SubmittedDuplicates.Duplicate_" & SampleNumberFieldName & "=AssayResults." & fPar(SampleNumberFieldName) & ") AND (SubmittedDuplicates." & fPar(ProjectFieldName) & "=AssayResults." & fPar(ProjectFieldName) & ") " & _
 										"WHERE (((SubmittedDuplicates." & fPar(ProjectFieldName) & ")='" & Replace(CurrentProject, "'", "''") & "')) AND AssayResults.type = '" & "RESULT1" & "' AND AssayResults_1.type = '" & "RESULT1'" & _
 										" AND SubmittedDuplicates.DuplicateType = '" & Replace(GeneralFunctions.fParse(ClickedNode.FullPath, 6, "\"), "'", "''") & "' AND AssayResults." & fPar(GeneralFunctions.fParse(ClickedNode.FullPath, 7, "\")) & " IS NOT NULL AND AssayResults_1." & fPar(GeneralFunctions.fParse(ClickedNode.FullPath, 7, "\")) & " IS NOT NULL;"
@@ -55,8 +55,8 @@ Partial Public Class DatabaseExplorer
 										" AND AssayResults." & fPar(GeneralFunctions.fParse(ClickedNode.FullPath, 6, "\")) & " is not null AND AssayResults_1." & fPar(GeneralFunctions.fParse(ClickedNode.FullPath, 6, "\")) & " IS NOT NULL AND (AssayResults." & fPar(ProjectFieldName) & " ='" & Replace(CurrentProject, "'", "''") & "');"
 
 				' Ordinals into this SELECT: 1 is the Result1 value and 3 is the DUPLICATE1 value.
-				YValue = 1
-				XValue = 3
+				YValue = 3
+				XValue = 1
 				LabelValue = 0
 				MyGraphRanges(1).Name = GeneralFunctions.fParse(ClickedNode.FullPath, 6, "\")
 
@@ -127,7 +127,7 @@ Partial Public Class DatabaseExplorer
 			MyGraph.GraphRanges = MyGraphRanges
 			MyGraph.Show()
 		Catch ex As Exception
-
+			FormatError(ex, "", False, 0)
 		End Try
 	End Sub
 
