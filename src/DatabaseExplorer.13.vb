@@ -73,7 +73,7 @@ Partial Public Class DatabaseExplorer
                     End If
                     'iterate through the dt and collect the number of non blank, non BDL results
                     While reader.Read
-                        If IsNumeric(GeneralFunctions.RemoveSpaces(reader(0))) Then
+                        If IsNumeric(CalculateHalfBDL(GeneralFunctions.RemoveSpaces(reader(0)))) Then
                             groupcntr = groupcntr + 1
                             ast = ast + CalculateHalfBDL(GeneralFunctions.RemoveSpaces(reader(0)))
                         End If
@@ -94,7 +94,7 @@ Partial Public Class DatabaseExplorer
                     groupcntr = 0
 
                     While reader2.Read
-                        If IsNumeric(GeneralFunctions.RemoveSpaces(reader2(0))) Then
+                        If IsNumeric(CalculateHalfBDL(GeneralFunctions.RemoveSpaces(reader2(0)))) Then
                             groupcntr = groupcntr + 1
                             ReDim Preserve OutRange(1).XValues(groupcntr), OutRange(1).YValues(groupcntr), OutRange(1).Labels(groupcntr)
                             ReDim Preserve OutRange(2).XValues(groupcntr), OutRange(2).YValues(groupcntr), OutRange(2).Labels(groupcntr)
@@ -105,7 +105,7 @@ Partial Public Class DatabaseExplorer
                         End If
                     End While
 
-                    reader.Close()
+                    reader2.Close()
                     command.Dispose()
 
                     OutRange(1).Name = GeneralFunctions.fParse(ClickedNode.FullPath, 7, "\")
@@ -135,7 +135,7 @@ Partial Public Class DatabaseExplorer
                     End If
                     'iterate through the dt and collect the number of non blank, non BDL results
                     While reader.Read
-                        If IsNumeric(GeneralFunctions.RemoveSpaces(reader(0))) Then
+                        If IsNumeric(CalculateHalfBDL(GeneralFunctions.RemoveSpaces(reader(0)))) Then
                             groupcntr = groupcntr + 1
                             ast = ast + CalculateHalfBDL(GeneralFunctions.RemoveSpaces(reader(0)))
 
@@ -155,7 +155,7 @@ Partial Public Class DatabaseExplorer
                     groupcntr = 0
                     Dim reader2 As Object = command.ExecuteReader
                     While reader2.Read
-                        If IsNumeric(GeneralFunctions.RemoveSpaces(reader2(0))) Then
+                        If IsNumeric(CalculateHalfBDL(GeneralFunctions.RemoveSpaces(reader2(0)))) Then
                             groupcntr = groupcntr + 1
                             ReDim Preserve OutRange(1).XValues(groupcntr), OutRange(1).YValues(groupcntr), OutRange(1).Labels(groupcntr)
                             ReDim Preserve OutRange(2).XValues(groupcntr), OutRange(2).YValues(groupcntr), OutRange(2).Labels(groupcntr)
@@ -165,7 +165,7 @@ Partial Public Class DatabaseExplorer
                             OutRange(1).Labels(groupcntr) = reader2(1)
                         End If
                     End While
-                    reader.Close()
+                    reader2.Close()
                     command.Dispose()
 
                     OutRange(1).Name = GeneralFunctions.fParse(ClickedNode.FullPath, 7, "\")

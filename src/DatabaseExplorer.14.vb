@@ -63,7 +63,7 @@ Partial Public Class DatabaseExplorer
                             ' Non-numeric results are skipped here and in the second pass with the
                             ' same test, so the mean and the plotted points come from the same
                             ' rows.
-                            If IsNumeric(RemoveSpaces(MyReader(0))) Then
+                            If IsNumeric(CalculateHalfBDL(RemoveSpaces(MyReader(0)))) Then
                                 Index += 1
                                 MeanDeviation += CalculateHalfBDL((RemoveSpaces(MyReader(0))))
                             End If
@@ -88,7 +88,7 @@ Partial Public Class DatabaseExplorer
                     Dim MyReader2 As Object = MyCommand.ExecuteReader()
                     Index = 0
                     Do While MyReader2.Read()
-                        If (IsNumeric(RemoveSpaces(MyReader2(0))) = True) Then
+                        If (IsNumeric(CalculateHalfBDL(RemoveSpaces(MyReader2(0)))) = True) Then
                             Index += 1
                             ' The arrays grow one slot per numeric row, and points run from index
                             ' 1 to Index.
@@ -106,7 +106,7 @@ Partial Public Class DatabaseExplorer
                             MyGraphRanges(1).Labels(Index) = MyReader2(1)
                         End If
                     Loop
-                    MyReader.Close()
+                    MyReader2.Close()
                     MyCommand.Dispose()
                     MyGraphRanges(1).Name = (fParse(ClickedNode.FullPath, 7, "\"))
                     MyGraphRanges(1).DrawPoints = True
@@ -131,7 +131,7 @@ Partial Public Class DatabaseExplorer
                         Exit Sub
                     Else
                         Do While MyReader.Read()
-                            If IsNumeric(RemoveSpaces(MyReader(0))) Then
+                            If IsNumeric(CalculateHalfBDL(RemoveSpaces(MyReader(0)))) Then
                                 Index += 1
                                 MeanDeviation += CalculateHalfBDL((RemoveSpaces(MyReader(0))))
                             End If
@@ -150,7 +150,7 @@ Partial Public Class DatabaseExplorer
                     Index = 0
                     Dim MyReader2 As Object = MyCommand.ExecuteReader()
                     Do While MyReader2.Read()
-                        If (IsNumeric(RemoveSpaces(MyReader2(0))) = True) Then
+                        If (IsNumeric(CalculateHalfBDL(RemoveSpaces(MyReader2(0)))) = True) Then
                             Index += 1
                             ReDim Preserve MyGraphRanges(1).XValues(Index)
                             ReDim Preserve MyGraphRanges(1).YValues(Index)
@@ -164,7 +164,7 @@ Partial Public Class DatabaseExplorer
                             MyGraphRanges(1).Labels(Index) = MyReader2(1)
                         End If
                     Loop
-                    MyReader.Close()
+                    MyReader2.Close()
                     MyCommand.Dispose()
                     MyGraphRanges(1).Name = (fParse(ClickedNode.FullPath, 7, "\"))
                     MyGraphRanges(1).DrawPoints = True
@@ -254,11 +254,11 @@ Partial Public Class DatabaseExplorer
             If newname = "" Then Exit Try
             If newname = tname Then Exit Try
 
+            Dim SQLString As String = "ALTER TABLE " & fPar(tname) & " RENAME TO " & fPar(newname) & ";"
+            If Not DatabaseFunctions.ExecuteSQL(SQLString, True, True, Nothing, Nothing) Then Exit Try
+
             ' Keeps the shared borehole table name in step with the renamed table.
             If tname = BoreholeTableName Then BoreholeTableName = newname
-
-            Dim SQLString As String = "ALTER TABLE " & fPar(tname) & " RENAME TO " & fPar(newname) & ";"
-            DatabaseFunctions.ExecuteSQL(SQLString, True, True, Nothing, Nothing)
             GeneralFunctions.HelpMessage("Successfully renamed '" & tname & "' to '" & newname & "'")
 
         Catch ex As Exception
