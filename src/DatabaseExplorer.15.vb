@@ -23,6 +23,7 @@ Partial Public Class DatabaseExplorer
 		Dim ConcatenatedFields As String
 		Dim DepthFromValue As Double
 		Dim Borehole As String
+		Dim KeyIsNull As Boolean
 		Dim DBConnection As MyDBConnection
 		
 		Try
@@ -54,12 +55,25 @@ Partial Public Class DatabaseExplorer
 				Do While MyReader.Read = True
 					Count = Count + 1
 					ConcatenatedFields = ""
+					KeyIsNull = False
 					
 					For i = 0 To MyReader.VisibleFieldCount - 1
 						' Depth-from and borehole are taken from the row so the UPDATE can find it
 						' again.
-						If MyReader.GetName(i).ToString = DepthFromFieldName Then DepthFromValue = MyReader(i)
-						If MyReader.GetName(i).ToString = BoreholeFieldName Then Borehole = MyReader(i)
+						If MyReader.GetName(i).ToString = DepthFromFieldName Then
+							If IsDBNull(MyReader(i)) Then
+								KeyIsNull = True
+							Else
+								DepthFromValue = MyReader(i)
+							End If
+						End If
+						If MyReader.GetName(i).ToString = BoreholeFieldName Then
+							If IsDBNull(MyReader(i)) Then
+								KeyIsNull = True
+							Else
+								Borehole = MyReader(i)
+							End If
+						End If
 						' Skips the output column itself so a rerun does not nest earlier results,
 						' plus the key fields used in the WHERE clause and the audit columns.
 						If MyReader.GetName(i).ToString <> "ConcatenatedFields" And MyReader.GetName(i).ToString <> DepthFromFieldName And MyReader.GetName(i).ToString <> DepthToFieldName And MyReader.GetName(i).ToString <> ProjectFieldName And MyReader.GetName(i).ToString <> BoreholeFieldName And MyReader.GetName(i).ToString <> "DateModified" And MyReader.GetName(i).ToString <> "ModifiedBy" And MyReader.GetName(i).ToString <> "AppendDate" Then
@@ -89,9 +103,9 @@ Partial Public Class DatabaseExplorer
 					' The row is matched on project, borehole and depth-from only, so every row
 					' sharing those three values gets the same text, written last by whichever of
 					' them is read last.
-					UpdateSQL = UpdateSQL & fPar(TableName) & "." & fPar(ProjectFieldName) & " = '" & Replace(ProjectName, "'", "''") & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & " = '" & Replace(Borehole, "'", "''") & "' AND " & fPar(TableName) & "." & fPar(DepthFromFieldName) & " = " & DepthFromValue & ";"
+					UpdateSQL = UpdateSQL & fPar(TableName) & "." & fPar(ProjectFieldName) & " = '" & Replace(ProjectName, "'", "''") & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & " = '" & Replace(Borehole, "'", "''") & "' AND " & fPar(TableName) & "." & fPar(DepthFromFieldName) & " = " & DepthFromValue.ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ";"
 					
-					Call ExecuteSQL(UpdateSQL, False, False, Nothing, Nothing)
+					If Not KeyIsNull Then Call ExecuteSQL(UpdateSQL, False, False, Nothing, Nothing)
 					
 					
 				Loop
@@ -192,7 +206,7 @@ Partial Public Class DatabaseExplorer
 			Call HelpMessage(CurrentProject & " : Results in table : NormalisedFractions")
 			MsgBox(CurrentProject & " : Results in table : NormalisedFractions" & Chr(13))
 		Catch ex As Exception
-			
+			Call FormatError(ex, "", False, 0)
 		End Try
 	End Sub
 	
