@@ -241,6 +241,7 @@ Partial Public Class DatabaseExplorer
             View3DHandle.Show()
             View3DHandle.Invalidate()
         Catch ex As Exception
+            FormatError(ex)
         End Try
     End Sub
 
@@ -258,6 +259,7 @@ Partial Public Class DatabaseExplorer
     Private Sub CoreStripImagesTableToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CoreStripImagesTableToolStripMenuItem.Click
         Dim NewDHIntImageTable As String = InputBox("Enter the new down hole image table name", "New DH Image Table", "CoreImages")
         Dim NewDHIntImageFieldName As String = InputBox("Enter the new down hole image field name", "New DH Image Table", "Image")
+        If NewDHIntImageTable = "" Or NewDHIntImageFieldName = "" Then Return
         DatabaseFunctions.CreateIntervalTable(NewDHIntImageTable)
         DatabaseFunctions.AddField(NewDHIntImageTable, NewDHIntImageFieldName, "OLEOBJECT", True, True, True)
         ' Refresh so the new table appears in the tree.
