@@ -50,7 +50,7 @@ Partial Public Class DatabaseExplorer
         'Rock Type
         AddField(strGeotechTable, "RockType", "VARCHAR", True)
         GeoTechRockTypeField = "RockType"
-        myGeotechIni.WriteString("Database", "GeoTechRQDField", GeoTechRQDField)
+        myGeotechIni.WriteString("Database", "GeoTechRockTypeField", GeoTechRockTypeField)
         'Weathering
         AddField(strGeotechTable, "Weathering", "VARCHAR", True)
         GeoTechWeatheringField = "Weathering"
@@ -334,7 +334,7 @@ Partial Public Class DatabaseExplorer
         ' already exist.
         FolderBrowserDialog1.ShowNewFolderButton = False
         FolderBrowserDialog1.Description = "Select the folder to be backed up"
-        FolderBrowserDialog1.ShowDialog()
+        If FolderBrowserDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         strSource = FolderBrowserDialog1.SelectedPath
         ' Reset clears SelectedPath and Description so the destination dialog does not open on the
@@ -344,7 +344,7 @@ Partial Public Class DatabaseExplorer
         ' Set after Reset so the user can create a new destination folder from the dialog.
         FolderBrowserDialog1.ShowNewFolderButton = True
         FolderBrowserDialog1.Description = "Select the destination folder"
-        FolderBrowserDialog1.ShowDialog()
+        If FolderBrowserDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         strDest = FolderBrowserDialog1.SelectedPath
 
@@ -387,7 +387,7 @@ Partial Public Class DatabaseExplorer
         ' FolderBrowserDialog1 is shared with Folder Backup, so settings left by that handler,
         ' such as SelectedPath, carry over here.
         FolderBrowserDialog1.Description = "Select Destination Folder"
-        FolderBrowserDialog1.ShowDialog()
+        If FolderBrowserDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         strRootFolder = FolderBrowserDialog1.SelectedPath
         If strRootFolder = "" Then Exit Sub
 
