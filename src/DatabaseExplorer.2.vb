@@ -43,7 +43,8 @@ Partial Public Class DatabaseExplorer
         AddTablesToNode(TablesNode, True, True)
         Me.ToolStripProgressBar1.Value = 4
         If UseQueries = True Then
-            AddViewsToNode(ClickedNode)
+            ViewsNode = myNode.Nodes.Add("Views", "Views")
+            AddViewsToNode(ViewsNode)
         End If
         Me.ToolStripProgressBar1.Value = 5
         'Add the boreholes to the Treeview
@@ -90,7 +91,7 @@ Partial Public Class DatabaseExplorer
                     Dim myProjectCount = myProjectCountCmd.ExecuteReader
                     Do While myProjectCount.Read
                         ProjectCount = ProjectCount + 1
-                        ProjectNode = BoreholeNode.Nodes.Add(myProjectCount(0), myProjectCount(0), 0, 1)
+                        ProjectNode = BoreholeNode.Nodes.Add(myProjectCount(0).ToString, myProjectCount(0).ToString, 0, 1)
                         BoreholeNode.Expand()
                         'Add A Quality control category to the project
                         myTableNode = ProjectNode.Nodes.Add("Assay Quality Control", "Assay Quality Control", 0, 1)
@@ -110,7 +111,7 @@ Partial Public Class DatabaseExplorer
                         'Laboratory Batches Received
                         myBoreholeNode = myTableNode.Nodes.Add("Laboratory Batches Received", "Laboratory Batches Received", 0, 1)
                         If CheckIfTableExists("AssayResults") = True Then
-                            AddAssayBatchesToNode(myBoreholeNode, myProjectCount(0))
+                            AddAssayBatchesToNode(myBoreholeNode, myProjectCount(0).ToString)
                         End If
                         'Submitted Controls
                         myBoreholeNode = myTableNode.Nodes.Add("Submitted Controls", "Submitted Controls", 0, 1)
@@ -206,6 +207,8 @@ Partial Public Class DatabaseExplorer
                             End If
                         Loop
                         myBoreholeQuery.Close()
+                        myBoreholeCommand.Dispose()
+                        TempConnection.Connection.Dispose()
                         ProjectNode.Expand()
 
                     Loop
