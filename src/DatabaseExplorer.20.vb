@@ -14,7 +14,7 @@ Partial Public Class DatabaseExplorer
 
     Private Sub ReportFolderStructureToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReportFolderStructureToolStripMenuItem.Click
         FolderBrowserDialog1.Description = "Select Folder to Report"
-        FolderBrowserDialog1.ShowDialog()
+        If FolderBrowserDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         Dim folder As String = FolderBrowserDialog1.SelectedPath
         If folder = "" Then Exit Sub
         Dim ReportFiles As Boolean = False
