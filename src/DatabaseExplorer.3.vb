@@ -135,7 +135,7 @@ Partial Public Class DatabaseExplorer
                         Exit Try
 
                     Catch ex As Exception
-
+                        ErrorHandling.FormatError(ex, "", False, 0)
                     End Try
                 End If
                 If NodePath(6) = "Datasheets" And NodePath(4) = "Boreholes" And NodePath(7) = "" Then
