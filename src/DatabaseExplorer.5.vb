@@ -179,11 +179,12 @@ Partial Public Class DatabaseExplorer
                                 sql = "DELETE FROM " & fPar(RW(2)) & " WHERE " & fPar(RW(2)) & "." & fPar(ProjectFieldName) & "='" & Replace(ProjectName, "'", "''") & "' ;"
                             End If
                             ' Each table is deleted on its own with no shared transaction. A
-                            ' failure on one table is ignored and the loop goes on, so some tables
+                            ' failure on one table is reported and the loop goes on, so some tables
                             ' may keep rows for the project.
-                            ExecuteSQL(sql, False, False, Nothing, Nothing)
+                            If CheckIfFieldExists(RW(2), ProjectFieldName) AndAlso Not ExecuteSQL(sql, True, False, Nothing, Nothing) Then DeleteProject = False
                         Catch ex As Exception
-                            'Don't give a solitary damn.
+                            DeleteProject = False
+                            FormatError(ex, "", False, 0)
                         End Try
                     End If
                 Next
@@ -191,7 +192,11 @@ Partial Public Class DatabaseExplorer
             System.Windows.Forms.Cursor.Current = Cursors.Default
 
 
-            res = MsgBox("Project " & ProjectName & " successfully deleted.", CType(vbInformation + vbOKOnly, MsgBoxStyle))
+            If DeleteProject Then
+                res = MsgBox("Project " & ProjectName & " successfully deleted.", CType(vbInformation + vbOKOnly, MsgBoxStyle))
+            Else
+                res = MsgBox("Project " & ProjectName & " was not fully deleted. Some tables may still hold its data.", CType(vbCritical + vbOKOnly, MsgBoxStyle))
+            End If
 
         End If
 
@@ -378,7 +383,7 @@ Partial Public Class DatabaseExplorer
 
 
         Catch ex As Exception
-
+            FormatError(ex, "", False, 0)
         End Try
 
 
