@@ -259,7 +259,7 @@ Partial Public Class DatabaseExplorer
 
 
         Catch ex As Exception
-
+            FormatError(ex, "", False, 0)
         End Try
 
     End Sub
@@ -369,11 +369,11 @@ Partial Public Class DatabaseExplorer
 
             SaveFileDialog1.Title = "Export Table to Spreadsheet"
             SaveFileDialog1.Filter = "All Spreadsheet Files|*.xlsx;*.xls;*.csv|Comma Separated Value File (*.csv)|*.csv|Microsoft Excel File (*.xls)|*.xls|Microsoft Excel File (*.xlsx)|*.xlsx"
-            If SaveFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
             SaveFileDialog1.ValidateNames = False
             SaveFileDialog1.OverwritePrompt = True
             SaveFileDialog1.DefaultExt = "*.csv;*.xlsx;*.xls"
             SaveFileDialog1.CreatePrompt = True
+            If SaveFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
             oFilePath = SaveFileDialog1.FileName
             ' A name typed without an extension is saved as CSV. For example, "Assays" becomes
             ' "Assays.csv".
