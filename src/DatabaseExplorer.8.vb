@@ -187,11 +187,11 @@ Partial Public Class DatabaseExplorer
 
         Try
 
-            Dim fSubject As New Font("Arial Narrow", 14, FontStyle.Bold, GraphicsUnit.Point)
-            Dim fReportName As New Font("Arial", 18, FontStyle.Bold Or FontStyle.Underline, GraphicsUnit.Point)
-            Dim fCellContents As New Font("Arial Narrow", 10, FontStyle.Bold, GraphicsUnit.Point)
-            Dim fHeader As New Font("Arial Narrow", 10, FontStyle.Bold Or FontStyle.Underline, GraphicsUnit.Point)
-            Dim fFooter As New Font("Arial Narrow", 9, FontStyle.Bold, GraphicsUnit.Point)
+            Using fSubject As New Font("Arial Narrow", 14, FontStyle.Bold, GraphicsUnit.Point), _
+                fReportName As New Font("Arial", 18, FontStyle.Bold Or FontStyle.Underline, GraphicsUnit.Point), _
+                fCellContents As New Font("Arial Narrow", 10, FontStyle.Bold, GraphicsUnit.Point), _
+                fHeader As New Font("Arial Narrow", 10, FontStyle.Bold Or FontStyle.Underline, GraphicsUnit.Point), _
+                fFooter As New Font("Arial Narrow", 9, FontStyle.Bold, GraphicsUnit.Point)
             Dim IniFile As New IniFile(CurrentDBDefFile)
 
             Dim xRes, yRes As Object ' Resolution of Graphics object in dots per inch.
@@ -229,10 +229,9 @@ Partial Public Class DatabaseExplorer
             ' is ignored so the sheet still prints without it.
             Try
 
-                Dim fs As FileStream
-                fs = New FileStream(IniFile.GetString("Database", "LogoFileName", ""), FileMode.Open, FileAccess.Read)
-                img = System.Drawing.Image.FromStream(fs)
-                fs.Close()
+                Using fs As New FileStream(IniFile.GetString("Database", "LogoFileName", ""), FileMode.Open, FileAccess.Read)
+                    img = System.Drawing.Image.FromStream(fs)
+                End Using
                 ' The logo's right edge sits 1 mm inside the printable area. Its width in mm is
                 ' pixels / dpi * 25.4, so 300 px at 150 dpi takes 50.8 mm.
                 e.Graphics.DrawImage(img, CSng(WidthMM + MarginLeft - (img.Width / img.HorizontalResolution * 25.4)) - 1, CSng(1 + MarginTop))
@@ -347,6 +346,7 @@ Partial Public Class DatabaseExplorer
 
             End Using
             MyDBConnection2.Dispose()
+            End Using
 
         Catch ex As Exception
 
