@@ -302,7 +302,7 @@ Partial Public Class DatabaseExplorer
                         AddField(SamplesTable, SampleNumberFieldName, "varchar", True, False, False)
                         AddField(SamplesTable, SeamField, "varchar", True, False, False)
                         AddField(SamplesTable, RawRDField, "DOUBLE", True, False, False)
-                        CreateIndex("Samples", SampleNumberFieldName, False)
+                        CreateIndex(SamplesTable, SampleNumberFieldName, False)
 
                         'CALL Procedure to create all analysis fields
                         CreateAnalysisTable()
@@ -341,6 +341,7 @@ Partial Public Class DatabaseExplorer
             End If
 
         Catch ex As Exception
+            MsgBox("Unable to initialise database!" & vbCr & ex.Message, MsgBoxStyle.Critical, "Database Explorer")
         Finally
             ' These run even when an exception was caught, so the wait cursor is always cleared.
             RefreshSchemas(False)

@@ -171,7 +171,7 @@ Partial Module DatabaseFunctions
         AddField(SamplesTable, SampleNumberFieldName, "varchar", True, True, False)
         AddField(SamplesTable, SeamField, "varchar", True, True, False)
         AddField(SamplesTable, RawRDField, "DOUBLE", True, True, False)
-        CreateIndex("Samples", SampleNumberFieldName, True)
+        CreateIndex(SamplesTable, SampleNumberFieldName, True)
         CreateAnalysisTable()
         CreateWashDefaultsTable()
         System.Windows.Forms.Cursor.Current = Cursors.Arrow
