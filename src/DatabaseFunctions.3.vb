@@ -518,7 +518,7 @@ Partial Module DatabaseFunctions
 
                                     ' A value that cannot be read adds nothing, not even its
                                     ' comma.
-                                    fieldlist &= (myReader(cloop).ToString) & ","
+                                    fieldlist &= CsvValue(myReader(cloop).ToString) & ","
 
                                 Catch myloopex As Exception
 

@@ -74,7 +74,7 @@ Partial Module DatabaseFunctions
                             ' A value that cannot be joined to the line becomes an empty cell, so
                             ' the row keeps the same number of columns as the header.
                             Try
-                                fieldnames = fieldnames & Xreader(i) & ","
+                                fieldnames = fieldnames & CsvValue(Xreader(i)) & ","
                             Catch ex As Exception
                                 fieldnames = fieldnames & ","
                             End Try
@@ -96,6 +96,14 @@ Partial Module DatabaseFunctions
             FormatError(ex, "", False, 0)
         End Try
         Return ReturnValue
+    End Function
+
+    Private Function CsvValue(ByVal Value As Object) As String
+        Dim Text As String = "" & Value
+        If Text.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+            Return """" & Text.Replace("""", """""") & """"
+        End If
+        Return Text
     End Function
 
 #End Region
@@ -131,7 +139,7 @@ Partial Module DatabaseFunctions
             Dim Q As String
             ' The key is added only after both key fields exist. The constraint name is built from
             ' the table name with spaces removed, because it is not quoted.
-            Q = "ALTER TABLE " & XYZTableName & " ADD CONSTRAINT PK" & RemoveSpaces(XYZTableName) & " PRIMARY KEY (" & fPar(ProjectFieldName) & ",samp_id)"
+            Q = "ALTER TABLE " & fPar(XYZTableName) & " ADD CONSTRAINT PK" & RemoveSpaces(XYZTableName) & " PRIMARY KEY (" & fPar(ProjectFieldName) & "," & fPar(SampleNumberFieldName) & ")"
 
             ExecuteSQL(Q, True, False, Nothing, Nothing)
 
@@ -205,9 +213,10 @@ Partial Module DatabaseFunctions
                     End If
                 Next
                 TablesSchema.Dispose()
+                RenameProject = True
             End If
         Catch ex As Exception
-
+            FormatError(ex, "", False, 0)
         End Try
     End Function
 
@@ -226,10 +235,11 @@ Partial Module DatabaseFunctions
         End If
 
         If Ret = MsgBoxResult.Yes Then
+            Dim conn As Globals.MyDBConnection = Nothing
             Try
                 ' One connection is shared by the borehole table update and every per-table
                 ' update, and it is disposed at the end.
-                Dim conn As New Globals.MyDBConnection
+                conn = New Globals.MyDBConnection
 
                 Dim TablesSchema As DataTable = CurrentDatabaseTablesSchema
 
@@ -272,9 +282,11 @@ Partial Module DatabaseFunctions
                 TablesSchema.Dispose()
                 FieldsSchema.Dispose()
                 conn.Dispose()
+                RenameBorehole = True
 
             Catch ex As Exception
-
+                If conn IsNot Nothing Then conn.Dispose()
+                FormatError(ex, "", False, 0)
             End Try
         End If
     End Function
@@ -289,14 +301,14 @@ Partial Module DatabaseFunctions
             Try
                 Select Case CurrentDBType
                     Case "MSAccess"
-                        CurrentSQL = "ALTER TABLE " & fPar(TableName) & " DROP " & FieldName & ";"
+                        CurrentSQL = "ALTER TABLE " & fPar(TableName) & " DROP " & fPar(FieldName) & ";"
                     ' SQL Server requires DROP COLUMN; the other types use DROP.
                     Case "SQL Server"
-                        CurrentSQL = "ALTER TABLE " & fPar(TableName) & " DROP COLUMN " & FieldName & ";"
+                        CurrentSQL = "ALTER TABLE " & fPar(TableName) & " DROP COLUMN " & fPar(FieldName) & ";"
                     Case "ODBC"
-                        CurrentSQL = "ALTER TABLE " & fPar(TableName) & " DROP " & FieldName & ";"
+                        CurrentSQL = "ALTER TABLE " & fPar(TableName) & " DROP " & fPar(FieldName) & ";"
                     Case "MySQL"
-                        CurrentSQL = "ALTER TABLE " & fPar(TableName) & " DROP " & FieldName & ";"
+                        CurrentSQL = "ALTER TABLE " & fPar(TableName) & " DROP " & fPar(FieldName) & ";"
                 End Select
                 ExecuteSQL(CurrentSQL, ReportErrors, ReportSuccess, Nothing, Nothing)
             Catch ex As Exception
@@ -376,7 +388,7 @@ Partial Module DatabaseFunctions
                                 " WHERE " & fPar(TableName) & "." & fPar(FieldName) & "='" & EscapeSQLValue(Value) & "';"
             Else
                 CurrentSQL = "SELECT " & fPar(TableName) & "." & fPar(FieldName) & " FROM " & fPar(TableName) &
-                    " WHERE " & fPar(TableName) & "." & fPar(FieldName) & "='" & EscapeSQLValue(Value) & "' AND " & fPar(TableName) & "." & fPar(ProjectFieldName) & "=" & NumberString(ProjectName) & ";"
+                    " WHERE " & fPar(TableName) & "." & fPar(FieldName) & "='" & EscapeSQLValue(Value) & "' AND " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & EscapeSQLValue(ProjectName) & "';"
             End If
 
             Dim conn As New Globals.MyDBConnection
@@ -406,9 +418,9 @@ Partial Module DatabaseFunctions
     Public Function DeletePointDepths(ByVal ProjectName As String, BoreholeName As String, ByVal TableName As String, ByVal PointDepth As Double) As Boolean
         Try
             Dim Q As String
-            Q = "DELETE * FROM " & fPar(TableName) & " WHERE " & fPar(TableName) & "." & fPar(Globals.ProjectFieldName) & "='" & EscapeSQLValue(ProjectName) & "' AND "
+            Q = "DELETE FROM " & fPar(TableName) & " WHERE " & fPar(TableName) & "." & fPar(Globals.ProjectFieldName) & "='" & EscapeSQLValue(ProjectName) & "' AND "
             Q = Q & fPar(TableName) & "." & fPar(Globals.BoreholeFieldName) & "='" & EscapeSQLValue(BoreholeName) & "' AND "
-            Q = Q & fPar(Globals.PointDepthFieldName) & "=" & CStr(PointDepth) & ";"
+            Q = Q & fPar(Globals.PointDepthFieldName) & "=" & PointDepth.ToString(System.Globalization.CultureInfo.InvariantCulture) & ";"
 
             Debug.Print(Q)
             ExecuteSQL(Q, False, False, Nothing, Nothing)

@@ -265,7 +265,7 @@ ExitFunction:
             AddTrackingFields(TargetTable)
             Dim ProjectQry As String
             If Not ProjectName = "*" Then
-                ProjectQry = " AND " & fPar(ResultsTable) & "." & fPar(ProjectFieldName) & "=" & NumberString(ProjectName)
+                ProjectQry = " AND " & fPar(ResultsTable) & "." & fPar(ProjectFieldName) & "='" & EscapeSQLValue(ProjectName) & "'"
             Else
                 ProjectQry = ("")
             End If
@@ -332,7 +332,7 @@ ExitFunction:
             ExecSQL = "UPDATE " & QuotedTable & " SET " & QuotedTable & "." & fPar(SampleField) & " = " & convResult & ","
             ExecSQL = ExecSQL & " " & QuotedTable & "." & fPar("ModifiedBy") & " = " & NumberString(Environment.UserName) & ","
             ExecSQL = ExecSQL & " " & QuotedTable & "." & fPar("DateModified") & " = Now()"
-            ExecSQL = ExecSQL & " WHERE " & QuotedTable & "." & fPar(ProjectFieldName) & " = " & NumberString(ProjectName) & " AND "
+            ExecSQL = ExecSQL & " WHERE " & QuotedTable & "." & fPar(ProjectFieldName) & " = '" & EscapeSQLValue(ProjectName) & "' AND "
             ExecSQL = ExecSQL & QuotedTable & "." & fPar(SampleNumberFieldName) & " = '" & Replace(SampleNumber, "'", "''") & "'; "
             Debug.Print(ExecSQL)
             ExecuteSQL(ExecSQL, False, False, Nothing, Nothing)
