@@ -19,14 +19,14 @@ Partial Module DatabaseFunctions
             BoreholeName = Replace(BoreholeName, "'", "''")
 
             Dim Sqlstring As String = "DELETE * FROM " & fPar(TableName) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "' AND "
-            Sqlstring = Sqlstring & fPar(DepthFromFieldName) & ">=" & DepthFrom & " AND " & fPar(DepthToFieldName) & "<=" & DepthTo & ";"
+            Sqlstring = Sqlstring & fPar(DepthFromFieldName) & ">=" & DepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & fPar(DepthToFieldName) & "<=" & DepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ";"
             If CurrentDBType <> "MSAccess" Then Sqlstring = Replace(Sqlstring, "DELETE * FROM", "DELETE FROM")
             Debug.Print(Sqlstring)
             ExecuteSQL(Sqlstring, False, False, Nothing, Nothing)
 
             'then for records where deletion interval is internal but intersects an existing interval
             Sqlstring = "SELECT " & fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & " FROM " & fPar( _
-                TableName) & " WHERE " & fPar(DepthFromFieldName) & "<" & DepthFrom & " AND " & fPar(DepthToFieldName) & ">" & DepthTo
+                TableName) & " WHERE " & fPar(DepthFromFieldName) & "<" & DepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & fPar(DepthToFieldName) & ">" & DepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture)
             Sqlstring = Sqlstring & " AND " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & _
                ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "';"
             Debug.Print(Sqlstring)
@@ -47,19 +47,19 @@ Partial Module DatabaseFunctions
                 End While
                 myDataReader.close()
 
-                If (cDepthFrom <> -1) And (cDepthTo <> -1) Then
+                If (cDepthFrom <> -1) And (cDepthTo <> -1) And SplitRecords Then
                     'split recort into 2
                     Dim NewTableName As String = "VGBTemp" & Int(Rnd() * 1000)
-                    Sqlstring = "UPDATE " & fPar(TableName) & " Set " & fPar(DepthToFieldName) & " = " & DepthFrom & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "' AND "
-                    Sqlstring = Sqlstring & fPar(DepthFromFieldName) & "=" & cDepthFrom & " AND " & fPar(DepthToFieldName) & "=" & cDepthTo & ";"
+                    Sqlstring = "UPDATE " & fPar(TableName) & " Set " & fPar(DepthToFieldName) & " = " & DepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "' AND "
+                    Sqlstring = Sqlstring & fPar(DepthFromFieldName) & "=" & cDepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & fPar(DepthToFieldName) & "=" & cDepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ";"
                     Debug.Print(Sqlstring)
                     ExecuteSQL(Sqlstring, False, False, Nothing, Nothing)
                     Sqlstring = "SELECT * INTO " & fPar(NewTableName) & " FROM " & fPar(TableName) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "' AND "
-                    Sqlstring = Sqlstring & fPar(DepthFromFieldName) & "=" & cDepthFrom & " AND " & fPar(DepthToFieldName) & "=" & DepthFrom & ";"
+                    Sqlstring = Sqlstring & fPar(DepthFromFieldName) & "=" & cDepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & fPar(DepthToFieldName) & "=" & DepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & ";"
                     If CurrentDBType = "MySQL" Then Sqlstring = Replace(Sqlstring, "SELECT * INTO " & fPar(NewTableName) & " FROM", "CREATE TABLE " & fPar(NewTableName) & " SELECT * FROM")
                     Debug.Print(Sqlstring)
                     ExecuteSQL(Sqlstring, False, False, Nothing, Nothing)
-                    Sqlstring = "UPDATE " & fPar(NewTableName) & " SET " & fPar(DepthFromFieldName) & " = " & DepthTo & "," & fPar(DepthToFieldName) & " = " & cDepthTo
+                    Sqlstring = "UPDATE " & fPar(NewTableName) & " SET " & fPar(DepthFromFieldName) & " = " & DepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & fPar(DepthToFieldName) & " = " & cDepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     Debug.Print(Sqlstring)
                     ExecuteSQL(Sqlstring, False, False, Nothing, Nothing)
 
@@ -73,7 +73,7 @@ Partial Module DatabaseFunctions
                     cDepthTo = -1
                     'for  records with a deletion interval top that falls withing a record and the base of the deletion falls below the base of the record
                     Sqlstring = "Select " & fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & " FROM " & fPar( _
-                        TableName) & " WHERE " & fPar(DepthFromFieldName) & "<" & DepthFrom & " And " & fPar(DepthToFieldName) & ">" & DepthFrom
+                        TableName) & " WHERE " & fPar(DepthFromFieldName) & "<" & DepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " And " & fPar(DepthToFieldName) & ">" & DepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     Sqlstring = Sqlstring & " And " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & _
                        ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "';"
                     Debug.Print(Sqlstring)
@@ -90,14 +90,14 @@ Partial Module DatabaseFunctions
                         cDepthTo = myDataReader_A(1)
                     End While
                     myDataReader_A.Close()
-                    Sqlstring = "UPDATE " & fPar(TableName) & " Set " & fPar(DepthToFieldName) & " = " & DepthFrom & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "' AND "
-                    Sqlstring = Sqlstring & fPar(DepthFromFieldName) & "=" & cDepthFrom & " AND " & fPar(DepthToFieldName) & "=" & cDepthTo & ";"
+                    Sqlstring = "UPDATE " & fPar(TableName) & " Set " & fPar(DepthToFieldName) & " = " & DepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "' AND "
+                    Sqlstring = Sqlstring & fPar(DepthFromFieldName) & "=" & cDepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & fPar(DepthToFieldName) & "=" & cDepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ";"
                     Debug.Print(Sqlstring)
                     ExecuteSQL(Sqlstring, False, False, Nothing, Nothing)
 
                     'for records who are partially overlapped by an not fully spanned by a deletion interval top
                     Sqlstring = "SELECT " & fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & " FROM " & fPar( _
-                     TableName) & " WHERE " & fPar(DepthFromFieldName) & "<" & DepthTo & " AND " & fPar(DepthToFieldName) & ">" & DepthTo
+                     TableName) & " WHERE " & fPar(DepthFromFieldName) & "<" & DepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & fPar(DepthToFieldName) & ">" & DepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     Sqlstring = Sqlstring & " AND " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & _
                        ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "';"
 
@@ -117,13 +117,14 @@ Partial Module DatabaseFunctions
                     End While
                     myDataReader_B.Close()
 
-                    Sqlstring = "UPDATE " & fPar(TableName) & " SET " & fPar(DepthFromFieldName) & " = " & DepthTo & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "' AND "
-                    Sqlstring = Sqlstring & fPar(DepthFromFieldName) & "=" & cDepthFrom & " AND " & fPar(DepthToFieldName) & "=" & cDepthTo & ";"
+                    Sqlstring = "UPDATE " & fPar(TableName) & " SET " & fPar(DepthFromFieldName) & " = " & DepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "' AND "
+                    Sqlstring = Sqlstring & fPar(DepthFromFieldName) & "=" & cDepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & fPar(DepthToFieldName) & "=" & cDepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ";"
                     Debug.Print(Sqlstring)
                     ExecuteSQL(Sqlstring, False, False, Nothing, Nothing)
 
                 End If
             End Using
+            DeleteRecordsBetween = True
         Catch ex As Exception
 
             'don't call LogBHError as that saves to the logging table which may not yet be defined at this point
@@ -135,7 +136,7 @@ Partial Module DatabaseFunctions
     Public Function GetMaxDepth(ByVal Project As String, ByVal Borehole As String, ByVal LogErrors As Boolean) As Double
 
         Try
-            Dim Sqlstring As String = "SELECT " & fPar(BoreholeTableName) & "." & fPar(MaxDepthFieldName) & " FROM " & fPar(BoreholeTableName) & " WHERE " & fPar(BoreholeTableName) & "." & fPar(BoreholeFieldName) & "='" & Replace(Borehole, "'", "''") & "' AND " & fPar(BoreholeTableName) & "." & fPar(ProjectFieldName) & "=" & NumberString(Project) & ";"
+            Dim Sqlstring As String = "SELECT " & fPar(BoreholeTableName) & "." & fPar(MaxDepthFieldName) & " FROM " & fPar(BoreholeTableName) & " WHERE " & fPar(BoreholeTableName) & "." & fPar(BoreholeFieldName) & "='" & Replace(Borehole, "'", "''") & "' AND " & fPar(BoreholeTableName) & "." & fPar(ProjectFieldName) & "='" & EscapeSQLValue(Project) & "';"
 
             GetMaxDepth = 0
             Dim MyConnection As New MyDBConnection
@@ -145,9 +146,7 @@ Partial Module DatabaseFunctions
 
                 MYCommand.CommandText = Sqlstring
                 myDataReader = MYCommand.ExecuteReader()
-                myDataReader.Read()
-
-                GetMaxDepth = NullSafeString(myDataReader(0), "-1")
+                If myDataReader.Read() Then GetMaxDepth = NullSafeString(myDataReader(0), "-1")
 
                 myDataReader.Close()
             End Using
@@ -155,6 +154,7 @@ Partial Module DatabaseFunctions
             If GetMaxDepth <= 0 And LogErrors Then LogBHError(Project, Borehole, "Missing " & fPar(MaxDepthFieldName) & " value.")
         Catch ex As Exception
             GetMaxDepth = 0
+            If LogErrors Then LogBHError(Project, Borehole, "Missing " & fPar(MaxDepthFieldName) & " value.")
         End Try
     End Function
 
@@ -174,9 +174,7 @@ Partial Module DatabaseFunctions
                 MYCommand.CommandText = Sqlstring
                 myDataReader = MYCommand.ExecuteReader()
 
-                myDataReader.Read()
-
-                If myDataReader(0) = Borehole Then CheckIfBoreholeExists = True
+                If myDataReader.Read() AndAlso myDataReader(0) = Borehole Then CheckIfBoreholeExists = True
                 myDataReader.Close()
             End Using
         Catch ex As Exception
@@ -242,7 +240,7 @@ Partial Module DatabaseFunctions
     Public Function GetMaxDepthinTable(ByVal Project As String, ByVal Borehole As String, ByVal table As String) As Double
 
         Try
-            Dim SQlString As String = "SELECT " & fPar(table) & "." & fPar(DepthToFieldName) & " FROM " & fPar(table) & " WHERE " & fPar(table) & "." & fPar(BoreholeFieldName) & "='" & Replace(Borehole, "'", "''") & "' AND " & fPar(table) & "." & fPar(ProjectFieldName) & "=" & NumberString(Project) & " ORDER BY " & fPar(table) & "." & fPar(DepthToFieldName) & " DESC;"
+            Dim SQlString As String = "SELECT " & fPar(table) & "." & fPar(DepthToFieldName) & " FROM " & fPar(table) & " WHERE " & fPar(table) & "." & fPar(BoreholeFieldName) & "='" & Replace(Borehole, "'", "''") & "' AND " & fPar(table) & "." & fPar(ProjectFieldName) & "='" & EscapeSQLValue(Project) & "' ORDER BY " & fPar(table) & "." & fPar(DepthToFieldName) & " DESC;"
 
             Dim cmaxdepth As Double
             Dim MyConnection As New MyDBConnection
@@ -287,6 +285,7 @@ Partial Module DatabaseFunctions
 
             AddTrackingFields("SubmittedDuplicates")
             RefreshSchemas(True)
+            CreateDuplicatesTable = True
 
         Catch ex As Exception
             If ReportError Then FormatError(ex, "", False, 0)
