@@ -249,7 +249,7 @@ Partial Module DatabaseFunctions
 
             Next
 
-            MsgBox("Successfully deleted borehole " & BoreholeName & " from project " & ProjectName, MsgBoxStyle.Information)
+            If ShowMessages Then MsgBox("Successfully deleted borehole " & BoreholeName & " from project " & ProjectName, MsgBoxStyle.Information)
 ExitFunction:
             Cursor.Current = System.Windows.Forms.Cursors.Default
         Catch ex As Exception
@@ -338,7 +338,7 @@ ExitFunction:
             ExecuteSQL(ExecSQL, False, False, Nothing, Nothing)
 AbortThisSub:
         Catch ex As Exception
-
+            HelpMessage("Cannot update " & SampleField & " for sample " & SampleNumber & ". " & ex.Message)
         End Try
     End Sub
     Public Function IsBoreholeDataTable(ByVal InTable As String) As Boolean
