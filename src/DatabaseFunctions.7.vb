@@ -10,9 +10,9 @@ Partial Module DatabaseFunctions
 
     Public Function SummariseDataEntries(ByVal projectname As String) As String
 
+        Dim sw As System.IO.StreamWriter = Nothing
         Try
 
-            Dim sw As System.IO.StreamWriter
             Dim ReportFile As String = ""
             ' "*" means every project. The report is then named after the current database
             ' definition and ordered by project, then borehole.
@@ -109,6 +109,7 @@ Partial Module DatabaseFunctions
             SummariseDataEntries = ReportFile
             HelpMessage("Results in file : " & ReportFile)
         Catch ex As Exception
+            If sw IsNot Nothing Then sw.Close()
             FormatError(ex, "", False, 0)
             ' Callers get an empty string, not a file name, when the report fails.
             SummariseDataEntries = ""
@@ -204,7 +205,7 @@ Partial Module DatabaseFunctions
             CreateIndex(TableName, BoreholeFieldName, True)
             CreateIndex(TableName, SampleNumberFieldName, True)
             CreateIndex(TableName, WashField, True)
-            AddField(CompositeFractionsTable, Zonefield, "VARCHAR", True, True, False)
+            AddField(TableName, Zonefield, "VARCHAR", True, True, False)
             ' The key is project, borehole, zone and wash, which allows one row per wash value in
             ' each zone of a borehole. It is added last because the key columns must already
             ' exist.
@@ -323,7 +324,7 @@ Partial Module DatabaseFunctions
             sql = "SELECT " & fPar(ObjectFieldName) & " FROM " & fPar(ObjectTablename) & " WHERE " & fPar(ProjectFieldName) & " = '" & Replace(Project, "'", "''") & "' AND " & fPar(BoreholeFieldName) & " = '" & Replace(Borehole, "'", "''") & "' "
             ' A negative depthfrom drops the depth filter and matches any depth for the borehole.
             If depthfrom >= 0 Then
-                sql = sql & " AND " & fPar(DepthFromFieldName) & " = " & depthfrom.ToString & " "
+                sql = sql & " AND " & fPar(DepthFromFieldName) & " = " & depthfrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
             End If
             Debug.Print(sql)
             Dim mydb As New MyDBConnection
