@@ -24,6 +24,7 @@ Partial Module DatabaseFunctions
                         OpenDocument(DBReader.Item(0))
                         ' A file found on disk ends the function here, so the embedded copy is
                         ' never written out.
+                        OpenAndDisplayDocument = True
                         Exit Function
                     End If
                     Exit Do
@@ -54,6 +55,7 @@ Partial Module DatabaseFunctions
                     writeStream.Write(Data, 0, Data.Length)
                     writeStream.Close()
                     OpenDocument(TempFile)
+                    OpenAndDisplayDocument = True
                 Loop
                 DBReader.Close()
                 Command.Dispose()
@@ -93,7 +95,7 @@ Partial Module DatabaseFunctions
                         ' The date is written into the SQL between # delimiters. Six positional
                         ' markers come first, then the last "?", which binds to the
                         ' EmbeddedDocument parameter added after AddParameters.
-                        sqlstring &= "VALUES (?,?,?,?,?,?,#" & Now() & "#,?);"
+                        sqlstring &= "VALUES (?,?,?,?,?,?,#" & Now().ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "#,?);"
                         Debug.Print(sqlstring)
 
                         Dim NewConnection As New MyDBConnection()
@@ -117,15 +119,17 @@ Partial Module DatabaseFunctions
                             MyCommand.ExecuteNonQuery()
                         Catch ex As Exception
                             Debug.Print(ex.Message)
+                            If ReportError Then FormatError(ex, "", False, 0)
                         End Try
                         NewConnection.Dispose()
+                        MyFileStream.Close()
                         MyStreamReader = Nothing
                         MyFileStream = Nothing
                     Case "ODBC"
                         Dim MyFileStream As New IO.FileStream(DocumentFileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
                         Dim MyStreamReader As New IO.StreamReader(MyFileStream)
 
-                        sqlstring = "INSERT INTO Documents (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & ",DocumentName,DocumentDescription,DocumentPath,ModifiedBy,DateModified,EmbeddedDocument) VALUES (?,?,?,?,?,?,#" & Now() & "#,?);"
+                        sqlstring = "INSERT INTO Documents (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & ",DocumentName,DocumentDescription,DocumentPath,ModifiedBy,DateModified,EmbeddedDocument) VALUES (?,?,?,?,?,?,#" & Now().ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "#,?);"
                         Debug.Print(sqlstring)
 
                         Dim NewConnection As New MyDBConnection()
@@ -146,8 +150,10 @@ Partial Module DatabaseFunctions
                             MyCommand.ExecuteNonQuery()
                         Catch ex As Exception
                             Debug.Print(ex.Message)
+                            If ReportError Then FormatError(ex, "", False, 0)
                         End Try
                         NewConnection.Dispose()
+                        MyFileStream.Close()
                         MyStreamReader = Nothing
                         MyFileStream = Nothing
                     Case "SQL Server"
@@ -157,11 +163,12 @@ Partial Module DatabaseFunctions
                         fs = New IO.FileStream(DocumentFileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
                         br = New IO.BinaryReader(fs)
                         Dim bytes() As Byte = br.ReadBytes(fs.Length)
+                        br.Close()
                         sqlstring = "INSERT INTO Documents (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & ",DocumentName,DocumentDescription,DocumentPath,ModifiedBy,DateModified,EmbeddedDocument) VALUES "
                         ' SQL Server binds by name, so @Data matches the Binary parameter below
                         ' whatever its position. The date is inlined as a quoted string.
                         sqlstring &= "(@p0,@p1,@p2,@p3,@p4,@p5,'" _
-                            & Now() & "',@Data);"
+                            & Now().ToString("yyyy-MM-dd'T'HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "',@Data);"
                         Debug.Print(sqlstring)
 
                         Dim cmd As New System.Data.SqlClient.SqlCommand(sqlstring)
@@ -250,7 +257,7 @@ Partial Module DatabaseFunctions
             End Using
 
         Catch ex As Exception
-
+            FormatError(ex, "", False, 0)
         End Try
     End Function
     Public Function SaveSections(InSections() As MapSection) As Boolean
@@ -267,20 +274,20 @@ Partial Module DatabaseFunctions
         For J = 1 To UBound(InSections)
             SQLString = "INSERT INTO Sections (Project,SectionName,x1,y1,z1,x2,y2,z2,xScale,yScale,TopElevation,WidthLeft,WidthRight,SheetSize,Orientation,LeftOffset) "
             Record = "VALUES (" & ParamMarker(0) & "," & ParamMarker(1) & ","
-            Record &= InSections(J).x1 & ","
-            Record &= InSections(J).y1 & ","
-            Record &= InSections(J).z1 & ","
-            Record &= InSections(J).x2 & ","
-            Record &= InSections(J).y2 & ","
-            Record &= InSections(J).z2 & ","
-            Record &= InSections(J).xScale & ","
-            Record &= InSections(J).yScale & ","
-            Record &= InSections(J).TopElevation & ","
-            Record &= InSections(J).WidthLeft & ","
-            Record &= InSections(J).WidthRight & ","
+            Record &= InvariantText(InSections(J).x1) & ","
+            Record &= InvariantText(InSections(J).y1) & ","
+            Record &= InvariantText(InSections(J).z1) & ","
+            Record &= InvariantText(InSections(J).x2) & ","
+            Record &= InvariantText(InSections(J).y2) & ","
+            Record &= InvariantText(InSections(J).z2) & ","
+            Record &= InvariantText(InSections(J).xScale) & ","
+            Record &= InvariantText(InSections(J).yScale) & ","
+            Record &= InvariantText(InSections(J).TopElevation) & ","
+            Record &= InvariantText(InSections(J).WidthLeft) & ","
+            Record &= InvariantText(InSections(J).WidthRight) & ","
             Record &= ParamMarker(2) & ","
             Record &= ParamMarker(3) & ","
-            Record &= InSections(J).LeftOffset & ");"
+            Record &= InvariantText(InSections(J).LeftOffset) & ");"
 
             SQLString &= Record
             Debug.Print(SQLString)
@@ -318,10 +325,12 @@ Partial Module DatabaseFunctions
                 NBH += 1
             End If
         Next J
-        ' When no borehole has OnThisSection set, NBH is 0 and the coordinates become 0/0.
-        GetSectionDataMidpoint.X /= NBH
-        GetSectionDataMidpoint.Y /= NBH
-        GetSectionDataMidpoint.Z /= NBH
+        ' When no borehole has OnThisSection set, NBH is 0 and the coordinates stay at 0.
+        If NBH > 0 Then
+            GetSectionDataMidpoint.X /= NBH
+            GetSectionDataMidpoint.Y /= NBH
+            GetSectionDataMidpoint.Z /= NBH
+        End If
 
     End Function
 
@@ -373,6 +382,11 @@ Partial Module DatabaseFunctions
         ' names AddParameters gives.
         If CurrentDBType = "MSAccess" OrElse CurrentDBType = "ODBC" Then Return "?"
         Return "@p" & Index
+    End Function
+
+    Private Function InvariantText(Value As Object) As String
+        ' Numbers written into SQL text always use a point as the decimal separator.
+        Return Convert.ToString(Value, Globalization.CultureInfo.InvariantCulture)
     End Function
 
     Friend Sub AddParameters(Command As System.Data.IDbCommand, ParamArray Values() As Object)
