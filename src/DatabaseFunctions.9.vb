@@ -232,7 +232,7 @@ Partial Module DatabaseFunctions
                         HelpMessage("Checking Borehole - " & Reader(1) & " : " & Reader(0) & " Current max depth : " & MaxDepth & ". Max depth in tables : " & MaxDepthintables)
                         ' Depth is only ever raised. A recorded depth deeper than the tables is
                         ' left alone.
-                        If MaxDepthintables > MaxDepth Then
+                        If MaxDepthintables > MaxDepth AndAlso MaxDepthintables > 0 Then
                             Dim msg As String = MaxDepth.ToString
                             ' A negative current depth is shown to the user as DBNULL.
                             If MaxDepth < 0 Then msg = "DBNULL"
@@ -251,7 +251,7 @@ Partial Module DatabaseFunctions
                             If temp = vbYes Then
                                 ' Quotes in names are doubled so they stay inside the SQL string
                                 ' literals.
-                                CmdUpdate = "UPDATE " & fPar(BoreholeTableName) & " SET " & MaxDepthFieldName & " = " & MaxDepthintables & " WHERE " & fPar(BoreholeFieldName) & " = '" & Replace(Reader(0).ToString, "'", "''") & "' AND " & fPar(ProjectFieldName) & " = '" & Replace(Reader(1).ToString, "'", "''") & "';"
+                                CmdUpdate = "UPDATE " & fPar(BoreholeTableName) & " SET " & MaxDepthFieldName & " = " & MaxDepthintables.ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE " & fPar(BoreholeFieldName) & " = '" & Replace(Reader(0).ToString, "'", "''") & "' AND " & fPar(ProjectFieldName) & " = '" & Replace(Reader(1).ToString, "'", "''") & "';"
                                 ExecuteSQL(CmdUpdate, True, True, Nothing, Nothing)
                             End If
 
