@@ -145,6 +145,13 @@ Partial Module DatabaseFunctions
             ExecuteSQL(SQL, True, False, blist, plist)
 
         Catch ex As Exception
+            ErrorHandling.FormatError(ex, " Error occurred while saving image.", False, 0)
+        Finally
+            sr.Close()
+            Try
+                File.Delete(FilePath)
+            Catch
+            End Try
         End Try
 
         Try
@@ -337,7 +344,7 @@ Partial Module DatabaseFunctions
         Try
             ' Earlier composites for this project and result code are removed first, so running it
             ' again replaces them rather than adding duplicates.
-            SQL = "DELETE " & fPar(ResultsTable) & "." & fPar(ProjectFieldName) & ", " & ResultsTable & "." & fPar(ResultsField) & " FROM " & fPar(ResultsTable) & " WHERE (((" & fPar(ResultsTable) & "." & fPar(ProjectFieldName) & ")='" & Replace(ProjectName, "'", "''") & "') AND ((" & fPar(ResultsTable) & "." & fPar(ResultsField) & ")='" & Replace(ResultsCode, "'", "''") & "'));"
+            SQL = "DELETE " & fPar(ResultsTable) & "." & fPar(ProjectFieldName) & ", " & fPar(ResultsTable) & "." & fPar(ResultsField) & " FROM " & fPar(ResultsTable) & " WHERE (((" & fPar(ResultsTable) & "." & fPar(ProjectFieldName) & ")='" & Replace(ProjectName, "'", "''") & "') AND ((" & fPar(ResultsTable) & "." & fPar(ResultsField) & ")='" & Replace(ResultsCode, "'", "''") & "'));"
             If CurrentDBType = "SQL Server" Then SQL = "DELETE  " & fPar(ResultsTable) & " WHERE (((" & fPar(ResultsTable) & "." & fPar(ProjectFieldName) & ")='" & Replace(ProjectName, "'", "''") & "') AND ((" & fPar(ResultsTable) & "." & fPar(ResultsField) & ")='" & Replace(ResultsCode, "'", "''") & "'));"
             ExecuteSQL(SQL, True, False, Nothing, Nothing)
 
