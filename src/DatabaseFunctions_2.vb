@@ -84,9 +84,10 @@ Partial Module DatabaseFunctions
                 Next i
             Next k
 
+            If maxv <= 0 Then Exit Sub
             HelpMessage("Composite Created : " & Boreholename & " : " & bestFrom & " - " & bestTo & " Grade  : " & bestTCT / (bestTo - bestFrom))
             ' Text values have single quotes doubled. The depths are written as numbers.
-            sfm = "INSERT INTO " & OutTable & " (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & "," & fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & "," & OutField & ") VALUES ('" & Replace(ProjectName & "", "'", "''") & "','" & Replace(Boreholename & "", "'", "''") & "'," & bestFrom & "," & bestTo & ",'" & Replace(OutCode & "", "'", "''") & "');"
+            sfm = "INSERT INTO " & fPar(OutTable) & " (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & "," & fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & "," & fPar(OutField) & ") VALUES ('" & Replace(ProjectName & "", "'", "''") & "','" & Replace(Boreholename & "", "'", "''") & "'," & bestFrom & "," & bestTo & ",'" & Replace(OutCode & "", "'", "''") & "');"
             ExecuteSQL(sfm, True, False, Nothing, Nothing)
 
         Catch ex As Exception
@@ -521,10 +522,10 @@ Partial Module DatabaseFunctions
             Return "Point Depth Table"
         ElseIf IsIntervalTable(InTable) Then
             Return "Interval Table"
-        ElseIf IsXYTable(InTable) Then
-            Return "XY Table"
         ElseIf IsXYZTable(InTable) Then
             Return "XYZ Table"
+        ElseIf IsXYTable(InTable) Then
+            Return "XY Table"
         ElseIf IsTimeTable(InTable) Then
             Return "Time Table"
         ElseIf IsBHDataTable(InTable) Then
