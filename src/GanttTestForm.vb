@@ -83,7 +83,7 @@ Public Class GanttTestForm
         area.AxisX.Minimum = 0.5
         area.AxisX.Maximum = taskCount + 0.5
         area.AxisX.Interval = 1
-        area.AxisX.LabelStyle.Enabled = False
+        area.AxisX.LabelStyle.Enabled = True
         area.AxisX.CustomLabels.Clear()
 
         For i As Integer = 0 To taskCount - 1
