@@ -9,9 +9,10 @@ Partial Module GeneralFunctions
 
   Function CheckCalcMaxDepth(ByVal Project As String, ByVal Borehole As String) As Double
     Dim CheckMaxDepth As Double
+    Dim cn As Globals.MyDBConnection = Nothing
     Try
-      Dim cn = New Globals.MyDBConnection()
-      Dim command = cn.Connection.CreateCommand()
+      cn = New Globals.MyDBConnection()
+      Using command = cn.Connection.CreateCommand()
       Dim DBQuery As String = ""
       Dim TestType As Type
       ' Single quotes in the borehole and project names are doubled so they stay inside the SQL
@@ -33,15 +34,13 @@ Partial Module GeneralFunctions
         End If
 
         If MsgBox("Maximum depth missing from this borehole, calculate from interval tables?", vbQuestion + vbYesNo) = vbYes Then
-          UpdateMaxDepth(CurrentProject, CurrentBorehole)
-        End If
-        If MsgBox("Maximum depth missing from this borehole, calculate from interval tables?", vbQuestion + vbYesNo) = vbYes Then
-          UpdateMaxDepth(CurrentProject, CurrentBorehole)
+          UpdateMaxDepth(Project, Borehole)
         End If
       End Using
-      command.dispose()
-      cn.Dispose()
+      End Using
     Catch ex As Exception
+    Finally
+      If cn IsNot Nothing Then cn.Dispose()
     End Try
     Return CheckMaxDepth
   End Function
@@ -62,7 +61,7 @@ Partial Module GeneralFunctions
     ' returns.
     srcpic.Dispose()
     g.Dispose()
-    g.Dispose()
+    dest.Dispose()
   End Function
 
   Function fProgramFiles() As String
@@ -112,16 +111,20 @@ Partial Module GeneralFunctions
       ' A missing bitmap is created as a 32 by 32 random colour only when createcodes is set.
       If Not My.Computer.FileSystem.FileExists(VGLegendBitmapsFolder & "\" & ReplaceChar(Code, "/", "_") & ".bmp") And createcodes Then CreateBlankBitmap(VGLegendBitmapsFolder & "\" & ReplaceChar(Code, "/", "_") & ".bmp", GetRandomColor(), 32, 32)
       If My.Computer.FileSystem.FileExists(VGLegendBitmapsFolder & "\" & ReplaceChar(Code, "/", "_") & ".bmp") Then
-        Dim fs As New FileStream(VGLegendBitmapsFolder & "\" & ReplaceChar(Code, "/", "_") & ".bmp", FileMode.Open, FileAccess.Read)
-        newimage = Image.FromStream(fs)
-        fs.Close()
+        Using fs As New FileStream(VGLegendBitmapsFolder & "\" & ReplaceChar(Code, "/", "_") & ".bmp", FileMode.Open, FileAccess.Read)
+          Using img As Image = Image.FromStream(fs)
+            newimage = New Bitmap(img)
+          End Using
+        End Using
       End If
     Catch ex As Exception
       ' Any failure yields a white 32 by 32 error bitmap instead of Nothing.
       CreateBlankBitmap(VGLegendBitmapsFolder & "\" & "error.bmp", Color.White, 32, 32)
-      Dim fs As New FileStream(VGLegendBitmapsFolder & "\" & "error.bmp", FileMode.Open, FileAccess.Read)
-      newimage = Image.FromStream(fs)
-      fs.Close()
+      Using fs As New FileStream(VGLegendBitmapsFolder & "\" & "error.bmp", FileMode.Open, FileAccess.Read)
+        Using img As Image = Image.FromStream(fs)
+          newimage = New Bitmap(img)
+        End Using
+      End Using
     End Try
     Return newimage
   End Function
@@ -164,6 +167,7 @@ Partial Module GeneralFunctions
     Next
     ' Takes the text between the last backslash and the last period, so "C:\a\x.y.txt" gives
     ' "x.y".
+    If PeriodPost <= j Then PeriodPost = Len(filename) + 1
     ReturnFileNameNoExt = Mid(filename, j + 1, PeriodPost - j - 1)
   End Function
 
@@ -205,7 +209,7 @@ Partial Module GeneralFunctions
       End If
     Next
     ' Drops the trailing backslash: "C:\a\b.txt" gives "C:\a".
-    ReturnFolders = Left(filename, j - 1)
+    ReturnFolders = Left(filename, Math.Max(j - 1, 0))
   End Function
 
   Function fParse(ByVal inString As String, ByVal ListIndex As Integer, ByVal Separator As String) As String
