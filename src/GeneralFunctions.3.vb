@@ -528,12 +528,13 @@ Partial Module GeneralFunctions
     Try
 
       ' The Project column must exist before names are assigned to it. The schemas are refreshed
-      ' only after both changes. Any error in these steps is swallowed silently.
+      ' only after both changes. Any error in these steps is reported through FormatError.
       Call DatabaseFunctions.AddField(TableName, "Project", "varchar(50)", True, True, False)
       Call DatabaseFunctions.AssignProjectName(ConnectionString, TableName, "Project", ProjectName)
       Call DatabaseFunctions.RefreshSchemas(False)
 
     Catch ex As Exception
+      FormatError(ex, "", False, 0)
 
     End Try
   End Sub
