@@ -151,6 +151,7 @@ Partial Module GeneralFunctions
             NullValue = InputBox("Enter the null (no data) code for this LAS file", "Log ASCII Standard Import", NullValue)
             Using sr As New System.IO.StreamReader(LASFileName)
                 Dim iResult As VB.MsgBoxResult
+                Dim BoreholeNamed As Boolean = False
                 Do
                     CurrentLine = sr.ReadLine()
                     'If the first character is a hash then ignore the line
@@ -163,6 +164,7 @@ Partial Module GeneralFunctions
                             If UCase(VB.Left(CurrentLine, 2)) = "~V" Then
                                 Do
                                     CurrentLine = sr.ReadLine()
+                                    If CurrentLine Is Nothing Then Exit Do
                                     If VB.Left(CurrentLine, 1) = "#" Then
                                         '
                                     Else
@@ -171,7 +173,7 @@ Partial Module GeneralFunctions
                                         CurrentLine = RegulariseLASLine(CurrentLine, LineDelim)
                                         If UCase(VB.Left(CurrentLine, 4)) = "VERS" Then
                                             versionstr = fParse(CurrentLine, 2, LineDelim)
-                                            If Val(versionstr > 2) Then
+                                            If Val(versionstr) > 2 Then
                                                 HelpMessage("Warning : Only LAS version 2.0 supported currently. All data may not be imported. Contact support@vendor.example for further info.")
                                             End If
                                         End If
@@ -198,10 +200,13 @@ Partial Module GeneralFunctions
                             End If
                         End If
                         '******************************************* WELL INFORMATION  SECTION ********************************************************
-                        Globals.CurrentBorehole = InputBox("Enter the borehole name", "Import LAS File", ReturnFileNameNoExt(LASFileName))
-                        ' The name entered here, not the file name, fills column 1 of every data
-                        ' row.
-                        CurrentBoreholeNameNoExt = Globals.CurrentBorehole
+                        If Not BoreholeNamed Then
+                            BoreholeNamed = True
+                            Globals.CurrentBorehole = InputBox("Enter the borehole name", "Import LAS File", ReturnFileNameNoExt(LASFileName))
+                            ' The name entered here, not the file name, fills column 1 of every data
+                            ' row.
+                            CurrentBoreholeNameNoExt = Globals.CurrentBorehole
+                        End If
                         ' Each section loop ends holding the next section's "~" header, so these
                         ' checks run one after another rather than as ElseIf. A section is handled
                         ' here only if it comes later in V, W, C, A order. Otherwise its header
@@ -209,6 +214,7 @@ Partial Module GeneralFunctions
                         If UCase(VB.Left(CurrentLine, 2)) = "~W" Then
                             Do
                                 CurrentLine = sr.ReadLine()
+                                If CurrentLine Is Nothing Then Exit Do
                                 If VB.Left(CurrentLine, 1) = "#" Then
                                     '
                                 Else
@@ -247,6 +253,7 @@ Partial Module GeneralFunctions
                         If UCase(VB.Left(CurrentLine, 2)) = "~C" Then
                             Do
                                 CurrentLine = sr.ReadLine()
+                                If CurrentLine Is Nothing Then Exit Do
                                 If VB.Left(CurrentLine, 1) = "#" Then
                                     '
                                 Else
