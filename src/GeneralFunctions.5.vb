@@ -198,7 +198,6 @@ Partial Module GeneralFunctions
             InVal = RemoveChars(InVal, vbLf)
             InVal = RemoveChars(InVal, vbCr)
             InVal = ReplaceChar(InVal, "'", "''")
-            InVal = ReplaceChar(InVal, Chr(34), Chr(34) + Chr(34))   '  2018-03-14
             mystring = ""
             '
             If IsNumeric(InVal) Then
@@ -379,7 +378,7 @@ FinishOK:   '
                     End If
                     ' A row whose fifth field is END stops the output after that row has been
                     ' handled.
-                    If (RemoveSpaces(TempArray(4)) = "END") Then GoTo FinishWrite
+                    If TempArray.count > 4 AndAlso (RemoveSpaces(TempArray(4)) = "END") Then GoTo FinishWrite
                 Next i
                 OutRead.Close()
 FinishWrite:    '
@@ -446,6 +445,7 @@ FinishWrite:    '
         combo.Items.Clear()
         '
         Dim myConnection As New Globals.MyDBConnection
+        Try
         ' GROUP BY returns each project once, ordered by name. Table and field names go through
         ' fPar because they may contain spaces.
         SQLstring = "SELECT " & fPar(BoreholeTableName) & "." & fPar(ProjectFieldName) _
@@ -473,7 +473,9 @@ FinishWrite:    '
             End If
             .dispose()  'cleanup SQLcommand object
         End With
-        myConnection.Dispose()
+        Finally
+            myConnection.Dispose()
+        End Try
     End Sub
     Public Sub AddBoreholesToCombo(ByVal combo As System.Windows.Forms.ComboBox,
                                     ByVal Project As String,      ' Selects holes in Project that exist in boreholes table
@@ -570,6 +572,7 @@ FinishWrite:    '
     Public Sub PrintRecursive(ByVal n As System.Windows.Forms.TreeNode)
         System.Diagnostics.Debug.WriteLine(n.Text)
         For Each n1 As System.Windows.Forms.TreeNode In n.Nodes
+            PrintRecursive(n1)
         Next
     End Sub
     ''' <summary>
@@ -616,10 +619,12 @@ FinishWrite:    '
             '
 
             Dim myConnection As New Globals.MyDBConnection
-            Dim mysqlcommand1 As Object = myConnection.Connection.CreateCommand
+            Dim mysqlcommand1 As Object = Nothing
+            Dim mysqlcommand2 As Object = Nothing
+            Try
+            mysqlcommand1 = myConnection.Connection.CreateCommand
             mysqlcommand1.CommandText = SQL
             If ProjectName <> "*" Then mysqlcommand1.Parameters.AddWithValue("@ProjectName", ProjectName)
-            Dim mysqlcommand2 As Object
             Using dr As Object = mysqlcommand1.ExecuteReader()
                 Do While dr.Read()
                     Move = Move + 1
@@ -647,9 +652,11 @@ FinishWrite:    '
             HelpMessage("Inserting Blanks Complete")
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             frmVelneBex.ToolStripProgressBar1.Value = 0
-            mysqlcommand1.dispose()
-            mysqlcommand2.dispose()
-            myConnection.Dispose()
+            Finally
+                If mysqlcommand1 IsNot Nothing Then mysqlcommand1.dispose()
+                If mysqlcommand2 IsNot Nothing Then mysqlcommand2.dispose()
+                myConnection.Dispose()
+            End Try
         Catch ex As Exception
             FormatError(ex, "", True, 0)
         End Try
