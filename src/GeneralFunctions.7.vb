@@ -91,6 +91,7 @@ Partial Module GeneralFunctions
         If Entry = "Unchecked" Then
             control.CheckState = CheckState.Unchecked
         End If
+        Return control.CheckState
     End Function
     Function SaveCheckDefault(ByVal form As Form, ByVal control As CheckBox) As CheckState
         Dim inifile As New IniFile(Globals.DefaultsFileName)
@@ -229,6 +230,7 @@ Partial Module GeneralFunctions
                     ' now get the data and interpolate the new columns
                     Do
                         tmp = sr.ReadLine
+                        If tmp Is Nothing Then Exit Do
                         record = record + 1
                         Irow = record
                         ' from here there is a iterative technique for determining IROW, ICOL, ISLICE
@@ -253,6 +255,7 @@ Partial Module GeneralFunctions
                 End Using
             End Using
             HelpMessage("Written results to file " & outfile)
+            fAddXYZtoGeoEAS = True
         Catch ex As Exception
             ErrorHandling.FormatError(ex, "", False, 0)
         End Try
@@ -402,7 +405,7 @@ Partial Module GeneralFunctions
     Sub ShellAnyFile(ByVal pathname As String)
         Try
             Using openingFile As New StreamWriter(Helpfolder() & "temp.url")
-                openingFile.WriteLine("InternetShortcut")
+                openingFile.WriteLine("[InternetShortcut]")
                 openingFile.WriteLine("URL=" & pathname)
                 ' The shortcut is closed before it is opened so the shell can read the whole file.
                 ' The shell then opens the target with its registered handler.
@@ -486,23 +489,24 @@ Partial Module GeneralFunctions
                         'find first occurance of 8 and start reading the data
                         Do
                             a = sr.ReadLine
+                            Dim v As String = sr.ReadLine
                             ' In DXF, group code 8 precedes the layer name, and codes 10, 20 and
                             ' 30 precede X, Y and Z.
                             If Val(a) = "8" Then
-                                readval = sr.ReadLine
+                                readval = v
                             End If
                             If Val(a) = "10" Then
-                                Xval = Val(sr.ReadLine)
+                                Xval = Val(v)
                                 ' Despite its name, maxx keeps the first non-zero X and is never
                                 ' updated again. The same holds for maxy and maxz.
                                 If maxx < -1.0E+38 And Not Xval = 0 Then maxx = Xval
                             End If
                             If Val(a) = "20" Then
-                                Yval = Val(sr.ReadLine)
+                                Yval = Val(v)
                                 If maxy < -1.0E+38 And Not Yval = 0 Then maxy = Yval
                             End If
                             If Val(a) = "30" Then
-                                Zval = Val(sr.ReadLine)
+                                Zval = Val(v)
                                 If maxz < -1.0E+38 And Not Zval = 0 Then maxz = Zval
                             End If
 
@@ -536,6 +540,7 @@ Partial Module GeneralFunctions
                 tmr.WriteLine("0, 0.000, 0.000, 0.000, END")
             End Using
             HelpMessage("Results in " & outfile)
+            DXFtoCsv = True
         Catch ex As Exception
             ErrorHandling.FormatError(ex, "", False, 0)
         End Try
