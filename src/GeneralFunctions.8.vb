@@ -426,7 +426,7 @@ Partial Module GeneralFunctions
             For i As Integer = 0 To NoOfRuns - 1
                 ' Both bounds are exclusive, so a Y lying exactly on a run edge, or outside every
                 ' run range, falls through to 0.
-                If TempY > RunWidth() * i + Gap * i And TempY < RunWidth() * (i + 1) + Gap * NonNegInt(i - 1) Then Return i + 1
+                If TempY > RunWidth() * i + Gap * i And TempY < RunWidth() * (i + 1) + Gap * i Then Return i + 1
             Next i
 
             Return 0
