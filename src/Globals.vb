@@ -120,7 +120,7 @@ Public Module Globals
                             Exit Sub
                         Else
                             SchemaFieldTypeColumn = 5
-                            CurrentConnectionString.Replace("(*.mdb,*.accdb)", "(*.mdb)")
+                            CurrentConnectionString = CurrentConnectionString.Replace("(*.mdb,*.accdb)", "(*.mdb)")
                             MyConn = New OdbcConnection(CurrentConnectionString) With {.ConnectionString = CurrentConnectionString}
                         End If
                     Case "ODBC"
@@ -381,6 +381,7 @@ Public Module Globals
             Tos(IntervalCount) = DepthTo
             Me.Field1(IntervalCount) = Field1
             Me.Field2(IntervalCount) = Field2
+            NewIntervalAtEOH = IntervalCount
         End Function
 
         Public Sub ClearIntervals()
@@ -834,9 +835,9 @@ Public Module Globals
         End If
         ' Val reads a leading number with a period as decimal separator regardless of culture, so
         ' "1,2" gives 1, and text that does not start with a number gives 0.
-        FracFrom = Val(MyDefFile.GetString("Database", "FracFrom", 1.2))
-        FracTo = Val(MyDefFile.GetString("Database", "FracTo", 1.95))
-        FracStep = Val(MyDefFile.GetString("Database", "FracStep", 0.05))
+        FracFrom = Val(MyDefFile.GetString("Database", "FracFrom", "1.2"))
+        FracTo = Val(MyDefFile.GetString("Database", "FracTo", "1.95"))
+        FracStep = Val(MyDefFile.GetString("Database", "FracStep", "0.05"))
         FracSink = Val(MyDefFile.GetString("Database", "FracSink", 3))
         LithField = MyDefFile.GetString("Database", "LithField", "Geology")
         LithTable = MyDefFile.GetString("Database", "LithTable", "Lithology")
