@@ -70,6 +70,7 @@ Public Class GraphOptions
         SaveDefaults(Me, cboXField)
         SaveDefaults(Me, cboYField)
 
+        Dim DBFunctions As MyDBConnection = Nothing
         Try
             If cboProject.Text = "" Or cboBorehole.Text = "" Or cboTable.Text = "" Or cboXField.Text = "" Or cboYField.Text = "" Then
                 MsgBox("Invalid selection", MsgBoxStyle.Critical, "Error ")
@@ -80,13 +81,13 @@ Public Class GraphOptions
             If cboProject.Text <> "*" And cboProject.Text <> "" Then
                 FixedSQL = " AND " + fPar(cboTable.Text) + "." + fPar(ProjectFieldName) + " = @Project "
             Else
-                FixedSQL = " AND " + fPar(cboTable.Text) + "." + fPar(ProjectFieldName) + " = * "
+                FixedSQL = ""
             End If
 
             If cboBorehole.Text <> "*" And cboBorehole.Text <> "" Then
                 FixedSQLBore = " AND " + fPar(cboTable.Text) + "." + fPar(BoreholeFieldName) + " = @Borehole "
             Else
-                FixedSQLBore = " AND " + fPar(cboTable.Text) + "." + fPar(BoreholeFieldName) + " = * "
+                FixedSQLBore = ""
             End If
 
             ' Rows are sorted by project, then by depth or date when that is the X field, so
@@ -101,7 +102,6 @@ Public Class GraphOptions
             Debug.Print(SQl)
 
 
-            Dim DBFunctions As MyDBConnection
             DBFunctions = New MyDBConnection
 
 
@@ -115,6 +115,8 @@ Public Class GraphOptions
             ' With no rows the code jumps past graph.Show, so no window opens and GraphRanges(1)
             ' stays Nothing.
             If sqlReader.HasRows = False Then
+                sqlReader.Close()
+                sqlCmd.Dispose()
                 GoTo DoneReading
             End If
             GraphRanges(1) = New Globals.GraphRange
@@ -137,6 +139,7 @@ Public Class GraphOptions
             sqlCmd.Dispose()
             sqlCmd.dispose()
             DBFunctions.Dispose()
+            DBFunctions = Nothing
 
             ' These are the settings for a graph type not listed below, and that case also leaves
             ' graph.GraphType unset here.
@@ -177,6 +180,9 @@ Public Class GraphOptions
             graph.Show()
 DoneReading:
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error ")
+        Finally
+            If DBFunctions IsNot Nothing Then DBFunctions.Dispose()
         End Try
 
     End Sub
