@@ -66,7 +66,7 @@ Public Class Intervals
                 TempFroms1(iCount1) = TempFroms(iCount)
                 TempTos1(iCount1) = TempTos(iCount)
                 Errors1(iCount1) = Errors(iCount)
-                ErrorFlag = ErrorFlag
+                If Not String.IsNullOrEmpty(Errors(iCount)) Then ErrorFlag1 = True
                 INCR(iCount1)
             End If
         Next
@@ -124,6 +124,7 @@ Public Class Intervals
                         GoTo NextInterval
                     End If
                 Next
+                TempFrom = Froms(iCount)
                 For iCount1 = 1 To SampIntervals.count()
                     If Froms(iCount) >= SampIntervals.Froms(iCount1) And Froms(iCount) < SampIntervals.Tos(iCount1) Then
                         TempFrom = SampIntervals.Froms(iCount1)
@@ -185,6 +186,7 @@ NextInterval:
                 ValidateDepths = True
             End If
         Catch ex As Exception
+            ValidateDepths = False
             FormatError(ex, "", True, 0)
         End Try
     End Function
@@ -262,7 +264,7 @@ NextInterval:
                         i = i + 1
                         Intervals1 = AddInterval(Intervals1)
                         Intervals1.Froms(i) = Zones.Froms(iCount1)
-                        Intervals1.Tos(i) = Intervals.Tos(iCount)
+                        Intervals1.Tos(i) = Math.Min(Intervals.Tos(iCount), Zones.Tos(iCount1))
                         Intervals1.Field1(i) = Intervals.Field1(iCount)
                         Intervals1.Flag(i) = Intervals.Flag(iCount)
                         Intervals1.Field2(i) = Zones.Field1(iCount1)
@@ -279,7 +281,8 @@ NextInterval:
                     End If
 
                     If Zones.Tos(iCount1) > Intervals.Froms(iCount) And _
-                        Zones.Tos(iCount1) < Intervals.Tos(iCount) Then
+                        Zones.Tos(iCount1) < Intervals.Tos(iCount) And _
+                        Zones.Froms(iCount1) <= Intervals.Froms(iCount) Then
                         i = i + 1
                         Intervals1 = AddInterval(Intervals1)
                         Intervals1.Froms(i) = Intervals.Froms(iCount)
@@ -310,6 +313,7 @@ NextInterval:
 
 
             ReDim Preserve Intervals.Froms(numin), Intervals.Tos(numin), Intervals.Field1(numin), Intervals.Field2(numin), Intervals.Flag(numin)
+            ReDim Preserve Intervals.Samp_ids(numin), Intervals.TempFroms(numin), Intervals.TempTos(numin), Intervals.Errors(numin)
             AddInterval = Intervals
         Catch ex As Exception
             Return Nothing
@@ -366,6 +370,7 @@ NextInterval:
             D2 = UBound(Intervals2.Froms)
             If D1 = 0 Then Return Intervals3
             If D2 = 0 Then
+                Intervals2 = New Intervals
                 Intervals2.Froms = New Double(1) {}
                 Intervals2.Tos = New Double(1) {}
                 Intervals2.Field1 = New String(1) {}
@@ -377,6 +382,7 @@ NextInterval:
                 Intervals2.Tos(1) = Intervals1.Tos(D1)
                 Intervals2.Field1(1) = "No Zone"
                 Intervals2.Flag(1) = "Dummy"
+                D2 = 1
             End If
             iDepths = MinOf(Intervals1.Froms(1), Intervals2.Froms(1))
             iDepths1 = MaxOf(Intervals1.Tos(D1), Intervals2.Tos(D2))
@@ -443,9 +449,11 @@ NextInterval:
             sql = sql & WhereClause & " ORDER BY " & fPar(DepthFromFieldName)
             sql = sql & ";"
             Dim conn As New MyDBConnection
+            Try
             With conn.Connection.CreateCommand
                 .CommandText = sql
-                Dim R As Object
+                Dim R As Object = Nothing
+                Try
                 R = .ExecuteReader()
                 If R.HasRows = False Then
                     Exit Function
@@ -461,8 +469,14 @@ NextInterval:
                         InIntervals.Field1(numin) = NullSafeString(R(2), "")
                     Loop
                 End If
-                conn.Dispose()
+                Finally
+                    If R IsNot Nothing Then R.Close()
+                    .Dispose()
+                End Try
             End With
+            Finally
+                conn.Dispose()
+            End Try
             AssignDataToIntervals = New Intervals
             AssignDataToIntervals = InIntervals
         Catch ex As Exception
