@@ -86,6 +86,7 @@ Public Class ListSelector
             End If
 
             e.Graphics.FillRectangle(sBrush, e.Bounds)
+            sBrush.Dispose()
             e.Graphics.DrawString(lbSelectedItems.Items(e.Index).ToString, e.Font, Brushes.Black, New PointF(e.Bounds.X, e.Bounds.Y))
             e.DrawFocusRectangle()
 
