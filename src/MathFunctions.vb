@@ -215,7 +215,7 @@ Module MathFunctions
         If Math.Abs(Value) <> 1 Then
             Return 1.5707963267949 - Math.Atan(1 / Value / Math.Sqrt(1 - 1 / (Value * Value)))
         Else
-            Return 3.14159265358979 * Math.Sign(Value)
+            Return 1.5707963267949 - 1.5707963267949 * Math.Sign(Value)
         End If
     End Function
     Public Function ACsc(ByVal Value As Double) As Double
@@ -408,6 +408,7 @@ Module MathFunctions
             CInt(img.Width * ZoomFactor), CInt(img.Height * ZoomFactor))
             Dim g As Graphics = Graphics.FromImage(newBmp)
             g.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
+            g.Dispose()
             Return newBmp
         Catch ex As Exception
             Return Nothing
