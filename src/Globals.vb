@@ -338,6 +338,9 @@ Public Module Globals
             ReDim Field1(0)
             ReDim Field2(0)
         End Sub
+        Public Function Copy() As Column
+            Return CType(MemberwiseClone(), Column)
+        End Function
     End Class
 
     ''' <summary>

@@ -110,8 +110,11 @@ Public Class Section
                 Dim SQLString As String
                 Dim NewTopElevation As Double
                 Dim NewLeftOffset As Double
-                NewTopElevation = InputBox("New Top Elevation : ", "Section Position", FormatFixed(CurrentSection.TopElevation, 1))
-                NewLeftOffset = InputBox("New Left Offset : ", "Section Position", FormatFixed(CurrentSection.LeftOffset, 1))
+                Dim Answer As String
+                Answer = InputBox("New Top Elevation : ", "Section Position", FormatFixed(CurrentSection.TopElevation, 1))
+                NewTopElevation = If(Answer.Trim() = "", CurrentSection.TopElevation, CDbl(Answer))
+                Answer = InputBox("New Left Offset : ", "Section Position", FormatFixed(CurrentSection.LeftOffset, 1))
+                NewLeftOffset = If(Answer.Trim() = "", CurrentSection.LeftOffset, CDbl(Answer))
                 SQLString = "UPDATE Sections SET TopElevation = " & NewTopElevation & " WHERE SectionName = '" & Replace(CurrentSection.SectionName, "'", "''") & "';"
                 ExecuteSQL(SQLString, True, False, Nothing, Nothing)
                 SQLString = "UPDATE Sections SET LeftOffset = " & NewLeftOffset & " WHERE SectionName = '" & Replace(CurrentSection.SectionName, "'", "''") & "';"
@@ -119,6 +122,7 @@ Public Class Section
                 SQLString = "UPDATE Sections SET xScale = " & CurrentSection.xScale & " WHERE SectionName = '" & Replace(CurrentSection.SectionName, "'", "''") & "';"
                 ExecuteSQL(SQLString, True, False, Nothing, Nothing)
                 SQLString = "UPDATE Sections SET yScale = " & CurrentSection.yScale & " WHERE SectionName = '" & Replace(CurrentSection.SectionName, "'", "''") & "';"
+                ExecuteSQL(SQLString, True, False, Nothing, Nothing)
                 frmMap.ReloadBoreholeData()
             End If
         End If
@@ -389,7 +393,7 @@ Public Class Section
             Next
 
             ' Steps downward from the first multiple of the spacing above TopleftY.
-            For i = CInt((Int(TopleftY / n10AttenuatedExp) + 1) * n10AttenuatedExp) To CInt((TopleftY - Me.Height / dpiY * 0.0254 * yScale) * VerticalExaggeration) Step -n10AttenuatedExp
+            For i = CInt((Int(TopleftY / n10AttenuatedExp) + 1) * n10AttenuatedExp) To CInt(TopleftY - Me.Height / dpiY * 0.0254 * yScale / VerticalExaggeration) Step -n10AttenuatedExp
                 ' Tic
                 g.DrawLine(Pens.Silver, 0, CSng(ScaleY(i)), Me.Width, CSng(ScaleY(i)))
                 g.DrawString(i, SmallMapFont, Brushes.Silver, 0, ScaleY(i))
@@ -528,6 +532,7 @@ Public Class Section
             DrawRotatedString(g, SmallMapFont, Brush, ScaleX(point.x) - size, ScaleY(point.z) - size, -90, point.Label)
         End If
         Brush.Dispose()
+        MyPen.Dispose()
     End Sub
     Private Sub PrintPointWithLabel(ByVal point As MapPoint, ByVal g As Graphics, ByVal size As Long, ByVal highlight As Boolean)
         ' Same layout as DrawPointWithLabel, in print coordinates.
@@ -544,6 +549,7 @@ Public Class Section
             DrawRotatedString(g, SmallMapFont, Brush, PScaleX(point.x) - size, PScaleY(point.z) - size, -90, point.Label)
         End If
         Brush.Dispose()
+        MyPen.Dispose()
     End Sub
 
     ''' <summary>
@@ -638,6 +644,7 @@ Public Class Section
     Private Sub PageSetupToolStripMenuItem_Click_1(sender As Object, e As EventArgs) Handles PageSetupToolStripMenuItem.Click
         SectionPrintSetup.PrintDocument = PrintDocument1
         SectionPrintSetup.ShowDialog()
+        Dim OldMargins As Printing.Margins = CType(PrintDocument1.DefaultPageSettings.Margins.Clone(), Printing.Margins)
         With PageSetupDialog1
             ' On metric regions the margins are converted from hundredths of an inch to tenths of
             ' a millimetre before the dialog reads them. This runs on every opening, whether or
@@ -651,6 +658,8 @@ Public Class Section
         If PageSetupDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             PrintDocument1.DefaultPageSettings = PageSetupDialog1.PageSettings
             PrintSettingsChanged = True
+        Else
+            PrintDocument1.DefaultPageSettings.Margins = OldMargins
         End If
         If PrintDocument1.DefaultPageSettings.Landscape = True Then
             PageHeight = PrintDocument1.DefaultPageSettings.PaperSize.Width / 100 * 25.4
@@ -663,7 +672,7 @@ Public Class Section
     Private Sub PrintToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PrintToolStripMenuItem.Click
         'Prints the currently displayed drawing
         Try
-            ' Exceptions while printing are dropped without a message.
+            ' Exceptions while printing are reported to the user.
             PrintDialog1.Document = PrintDocument1
             If PrintDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
                 PrintDocument1.Print()
@@ -671,7 +680,7 @@ Public Class Section
                 'Cancel
             End If
         Catch ex As Exception
-
+            FormatError(ex, "", False, 0)
         End Try
 
 
@@ -787,6 +796,7 @@ Public Class Section
             Dim PL3D() As MapPoint
             Dim PL2D() As MapPoint
             For i = 1 To UBound(SectionBHs.Boreholes)
+                Try
                 PL3D = Nothing
                 p2D.x = SectionBHs.Boreholes(i).x
                 p2D.y = SectionBHs.Boreholes(i).y
@@ -804,7 +814,8 @@ Public Class Section
 
                 PL2D = ProjectLineOntoPlane(PL3D, SectionPlane)
                 PrintLineOfPoints(PL2D, Color.BlueViolet, p.Graphics)
-
+                Catch ex As Exception
+                End Try
 
             Next
 
@@ -862,7 +873,7 @@ Public Class Section
             p.Graphics.DrawString("Vertical Scale 1:" & CurrentSection.yScale, HeadingFont, System.Drawing.Brushes.Black, LeftMargin + PageWidth - BlockHeight / 2 - 20 - p.Graphics.MeasureString("Vertical Scale 1:" & CurrentSection.yScale, HeadingFont).Width / 2, TopMargin + PageHeight - BlockWidth * 0.72 - 20)
 
         Catch ex As Exception
-
+            FormatError(ex, "", False, 0)
         End Try
 
     End Sub
@@ -892,7 +903,7 @@ Public Class Section
 
         ' TopElevation sits on the top margin; the negation puts lower elevations further down the
         ' page.
-        Return -MToPoint((iny - CurrentSection.TopElevation) / CurrentSection.yScale * VerticalExaggeration) + TopMargin
+        Return -MToPoint((iny - CurrentSection.TopElevation) / CurrentSection.yScale) + TopMargin
 
     End Function
 
@@ -1000,7 +1011,7 @@ Public Class Section
                                             ' Math.Log with one argument is the natural log, so
                                             ' 100 becomes about 4.605. Zero, negative or
                                             ' unparseable values become Nothing.
-                                            If SectionColumns(j).LogScale Then
+                                            If SectionColumns(j).LogScale AndAlso Rt.GetName(l) = SectionColumns(j).Field Then
                                                 Try
                                                     If Val(SectionColumns(j).Field1(k)) > 0 Then
                                                         SectionColumns(j).Field1(k) = Math.Log(Val(SectionColumns(j).Field1(k)))
@@ -1067,7 +1078,7 @@ Public Class Section
                     TempBoreholes(i).LogColumns = SectionColumns
                     col = SectionColumns
 
-                    SectionBHs.Boreholes(i).LogColumns = SectionColumns
+                    SectionBHs.Boreholes(i).LogColumns = Array.ConvertAll(SectionColumns, Function(c) If(c Is Nothing, Nothing, c.Copy()))
                     Command.dispose()
                 Next
             End With
@@ -1203,6 +1214,7 @@ Public Class Section
 
             ' A count of 0 allocates only index 0 and the loop does not run.
             ReDim SectionColumns(NumColumns)
+            ColumnCount = NumColumns
             For i = 1 To UBound(SectionColumns)
                 SectionColumns(i).name = BHLogFormatFile.GetString(i, "Name", "")
                 SectionColumns(i).type = BHLogFormatFile.GetString(i, "Type", "")
