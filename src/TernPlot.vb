@@ -60,6 +60,8 @@ Public Class TernPlot
         e.Graphics.DrawLine(blackline, ScaleTernX(1, 0, 0), ScaleTerny(1, 0, 0), ScaleTernX(0, 1, 0), ScaleTerny(0, 1, 0))
         e.Graphics.DrawLine(blackline, ScaleTernX(0, 1, 0), ScaleTerny(0, 1, 0), ScaleTernX(0, 0, 1), ScaleTerny(0, 0, 1))
         e.Graphics.DrawLine(blackline, ScaleTernX(1, 0, 0), ScaleTerny(1, 0, 0), ScaleTernX(0, 0, 1), ScaleTerny(0, 0, 1))
+        blackline.Dispose()
+        redline.Dispose()
     End Sub
 
     Private Sub TernPlot_Resize(sender As Object, e As System.EventArgs) Handles Me.Resize
