@@ -23,13 +23,15 @@ Public Class clsCompoundLoggingCodes
     Private FldNm As String = ""
     Private ThisCode As String = ""
     Public Function LoadCompoundLoggingCodes() As Boolean
+        Dim dbConnection As Globals.MyDBConnection = Nothing
+        Dim cmd = Nothing
+        Dim varBusObj = Nothing
         Try
             ' Clearing first makes a reload replace earlier data instead of adding to it.
             Codes.Clear()
             Lookup.Clear()
             HasCompoundCodes = False
-            Dim dbConnection As New Globals.MyDBConnection()
-            Dim cmd
+            dbConnection = New Globals.MyDBConnection()
             ' The ORDER BY keeps all rows of one table, field and code together, which the
             ' grouping loop below depends on.
             Dim sql As String = "SELECT CompoundLoggingCodes.TableName, CompoundLoggingCodes.CodeField, CompoundLoggingCodes.Code,CompoundLoggingCodes.FieldName, CompoundLoggingCodes.Description" &
@@ -41,7 +43,7 @@ Public Class clsCompoundLoggingCodes
             Dim ErrorCd As Boolean = False
             cmd = dbConnection.Connection.CreateCommand
             cmd.CommandText = sql
-            Dim varBusObj = cmd.ExecuteReader()
+            varBusObj = cmd.ExecuteReader()
 
             Dim ThisTbl As String = ""
             Dim ThisField As String = ""
@@ -87,7 +89,11 @@ Public Class clsCompoundLoggingCodes
             varBusObj.Close()
             cmd.Dispose()
             dbconnection.Dispose()
+            Return True
         Catch ex As Exception
+            If varBusObj IsNot Nothing Then varBusObj.Close()
+            If cmd IsNot Nothing Then cmd.Dispose()
+            If dbConnection IsNot Nothing Then dbConnection.Dispose()
             Return False
         End Try
     End Function
@@ -142,6 +148,7 @@ Public Class clsCompoundLoggingCodes
         End Get
     End Property
     Private Sub GetFieldsAndValues()
+        UniqueIndex = -1
         Try
             If IsNothing(TblNm) Or IsNothing(FldNm) Then
                 Exit Sub
