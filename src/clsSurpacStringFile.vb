@@ -323,7 +323,7 @@ Public Class clsSurpacStringFile
 
                     For Each othersegment As SurpacSegment In Me.Segments
 
-                        If CheckCommonLines(Segment, othersegment) = True Then
+                        If othersegment IsNot Segment AndAlso CheckCommonLines(Segment, othersegment) = True Then
                             changed = True
                             'something changed
 
@@ -722,6 +722,7 @@ Public Class clsSurpacStringFile
             Dim FileName As String = ReturnFileNameNoExt(Me.StringFileName) & ".DXF"
 
             Using SW As New System.IO.StreamWriter(FileName)
+                Dim Handle As Integer = &H31
                 'write start of section
 
                 SW.WriteLine("0")
@@ -736,7 +737,8 @@ Public Class clsSurpacStringFile
                     For Each seg In st.Segments
                         SW.WriteLine("POLYLINE")
                         SW.WriteLine("5")
-                        SW.WriteLine("31")
+                        SW.WriteLine(Hex(Handle))
+                        Handle = Handle + 1
                         SW.WriteLine("8")
                         ' Group 8 is the layer, so each string number becomes its own layer.
                         SW.WriteLine(seg.StringNumber.ToString)
@@ -753,9 +755,9 @@ Public Class clsSurpacStringFile
                         ' writes its repeated last vertex.
                         SW.WriteLine("70")
                         If seg.Closed = True Then
-                            SW.WriteLine("1")
+                            SW.WriteLine("9")
                         Else
-                            SW.WriteLine("0")
+                            SW.WriteLine("8")
                         End If
                         SW.WriteLine("0")
                         'write points for vertexes
@@ -776,6 +778,8 @@ Public Class clsSurpacStringFile
                             SW.WriteLine("30")
                             'z
                             SW.WriteLine(FormatFixed(pnt.z, 3))
+                            SW.WriteLine("70")
+                            SW.WriteLine("32")
                             SW.WriteLine("0")
 
 
