@@ -133,6 +133,7 @@ Public Class clsUndergroundChannels
         ''' as parameters, while table and field names go into the SQL text through fPar.
         ''' </summary>
         Public Function LoadUGChannel(ByVal ConnectionString As String, ByVal DesignationTableName As String, ByVal DesignationFieldName As String, ByVal TableToComposite As String, ByVal AssayFields() As String, ByVal ResultsTableName As String, ByVal ProjectName As String, ByVal BoreholeName As String) As SampleChannel
+            Dim myConnection As MyDBConnection = Nothing
             Try
                 Dim myChannel As New SampleChannel
                 myChannel.hole_id = BoreholeName
@@ -141,7 +142,7 @@ Public Class clsUndergroundChannels
                 Dim myDESI As New Intervals
                 Dim SQLstring As String = "SELECT " & DatabaseFunctions.fPar(DepthFromFieldName) & "," & DatabaseFunctions.fPar(DepthToFieldName) & "," & DatabaseFunctions.fPar(DesignationFieldName) & " FROM " & DatabaseFunctions.fPar(DesignationTableName) & " WHERE " & DatabaseFunctions.fPar(ProjectFieldName) & " = @Project AND " & DatabaseFunctions.fPar(BoreholeFieldName) & " = @Borehole ORDER BY " & DatabaseFunctions.fPar(DepthFromFieldName) & ";"
                 Debug.Print(SQLstring)
-                Dim myConnection As New MyDBConnection
+                myConnection = New MyDBConnection
                 Dim myCmd As Object = myConnection.Connection.CreateCommand
                 myCmd.CommandText = SQLstring
                 myCmd.Parameters.AddWithValue("@Project", ProjectName)
@@ -176,6 +177,7 @@ Public Class clsUndergroundChannels
                     readerAssay.Close()
                 Next
                 myConnection.Dispose()
+                myConnection = Nothing
                 ' Set the count and samples before Calculate runs, since it loops up to
                 ' SamplesFieldsCount and reads hole_id and Project.
                 myChannel.SamplesFieldsCount = UBound(AssayFields)
@@ -184,6 +186,8 @@ Public Class clsUndergroundChannels
                 LoadUGChannel.Calculate(ResultsTableName, DesignationFieldName, AssayFields)
             Catch ex As Exception
                 Call FormatError(ex, "While retrieving data for channel" & BoreholeName, True, 0)
+            Finally
+                If myConnection IsNot Nothing Then myConnection.Dispose()
             End Try
         End Function
     End Class
