@@ -93,7 +93,7 @@ Public Class diaCodes
 
             strName = CType(ListBox1.SelectedItem, String)
 
-            If strName = "** Close List **" Then Me.Close()
+            If strName = "** Close List **" Then Me.Close() : Exit Sub
 
             If strName = "** Add New Code **" Then
                 Dim sCode As String = Microsoft.VisualBasic.InputBox("Enter the abbreviation you would like to use", "Data Capture Codes")
@@ -104,12 +104,14 @@ Public Class diaCodes
                 Call AddShortcutCode(TextPart(CodeType), sCode, sName)
                 CodeChangedFlag = True
                 Me.Close()
+                Exit Sub
             End If
 
             If strName = "** Delete Code **" Then
                 Dim sCode As String = Microsoft.VisualBasic.InputBox("Enter the abbreviation you would like to delete", "Data Capture Codes")
                 Call DeleteShortcutCode(Me.CodeType, sCode)
                 Me.Close()
+                Exit Sub
             End If
 
             ' For the entry "FS=Fine Sand", SelectedCode becomes FS and SelectedValue becomes Fine
