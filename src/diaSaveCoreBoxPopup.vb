@@ -89,6 +89,8 @@ Public Class diaSaveCoreBoxPopup
 
         Catch ex As Exception
             FormatError(ex, " while attempting to create image tables", False, 0)
+        Finally
+            Me.Cursor = Cursors.Default
         End Try
 
     End Sub
