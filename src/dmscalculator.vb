@@ -2,10 +2,10 @@ Public Class dmscalculator
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Try
-            If (Val(txdeg.Text) >= 0) Then txdecdeg.Text = Val(txdeg.Text) + Val(txmin.Text) / 60 + Val(txsec.Text) / 3600
+            If (Not txdeg.Text.Trim().StartsWith("-")) Then txdecdeg.Text = Val(txdeg.Text) + Val(txmin.Text) / 60 + Val(txsec.Text) / 3600
             ' & binds looser than +, so the magnitudes are summed before the minus is prefixed;
             ' -10° 30' gives "-10.5", not -9.5.
-            If (Val(txdeg.Text) < 0) Then txdecdeg.Text = "-" & Math.Abs(Val(txdeg.Text)) + Val(txmin.Text) / 60 + Val(txsec.Text) / 3600
+            If (txdeg.Text.Trim().StartsWith("-")) Then txdecdeg.Text = "-" & Math.Abs(Val(txdeg.Text)) + Val(txmin.Text) / 60 + Val(txsec.Text) / 3600
         Catch ex As Exception
 
         End Try
@@ -15,7 +15,7 @@ Public Class dmscalculator
         Try
             Clipboard.SetData(DataFormats.Text, txdecdeg.Text)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -33,7 +33,7 @@ Public Class dmscalculator
             min = Int((Math.Abs(sec) - deg) * 60)
             sec = (Math.Abs(sec) - deg - min / 60) * 3600
             txdeg.Text = deg
-            If negativo = True Then txdeg.Text = -deg
+            If negativo = True Then txdeg.Text = "-" & deg
             txmin.Text = min
             txsec.Text = Format(sec, "00.00")
         Catch ex As Exception
