@@ -116,9 +116,10 @@ Public Class frmDBOptions
 
     Private Sub btCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btCancel.Click
         OKClick = False
-        ' The ini files are not written here. However, the backup folder, size limit, backup flag
-        ' and underground flag are globals that the handlers below have already changed, and they
-        ' keep any new values.
+        ' The ini files are not written here. The backup folder, size limit, backup flag and
+        ' underground flag are globals that the handlers below may have changed, so they are
+        ' reloaded from the database definition file.
+        LoadGlobals(CurrentDBDefFile)
         Me.Close()
     End Sub
 
@@ -411,9 +412,9 @@ Public Class frmDBOptions
             Dim ComString As String
 
             If MsgBox("This function will add a project field to every table in the selected database. This is a requirement of VelneBex, even if the database only contains one project.", MsgBoxStyle.OkCancel + MsgBoxStyle.Information, "Add Project Field") = MsgBoxResult.Ok Then
-                ' Cancelling the input box returns an empty string, and the steps below still run
-                ' with that empty name.
+                ' Cancelling the input box returns an empty string, and nothing more is done.
                 ProjName = InputBox("Please enter the default project name below", "Add Project Field", "My Project")
+                If ProjName = "" Then Exit Sub
                 ' The table list of this combo also serves as the list of tables the loop below
                 ' visits, so it is refilled first.
                 GeneralFunctions.AddTableNamesAsItems(cboBoreholeTable)
@@ -470,14 +471,15 @@ Public Class frmDBOptions
     End Sub
 
     ''' <summary>
-    ''' FileName is cleared before the dialog opens, so cancelling it clears the logo path.
+    ''' FileName is cleared before the dialog opens; cancelling it keeps the logo path.
     ''' </summary>
     Private Sub btnBrowse_Click(sender As Object, e As EventArgs) Handles btnBrowse.Click
         OpenFileDialog1.Filter = "Bitmap Files (*.bmp)|*.bmp"
         OpenFileDialog1.Title = "Select Logo Bitmap File"
         OpenFileDialog1.FileName = ""
-        OpenFileDialog1.ShowDialog()
-        txLogo.Text = OpenFileDialog1.FileName
+        If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
+            txLogo.Text = OpenFileDialog1.FileName
+        End If
     End Sub
 
     ''' <summary>
