@@ -21,6 +21,7 @@ Partial Public Class frmDataGrid
             Select Case CurrentDBType
                 Case "MySQL"
                     connection = New MyDBConnection
+                    connection.Dispose()
                     dataAdapter = New MySqlDataAdapter(selectCommand, CurrentConnectionString)
                     ' AddWithKey loads the primary key into the table. The command builder needs
                     ' it to generate the UPDATE and DELETE commands below.
@@ -115,7 +116,8 @@ Partial Public Class frmDataGrid
                 If resultTable.Rows.Count > 500 Then FieldFormatCheckBox.Checked = False
                 DataGridView1.CurrentCell = Nothing
                 bindingSource1.DataSource = resultTable
-                For tiInt = 1 To resultTable.Columns.Count - 1
+                FieldsList.Clear()
+                For tiInt = 1 To resultTable.Columns.Count
                     Debug.Print(resultTable.Columns(tiInt - 1).ColumnName.ToString)
                     FieldsList.Add(resultTable.Columns(tiInt - 1).ColumnName.ToString)
                 Next
@@ -123,6 +125,7 @@ Partial Public Class frmDataGrid
 
             Catch ex As Exception
                 Debug.Print(ex.Message)
+                Call FormatError(ex, "", False, 0)
             End Try
 
             ' The saved per-table setting decides the final state. Any stored value other than
@@ -216,6 +219,9 @@ Partial Public Class frmDataGrid
                 cmd.Dispose()
             Catch ex As Exception
                 Call FormatError(ex, "", True, 0)
+            Finally
+                If reader IsNot Nothing Then reader.Close()
+                If connection IsNot Nothing Then connection.Dispose()
             End Try
         End If
     End Sub
@@ -289,6 +295,8 @@ Partial Public Class frmDataGrid
                                 dataAdapter.Update(CType(bindingSource1.DataSource, DataTable))
                             Catch ex As Exception
                                 FormatError(ex, "", False, 0)
+                                e.Cancel = True
+                                Exit Sub
                             End Try
                         End If
                         ' DataChanged is cleared before Me.Close() so that the FormClosing event

@@ -374,9 +374,9 @@ Partial Public Class frmDataGrid
                 For k = 1 To lngRows
                     rowstext = ClipboardList(k - 1).Split(Chr(9))
                     Dim l As Integer
-                    ' This sizes rowValues to FieldsList.Count + 1 entries (0 to Count), all
-                    ' Nothing, so columns the clipboard leaves empty stay null.
-                    For l = 0 To FieldsList.Count
+                    ' This sizes rowValues to FieldsList.Count entries, all Nothing, so columns
+                    ' the clipboard leaves empty stay null.
+                    For l = 0 To FieldsList.Count - 1
                         ReDim Preserve rowValues(l)
                         rowValues(l) = Nothing
                     Next l
