@@ -133,6 +133,7 @@ Partial Public Class frmDataGrid
                 If Not diaDataGridViewCodes.SelectedValue = "" Then
                     DataGridView1.CurrentCell.Value = diaDataGridViewCodes.SelectedValue
                 End If
+                diaDataGridViewCodes.Dispose()
                 'Move to next cell
                 Try
                     ' From the last column this index is out of range. The inner Catch swallows
@@ -279,6 +280,7 @@ Partial Public Class frmDataGrid
             pn.Dispose()
             sbGridColor.Dispose()
             sb.Dispose()
+            sbForeColor.Dispose()
 
             ' This stops the default painting. It is also set in the Catch, so a failed paint
             ' leaves only what was drawn so far.
@@ -290,8 +292,8 @@ Partial Public Class frmDataGrid
 
     ''' <summary>
     ''' The name reads the other way round: it takes a display index and returns the column index.
-    ''' If no column has that display index it returns 0, so pasted text beyond the last displayed
-    ''' column lands in column 0.
+    ''' If no column has that display index it returns 0, so callers skip pasted text beyond the
+    ''' last displayed column.
     ''' </summary>
     Private Function DataGridViewDisplayIndex(ByVal DisplayColumnIndex As Integer) As Integer
         'given a column display index, this function returns the corresponding column index
@@ -384,7 +386,7 @@ Partial Public Class frmDataGrid
                     ' Field j goes to the column whose display index is j, so pasting follows the
                     ' visual column order, not the bound order.
                     For j = 0 To UBound(rowstext)
-                        If Not rowstext(j) = "" Then
+                        If Not rowstext(j) = "" And j < DataGridView1.Columns.Count Then
                             rowValues(DataGridViewDisplayIndex(j)) = rowstext(j)
                         End If
                     Next
@@ -468,7 +470,7 @@ Partial Public Class frmDataGrid
                             ' Every line must have at least lngCols fields, and the pasted block
                             ' must fit below the top row. Otherwise this throws into the Catch,
                             ' and the cells already written keep their new values.
-                            DataGridView1.Item(DataGridViewDisplayIndex(intLeftColumnIndex + l - 1), intTopRowIndex + k - 1).Value = rowstext(l - 1)
+                            If intLeftColumnIndex + l - 1 < DataGridView1.Columns.Count Then DataGridView1.Item(DataGridViewDisplayIndex(intLeftColumnIndex + l - 1), intTopRowIndex + k - 1).Value = rowstext(l - 1)
                         Next
                     Next
                     ' After a multi-row paste the clipboard is cleared. A single-row paste keeps
