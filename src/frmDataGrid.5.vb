@@ -32,12 +32,12 @@ Partial Public Class frmDataGrid
                     If UCase(DataGridView1.Columns.Item(cell.ColumnIndex).Name) = "MODIFIEDBY" Then
                         If cell.Value.ToString <> Environment.UserName Then cell.Value = Environment.UserName
                     End If
-                    If DataGridView1.Columns.Item(cell.ColumnIndex).GetType.ToString = "System.DBNull" Then
-                        If DataGridView1.Columns.Item(cell.ColumnIndex).Name = ProjectFieldName Then
+                    If cell.Value Is Nothing OrElse IsDBNull(cell.Value) Then
+                        If DataGridView1.Columns.Item(cell.ColumnIndex).Name = ProjectFieldName And ThisProject <> "" Then
                             DataGridView1.Item(iCol, e.RowIndex).Value = ThisProject
                         End If
-                        If DataGridView1.Columns.Item(cell.ColumnIndex).Name = BoreholeFieldName Then
-                            DataGridView1.Item(iCol, e.RowIndex).Value = ThisProject
+                        If DataGridView1.Columns.Item(cell.ColumnIndex).Name = BoreholeFieldName And Borehole <> "" Then
+                            DataGridView1.Item(iCol, e.RowIndex).Value = Borehole
                         End If
                         If DataGridView1.Columns.Item(cell.ColumnIndex).Name = DepthFromFieldName And Val(LastDepthto) > 0 Then
                             DataGridView1.Item(iCol, e.RowIndex).Value = LastDepthto
@@ -198,7 +198,7 @@ Partial Public Class frmDataGrid
                 ' Each pass inserts one interval from iDep to iDep plus Var3. The loop stops at
                 ' Var2 minus Var3, so the last interval ends at Var2. For example, Var1 = 0, Var2
                 ' = 10 and Var3 = 2 give five rows: 0-2, 2-4, 4-6, 6-8 and 8-10.
-                For iDep = StartDep To EndDep Step Var3
+                For iDep = StartDep To EndDep + Var3 / 1000 Step Var3
                     strSQL = "INSERT INTO " & Me.TableName & " (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & "," & fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & ") "
                     ' Single quotes in the project and borehole names are doubled so they stay
                     ' inside the SQL string literals.
@@ -224,7 +224,7 @@ Partial Public Class frmDataGrid
             ' Column 0 is skipped. Project, borehole and depth columns are matched by header text
             ' and keep their values.
             For iCol = 1 To DataGridView1.ColumnCount - 1
-                DatabaseExplorer.ToolStripProgressBar1.Value = CInt(iCol / DataGridView1.ColumnCount)
+                DatabaseExplorer.ToolStripProgressBar1.Value = CInt(iCol / DataGridView1.ColumnCount * DatabaseExplorer.ToolStripProgressBar1.Maximum)
                 If DataGridView1.Columns(iCol).HeaderText <> ProjectFieldName And DataGridView1.Columns(iCol).HeaderText <> BoreholeFieldName And DataGridView1.Columns(iCol).HeaderText <> DepthFromFieldName And DataGridView1.Columns(iCol).HeaderText <> DepthToFieldName Then
                     ' RowCount - 2 leaves out the empty new-row placeholder at the bottom of the
                     ' grid.
@@ -395,7 +395,7 @@ Partial Public Class frmDataGrid
                         HelpMessage("Error at depth " & cellFrom.Value)
                         row.ErrorText = "Overlapping Interval"
                     End If
-                    If cellTo.Value > sngFrom(iCheck) And cellFrom.Value < sngTo(iCheck) Then
+                    If iCheck <> iRow - 1 And cellTo.Value > sngFrom(iCheck) And cellFrom.Value < sngTo(iCheck) Then
                         HelpMessage("Error at depth " & cellFrom.Value)
                         row.ErrorText = "Overlapping Interval"
                     End If
