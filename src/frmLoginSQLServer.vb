@@ -7,18 +7,24 @@ Public Class frmLoginSQLServer
 
     Public Property ConnectionString() As String
         Get
-            ' Holds only what the last Test click built, and stays Nothing if Test was never
-            ' clicked.
+            ' Holds what was last assigned, or what the last Test or OK click built.
             Return sDSN
         End Get
         Set(ByVal value As String)
-            sconnect = value
+            sDSN = value
         End Set
     End Property
 
     Private Sub OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OK.Click
+        Dim builder As New SqlConnectionStringBuilder()
+        builder("server") = txServer.Text
+        builder("user id") = txUserName.Text
+        builder("password") = txPassword.Text
+        builder("database") = txDatabase.Text
+        sDSN = builder.ConnectionString
 
         SaveFormEntries(Me)
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
 

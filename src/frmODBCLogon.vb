@@ -20,11 +20,11 @@ Partial Friend Class frmODBCLogon
          
     Public Property ConnectionString() As String
         Get
-            ' Returns sDSN, which is Nothing until OK is clicked.
+            ' Returns sDSN, which holds what was last assigned or built by OK.
             ConnectionString = sDSN
         End Get
         Set(ByVal Value As String)
-            sconnect = Value
+            sDSN = Value
         End Set
     End Property
 
