@@ -138,6 +138,7 @@ Partial Class frmODBCLogon
         Me.txtPWD.Location = New System.Drawing.Point(75, 62)
         Me.txtPWD.MaxLength = 0
         Me.txtPWD.Name = "txtPWD"
+        Me.txtPWD.PasswordChar = ChrW(42)
         Me.txtPWD.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.txtPWD.Size = New System.Drawing.Size(201, 20)
         Me.txtPWD.TabIndex = 5
