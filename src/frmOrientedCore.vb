@@ -1,3 +1,5 @@
+Imports System.Globalization
+
 Public Class frmOrientedCore
     Private Sub butCancel_Click(sender As Object, e As EventArgs) Handles butCancel.Click
         Me.Close()
@@ -18,6 +20,7 @@ Public Class frmOrientedCore
     End Sub
 
     Private Sub butOK_Click(sender As Object, e As EventArgs) Handles butOK.Click
+        Dim MyConnection As MyDBConnection = Nothing
         Try
             If cboTableName.Text = "" Or cboAlpha.Text = "" Or cboBeta.Text = "" Or cboDip.Text = "" Or cboDipDir.Text = "" Then
                 Beep() : HelpMessage("Error : Missing required entry") : Exit Sub
@@ -50,18 +53,19 @@ Public Class frmOrientedCore
 
             ' A borehole of "*" or blank leaves every hole of the selected project in scope.
             If cboBorehole.Text <> "*" And cboBorehole.Text <> "" Then
-                sSQL = sSQL & " AND " & fPar(BoreholeTableName) & "." & fPar(BoreholeFieldName) & " = '" & Replace(cboBorehole.Text, "'", "''") & "' "
+                sSQL = sSQL & If(cboProject.Text = "*", " WHERE ", " AND ") & fPar(BoreholeTableName) & "." & fPar(BoreholeFieldName) & " = '" & Replace(cboBorehole.Text, "'", "''") & "' "
             End If
             sSQL = sSQL & " ORDER BY " & fPar(BoreholeTableName) & "." & fPar(ProjectFieldName) & "," &
                                         fPar(BoreholeTableName) & "." & fPar(BoreholeFieldName) & " "
             Debug.Print(sSQL)
 
-            Dim MyConnection As New MyDBConnection
+            MyConnection = New MyDBConnection
             Dim Command As Object = MyConnection.Connection.CreateCommand
             Command.CommandText = sSQL
             Dim Reader As Object = Command.ExecuteReader()
             If Reader.HasRows = False Then
                 HelpMessage("No boreholes found for these criteria")
+                Reader.Close() : Command.dispose()
                 Exit Sub
             End If
             Do While Reader.Read()
@@ -85,11 +89,13 @@ Public Class frmOrientedCore
 
                 Debug.Print(sEleQuery)
 
-                Dim Command1 As Object = New MyDBConnection().Connection.CreateCommand
+                Dim Connection1 As New MyDBConnection
+                Dim Command1 As Object = Connection1.Connection.CreateCommand
                 Command1.CommandText = sEleQuery
                 Dim Reader1 As Object = Command1.ExecuteReader()
                 ' A hole with no rows in the chosen table is skipped before the desurvey work.
                 If Reader1.HasRows = False Then
+                    Reader1.Close() : Command1.dispose() : Connection1.Dispose()
                     Continue Do
                 End If
                 HelpMessage("Processing Borehole " & sProject & " : " & sBhName)
@@ -102,31 +108,37 @@ Public Class frmOrientedCore
                     ' Alpha is Item(3) and beta is Item(4) in both query shapes. The radio buttons
                     ' set the core conventions for every row.
                     Dim BhDipDir As Globals.DipDir = DipAndDipDirFromAlphaBeta(DipDir.Dipdir, DipDir.Dip, Reader1.Item(3), Reader1.Item(4), rbTopOfCore.Checked, rb180.Checked, rbDownHole.Checked, rbDipNeg.Checked)
-                    sUpdate = "UPDATE " & cboTableName.Text & " SET SurveyDip = " & DipDir.Dip & ",SurveyAzimuth =  " & DipDir.Dipdir & ", " & cboDip.Text & " = " & BhDipDir.Dip & ", " & cboDipDir.Text & " = " & BhDipDir.Dipdir
+                    sUpdate = "UPDATE " & fPar(cboTableName.Text) & " SET SurveyDip = " & Convert.ToString(DipDir.Dip, CultureInfo.InvariantCulture) & ",SurveyAzimuth =  " & Convert.ToString(DipDir.Dipdir, CultureInfo.InvariantCulture) & ", " & fPar(cboDip.Text) & " = " & Convert.ToString(BhDipDir.Dip, CultureInfo.InvariantCulture) & ", " & fPar(cboDipDir.Text) & " = " & Convert.ToString(BhDipDir.Dipdir, CultureInfo.InvariantCulture)
                     sUpdate = sUpdate & " WHERE " & fPar(ProjectFieldName) & " = '" & Replace(sProject, "'", "''") & "' AND " & fPar(BoreholeFieldName) & " ='" & Replace(sBhName, "'", "''") & "' "
                     ' Rows are matched by project, hole and depth, so rows sharing all three get
                     ' whichever result is written last.
                     If bPoint = True Then
-                        sUpdate = sUpdate & " AND " & PointDepthFieldName & " = " & Reader1.Item(2) & ";"
+                        sUpdate = sUpdate & " AND " & fPar(PointDepthFieldName) & " = " & CDbl(Reader1.Item(2)).ToString("R", CultureInfo.InvariantCulture) & ";"
                     Else
-                        sUpdate = sUpdate & " AND " & fPar(DepthFromFieldName) & " = " & Reader1.Item(2) & ";"
+                        sUpdate = sUpdate & " AND " & fPar(DepthFromFieldName) & " = " & CDbl(Reader1.Item(2)).ToString("R", CultureInfo.InvariantCulture) & ";"
                     End If
 
                     ExecuteSQL(sUpdate, True, False, Nothing, Nothing)
 
                 Loop
+                Reader1.Close()
                 Command1.dispose()
+                Connection1.Dispose()
 
             Loop
+            Reader.Close()
             Command.dispose()
 
             MyConnection.Dispose()
+            MyConnection = Nothing
             HelpMessage("Done")
 
             Dim ReturnValue = MsgBox("Calculation Complete, Close Form?", MsgBoxStyle.YesNo, "Plane Calculation")
             If ReturnValue = MsgBoxResult.Yes Then Me.Close()
         Catch ex As Exception
             Call FormatError(ex, "", False, 0)
+        Finally
+            If MyConnection IsNot Nothing Then MyConnection.Dispose()
         End Try
     End Sub
 
