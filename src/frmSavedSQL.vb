@@ -37,12 +37,12 @@ Public Class frmSavedSQL
 
         DataGridView1.Rows.Add()
 
-        'Populate combo box in new row
+        'Populate combo box choices for every row, including the grid's new-row entry
         Dim CB As DataGridViewComboBoxCell = DataGridView1.Item(1, 0)
 
-        CB.Items.Add("Database Opened")
-        CB.Items.Add("Database Closed")
-        CB.Items.Add("")
+        NewCol2.Items.Add("Database Opened")
+        NewCol2.Items.Add("Database Closed")
+        NewCol2.Items.Add("")
 
         Dim BCEl As DataGridViewButtonCell = DataGridView1.Item(2, 0)
 
