@@ -138,6 +138,8 @@ Public Class frmSelectDatabase
             Exit Sub
 
         Catch ex As Exception
+            lvDatabases.Enabled = True
+            Call DefaultCursor1()
             ErrorHandling.FormatError(ex)
 
         End Try
@@ -172,8 +174,11 @@ Public Class frmSelectDatabase
 
             If lvDatabases.SelectedIndices.Count = 0 Then Exit Sub
 
-            For Each nItemIndex In lvDatabases.SelectedIndices
-                sDatabaseName = lvDatabases.Items(nItemIndex).Text
+            Dim oSelectedItems(lvDatabases.SelectedItems.Count - 1) As ListViewItem
+            lvDatabases.SelectedItems.CopyTo(oSelectedItems, 0)
+
+            For Each oItem As ListViewItem In oSelectedItems
+                sDatabaseName = oItem.Text
 
                 ' The user is asked once for each selected item, and only a Yes deletes anything.
                 If MsgBox("Would you like to remove this database from the list?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = vbYes Then
@@ -184,7 +189,7 @@ Public Class frmSelectDatabase
                                                       Microsoft.VisualBasic.FileIO.UIOption.AllDialogs,
                                                       Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
 
-                    lvDatabases.Items.Remove(lvDatabases.Items(nItemIndex))
+                    lvDatabases.Items.Remove(oItem)
                 End If
             Next
 
