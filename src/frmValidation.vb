@@ -83,6 +83,7 @@ Public Class frmValidation
 
             If cboProject.Text = "" Then
                 MsgBox("Select a project...")
+                Exit Sub
             Else
 
                 If CheckIfTableExists("ValidationErrors") = False Then
@@ -256,12 +257,12 @@ Public Class frmValidation
             ' were found.
             Me.Close()
 
-            ArrowCursor()
-            frmVelneBex.StatusLable.Text = "Ready"
-
 
         Catch ex As Exception
             FormatError(ex, " ", False, 0)
+        Finally
+            ArrowCursor()
+            frmVelneBex.StatusLable.Text = "Ready"
         End Try
     End Sub
 End Class
