@@ -29,19 +29,22 @@ Public Class frmVisualFaceMapper
         pic = OpenFileDialog1.FileName
 
         Dim bm As Bitmap
-        Using originalFileStream As System.IO.FileStream = New System.IO.FileStream(pic, IO.FileMode.Open)
+        Dim aimageprop As System.Drawing.Imaging.PropertyItem()
+        Using originalFileStream As System.IO.FileStream = New System.IO.FileStream(pic, IO.FileMode.Open, IO.FileAccess.Read)
             ' Image.FromStream needs its stream open for as long as the image lives. Copying it
             ' into a new Bitmap lets the stream close at End Using while the picture stays shown.
-            bm = New Bitmap(System.Drawing.Image.FromStream(originalFileStream))
+            Using originalImage As System.Drawing.Image = System.Drawing.Image.FromStream(originalFileStream)
+                bm = New Bitmap(originalImage)
+                aimageprop = originalImage.PropertyItems
+            End Using
 
+            Dim oldImage As System.Drawing.Image = PictureBox1.Image
             PictureBox1.Image = bm
+            If oldImage IsNot Nothing Then oldImage.Dispose()
         End Using
 
-        Dim aimageprop
-        aimageprop = bm.PropertyItems
-
-        For Each found As Object In aimageprop
-            HelpMessage(found.ToString)
+        For Each found As System.Drawing.Imaging.PropertyItem In aimageprop
+            HelpMessage(found.Id.ToString("X4") & " " & found.Type.ToString & " " & found.Len.ToString)
         Next
 
     End Sub
