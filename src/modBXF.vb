@@ -284,6 +284,11 @@ Module modBXF
         End If
 
 
+        If bitem_FieldType <> "VARCHAR" And bitem_FieldType <> "DATETIME" And bitem_FieldType <> "LONGBINARY" _
+            And Not IsNumeric(bitem_Value) And LCase(bitem_Value) <> "true" And LCase(bitem_Value) <> "false" Then
+            bitem_Value = QuoteBXFText(bitem_Value)
+        End If
+
         Lretstr = bitem_Value
 
         Return Lretstr
@@ -305,6 +310,8 @@ Module modBXF
             Dim bnList As New List(Of String)
             For Each itm As bxfRecord In bxfTable.Records
                 dsql = "UPDATE " & fPar(bxfTable.Tablename) & " SET "
+                bvListt = New List(Of Byte())
+                bnList = New List(Of String)
                 For Each bitem As bxfItem In itm.Items
                     If Not CheckIfFieldExists(bxfTable.Tablename, bitem.FieldName) Then
                         AddField(bxfTable.Tablename, bitem.FieldName, bitem.FieldType, True, True, True)
@@ -360,6 +367,7 @@ Module modBXF
                 dsql = "INSERT INTO " & fPar(bxfTable.Tablename) & " ("
                 vsql = " VALUES ("
                 bvList = New List(Of Byte())
+                bnList = New List(Of String)
                 If cnt / 10 = Int(cnt / 10) Then HelpMessage("Importing Record " & cnt)
                 For Each bitem As bxfItem In itm.Items
                     If Not CheckIfFieldExists(bxfTable.Tablename, bitem.FieldName) Then
@@ -394,7 +402,7 @@ Module modBXF
             For Each itm As bxfItem In rec.Items
                 If itm.FieldName = PointDepthFieldName Then
                     Dim dsql As String
-                    dsql = "DELETE * FROM " & fPar(bxfTable.Tablename) & " WHERE " & fPar(ProjectFieldName) & "='" & Replace(Projectname, "'", "''") & "' AND " & fPar(BoreholeFieldName) & "='" & Replace(Boreholename, "'", "''") & "' AND " & fPar(PointDepthFieldName) & "=" & itm.Value & ";"
+                    dsql = "DELETE * FROM " & fPar(bxfTable.Tablename) & " WHERE " & fPar(ProjectFieldName) & "='" & Replace(Projectname, "'", "''") & "' AND " & fPar(BoreholeFieldName) & "='" & Replace(Boreholename, "'", "''") & "' AND " & fPar(PointDepthFieldName) & "=" & FormatBXFItem(itm) & ";"
                     If CurrentDBType <> "MSAccess" Then dsql = Replace(dsql, "DELETE * FROM", "DELETE FROM")
                     Debug.Print(dsql)
                     ExecuteSQL(dsql, True, False, Nothing, Nothing)
@@ -711,6 +719,8 @@ Module modBXF
         Dim dsql As String = "INSERT INTO " & fPar(TableName) & " ("
         Dim vsql As String = " VALUES ("
         Dim Recline As String
+        Dim bvList As New List(Of Byte())
+        Dim bnList As New List(Of String)
         Recline = imp.ReadLine()
         Do Until fParse(Recline, 1, "|") = "Record Ends"
             Dim FieldNamB As String = fParse(Recline, 1, "|")
@@ -734,6 +744,11 @@ Module modBXF
             If FieldTypB = "DATETIME" And CurrentDBType = "SQL Server" Then
                 FieldValB = "#" & RemoveChars(FieldValB, "'") & "#"
             End If
+            If FieldTypB = "LONGBINARY" Then
+                bvList.Add(System.Convert.FromBase64String(FieldValB))
+                bnList.Add("@" & RemoveSpaces(FieldNamB))
+                FieldValB = "?"
+            End If
             vsql = vsql & FieldValB & ","
             If Not CheckIfFieldExists(TableName, FieldNamB) Then
                 AddField(TableName, FieldNamB, FieldTypB, True, True, False)
@@ -741,7 +756,7 @@ Module modBXF
             Recline = imp.ReadLine()
         Loop
         dsql = Left(dsql, Len(dsql) - 1) & ")" & Left(vsql, Len(vsql) - 1) & ");"
-        ExecuteSQL(dsql, True, False, Nothing, Nothing)
+        ExecuteSQL(dsql, True, False, bvList, bnList)
 
     End Sub
 
