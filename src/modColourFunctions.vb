@@ -59,7 +59,7 @@ Partial Module modColourFunctions
             If a.B < 0 Then
                 a.B = 0
             End If
-            Dim RGBOut As System.Drawing.Color = System.Drawing.Color.FromArgb(0, CInt(a.R * 255), CInt(a.G * 255), CInt(a.B * 255))
+            Dim RGBOut As System.Drawing.Color = System.Drawing.Color.FromArgb(255, CInt(a.R * 255), CInt(a.G * 255), CInt(a.B * 255))
             Return RGBOut
         Catch ex As Exception
 
@@ -73,7 +73,7 @@ Partial Module modColourFunctions
             ' "5Y 6/3" also writes "5Y 6_2.bmp".
             If (Val(fParse(Munsellcolour, 2, "/")) > 1) Then
                 Dim SplitColourOne As String = fParse(Munsellcolour, 1, "/") & "/" & CStr(Val(fParse(Munsellcolour, 2, "/")) - 1)
-                CreateBlankBitmap(VGLegendBitmapsFolder & "\" & ReplaceChar((SplitColourOne), "/", "_") & ".bmp", MunsellToColor(Munsellcolour), 64, 64)
+                CreateBlankBitmap(VGLegendBitmapsFolder & "\" & ReplaceChar((SplitColourOne), "/", "_") & ".bmp", MunsellToColor(SplitColourOne), 64, 64)
             End If
         Catch ex As Exception
 
