@@ -197,10 +197,14 @@ Module modDesurveyBoreholes
             Do While Reader.Read()
                 If IsDBNull(Reader.Item(0)) Or IsDBNull(Reader.Item(1)) Or IsDBNull(Reader.Item(2)) Then
                     HelpMessage("WARNING : Missing coordinates for borehole " & Project & " : " & Borehole)
+                    Reader.Close()
+                    Connection.dispose()
                     Return Nothing
                 End If
                 If IsDBNull(Reader.Item(6)) Then
                     HelpMessage("WARNING : Missing " & MaxDepthFieldName & " for borehole " & Project & " : " & Borehole)
+                    Reader.Close()
+                    Connection.dispose()
                     Return Nothing
 
                 Else
@@ -363,7 +367,7 @@ Module modDesurveyBoreholes
 
                 Out.Dipdir = BearingAB(Point1.Y, Point1.X, Point2.Y, Point2.X)
                 Dim PipeLineDistance As Double = Distance2D(Point1.X, Point1.Y, Point2.X, Point2.Y)
-                Out.Dip = Degrees(Math.Acos((Point1.Z - Point2.Z) / PipeLineDistance))
+                Out.Dip = -Degrees(Math.Atan2(Point1.Z - Point2.Z, PipeLineDistance))
             End If
 
             Return Out
@@ -387,6 +391,7 @@ Module modDesurveyBoreholes
         ' ProjectName holds ProjectFieldName, so columns 3 and 9 both read the project field,
         ' stored in Tag and Project.
         Dim ProjectName As String = ProjectFieldName
+        Dim Connection As MyDBConnection = Nothing
 
         Try
 
@@ -415,16 +420,17 @@ Module modDesurveyBoreholes
             SQL = SQL & " FROM " & fPar(BoreholeTableName) & " LEFT JOIN " & fPar(SurveyTableName) & " ON " & "(" & fPar(BoreholeTableName) & "." & fPar(BoreholeFieldName) & " = " & fPar(SurveyTableName) & "." & fPar(BoreholeFieldName) & ")" & " AND (" & fPar(BoreholeTableName) & "." & fPar(ProjectFieldName) & " = " & fPar(SurveyTableName) & "." & fPar(ProjectFieldName) & ")" & " "
             SQL = SQL & " WHERE " & fPar(BoreholeTableName) & "." & fPar(NorthingField) & " IS NOT NULL AND " & fPar(BoreholeTableName) & "." & fPar(EastingField) & " IS NOT NULL AND " & fPar(BoreholeTableName) & "." & fPar(ElevationField) & " IS NOT NULL"
             ' Rows of one hole must be adjacent and in survey-depth order, because a new hole
-            ' starts whenever the hole ID changes.
-            SQL = SQL & " ORDER BY " & fPar(BoreholeTableName) & "." & fPar(BoreholeFieldName) & ", " & fPar(SurveyTableName) & "." & fPar(SurveyDepthField) & ";"
+            ' starts whenever the project or hole ID changes.
+            SQL = SQL & " ORDER BY " & fPar(BoreholeTableName) & "." & fPar(ProjectFieldName) & ", " & fPar(BoreholeTableName) & "." & fPar(BoreholeFieldName) & ", " & fPar(SurveyTableName) & "." & fPar(SurveyDepthField) & ";"
 
             Debug.Print(SQL)
 
             Dim CurrentBHid As String = ""
             Dim NextBHid As String = ""
             Dim BorHistCount As Long
+            Dim CurrentProject As String = ""
 
-            Dim Connection As New MyDBConnection
+            Connection = New MyDBConnection
             Dim sqlCommand = Connection.Connection.CreateCommand
             sqlCommand.CommandText = SQL
 
@@ -436,7 +442,7 @@ Module modDesurveyBoreholes
 
             Do While Reader.Read()
 
-                If Reader.Item(0) <> CurrentBHid Then
+                If Reader.Item(0) <> CurrentBHid Or Reader.Item(9).ToString <> CurrentProject Then
                     BHCount = BHCount + 1
                     ReDim Preserve BoreholeLayer.Boreholes(BHCount)
                     BoreholeLayer.Boreholes(BHCount) = New BoreholeTrace
@@ -456,6 +462,7 @@ Module modDesurveyBoreholes
                     BoreholeLayer.Boreholes(BHCount).Project = Reader.Item(9)
 
                     CurrentBHid = Reader.Item(0)
+                    CurrentProject = Reader.Item(9).ToString
                     BorHistCount = 0
                 End If
                 ' Every row adds a survey entry, including the row that started the hole. -1 in a
@@ -524,6 +531,7 @@ Module modDesurveyBoreholes
                         Dim Reader2 = sqlCommand2.ExecuteReader()
 
                         If Reader2.HasRows = False Then
+                            Reader2.Close()
                             Continue For
                         End If
 
@@ -572,6 +580,7 @@ Module modDesurveyBoreholes
                             BoreholeLayer.Boreholes(CurrentBHCount).LogColumns(k) = IntervalString
                         End If
 
+                        Reader2.Close()
                         sqlCommand2.dispose()
 
                     End If
@@ -591,6 +600,7 @@ Module modDesurveyBoreholes
             HelpMessage("Done")
         Catch ex As System.Exception
             ErrorHandling.FormatError(ex, "", False, 0)
+            If Connection IsNot Nothing Then Connection.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -675,6 +685,7 @@ Module modDesurveyBoreholes
                             BoreholeLayer.Boreholes(i).Surveys(nb + 1) = DHServy_
                         Next
                         BoreholeLayer.Boreholes(i).Surveys(1).Depth = 0
+                        UBoundBH = UBoundBH + 1
                     End If
 
                     ReDim BoreholeLayer.Boreholes(i).DHPoints(UBoundBH + 1)
