@@ -18,7 +18,7 @@ SampleValueToFraction = Nothing
                     Case "PPB"
                         Return value / 10 ^ 10
                     Case "%"
-                        Return value / 10 ^ 6
+                        Return value / 10 ^ 3
                     Case "G"
                         Return value
                     Case "NOUNIT"
@@ -38,7 +38,7 @@ On Error GoTo Errors
         Dim unit2 as string = units
             ' Single quotes in text values are doubled so they stay inside the '...' literals; the
             ' date goes between # marks and stdindex is unquoted.
-            SQLStatement = "INSERT INTO tmpLaboratoryReturns (" & fPar(ProjectFieldName) & ", SubmissionNumber, SampleNumber, Measurement, Result, DateReceived, LaboratoryReference, Laboratory, Type, Detection Limit, Method, Units, DocumentNumber,stdindex) VALUES ('" & Replace(Project, "'", "''") & "','" & Replace(SubmissionNumber, "'", "''") & "','" & Replace(SampleNumber, "'", "''") & "','" & Replace(Measurement, "'", "''") & "','" & Replace(Result, "'", "''") & "',#" & DateReceived & "#,'" & Replace(LaboratoryReference, "'", "''") & "','" & Replace(Laboratory, "'", "''") & "','" & Replace(ResultType, "'", "''") & "','" & Replace(DetectionLimit, "'", "''") & "','" & Replace(Method, "'", "''") & "','" & Replace(unit2, "'", "''") & "','" & Replace(DocumentNumber, "'", "''") & "'," & stdindex & ");"
+            SQLStatement = "INSERT INTO tmpLaboratoryReturns (" & fPar(ProjectFieldName) & ", SubmissionNumber, SampleNumber, Measurement, Result, DateReceived, LaboratoryReference, Laboratory, Type, " & fPar("Detection Limit") & ", Method, Units, DocumentNumber,stdindex) VALUES ('" & Replace(Project, "'", "''") & "','" & Replace(SubmissionNumber, "'", "''") & "','" & Replace(SampleNumber, "'", "''") & "','" & Replace(Measurement, "'", "''") & "','" & Replace(Result, "'", "''") & "',#" & DateReceived & "#,'" & Replace(LaboratoryReference, "'", "''") & "','" & Replace(Laboratory, "'", "''") & "','" & Replace(ResultType, "'", "''") & "','" & Replace(DetectionLimit, "'", "''") & "','" & Replace(Method, "'", "''") & "','" & Replace(unit2, "'", "''") & "','" & Replace(DocumentNumber, "'", "''") & "'," & stdindex & ");"
 
         ExecuteSQL(SQLStatement, True, False, Nothing, Nothing)
 
@@ -96,13 +96,16 @@ Errors:
 End Function
 
 Function CheckIfLabrefExists(Labref) As Boolean
+Dim MyDBConnection As MyDBConnection = Nothing
+Dim command As Object = Nothing
+Dim reader As Object = Nothing
 Try
         Dim queryString As String = "SELECT LaboratoryReturns.LaboratoryReference FROM(LaboratoryReturns) WHERE (((LaboratoryReturns.LaboratoryReference)='" & Replace(Labref & "", "'", "''") & "'));"
 
-        Dim MyDBConnection = New MyDBConnection
-        Dim command = MyDBConnection.Connection.CreateCommand
+        MyDBConnection = New MyDBConnection
+        command = MyDBConnection.Connection.CreateCommand
         command.commandtext = querystring
-        Dim reader = command.ExecuteReader
+        reader = command.ExecuteReader
         reader.read
         ' Only the first returned row is compared, and any exception returns False.
         If reader(0) = Labref Then
@@ -120,6 +123,9 @@ Try
 Exit Function
 
 Catch ex As Exception
+        If reader IsNot Nothing Then reader.close()
+        If command IsNot Nothing Then command.dispose()
+        If MyDBConnection IsNot Nothing Then MyDBConnection.dispose()
         Return FALSE
     End Try
 End Function
