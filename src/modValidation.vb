@@ -110,10 +110,10 @@ Module modValidation
             MyConnection.Dispose()
 
             ' NPoints is incremented after each row, so it ends one past the last row, and this
-            ' turns it into the row count. With no rows it stays 1, so both zero and one interval
-            ' skip every check below.
-            If NPoints > 1 Then NPoints = NPoints - 1
-            If NPoints > 1 Then
+            ' turns it into the row count. With no rows it becomes 0, so every check below is
+            ' skipped.
+            NPoints = NPoints - 1
+            If NPoints > 0 Then
                 For I = 1 To NPoints
                     If DFrom(I) < 0 Then
                         Call LogBHError(ProjectName, BoreholeName, "Missing or negative " & DatabaseFunctions.fPar(DepthFromFieldName) & " : (" & DFrom(I) & "-" & DTo(I) & ") in table " & TableName)
@@ -260,14 +260,15 @@ Module modValidation
     ''' swallowed, and the value held so far is returned.
     ''' </summary>
     Public Function CheckForTableGaps(ProjectName As String, BoreholeName As String, TableName As String) As Boolean
+        Dim FromCommand As Object = Nothing
+        Dim MyConnection As MyDBConnection = Nothing
         Try
             CheckForTableGaps = True
             Dim SQL As String
-            Dim FromCommand As Object
             Dim FromReader As Object
             Dim NPoints, I As Integer
             Dim DFrom(), DTo() As Double
-            Dim MyConnection As MyDBConnection = New MyDBConnection
+            MyConnection = New MyDBConnection
             ReDim DFrom(0), DTo(0)
 
             SQL = "SELECT " & DatabaseFunctions.fPar(TableName) & "." & DatabaseFunctions.fPar(DepthFromFieldName) & "," & DatabaseFunctions.fPar(TableName) & "." & DatabaseFunctions.fPar(DepthToFieldName) &
@@ -281,7 +282,7 @@ Module modValidation
 
                 ReDim Preserve DFrom(NPoints), DTo(NPoints)
                 ' Nothing is substituted for null here. A null depth cannot be assigned to a
-                ' Double, so the read throws, and the empty Catch returns the value held so far.
+                ' Double, so the read throws, and the Catch returns the value held so far.
                 DFrom(NPoints) = FromReader(0)
                 DTo(NPoints) = FromReader(1)
                 NPoints = NPoints + 1
@@ -290,8 +291,7 @@ Module modValidation
             MyConnection.Dispose()
 
             If NPoints > 1 Then NPoints = NPoints - 1
-            ' As in ValidateBHTableDepths, a hole with zero or one interval is never checked for
-            ' gaps.
+            ' A hole with zero or one interval is never checked for gaps.
             If NPoints > 1 Then
                 For I = 1 To NPoints - 1
                     ' Rows are sorted by depth from, so each interval should end exactly where the
@@ -305,6 +305,8 @@ Module modValidation
             End If
 
         Catch ex As Exception
+            If FromCommand IsNot Nothing Then FromCommand.dispose()
+            If MyConnection IsNot Nothing Then MyConnection.Dispose()
         End Try
     End Function
 
@@ -361,6 +363,9 @@ Module modValidation
             SurveyReader = SurveyCmd.ExecuteReader
             If SurveyReader.HasRows = False Then
                 Call LogBHError(ProjectName, BoreholeName, "Missing Survey Records")
+                SurveyReader.Close()
+                SurveyCmd.dispose()
+                MyConnection.Dispose()
                 Exit Function
             End If
             Dim N As Long
@@ -369,6 +374,10 @@ Module modValidation
                 If SurveyReader.HasRows = False Then
                     Call LogBHError(ProjectName, BoreholeName, "Missing Survey Records")
                     Exit Function
+                End If
+                If IsDBNull(SurveyReader(1)) OrElse IsDBNull(SurveyReader(2)) Then
+                    Call LogBHError(ProjectName, BoreholeName, "Missing Survey Azimuth or Dip at Depth " & SurveyReader(0).ToString)
+                    Continue Do
                 End If
                 N = N + 1
                 ' The first station has no predecessor, so each later station is compared with the
