@@ -80,8 +80,8 @@ Public Class sfPrecisionGraph
             Dim ymax As Double = 0
             Dim xmax As Double = 0
             ' xmin starts high and xmax starts at zero, so the first plotted point replaces both.
-            ' If no row gives a positive x and y, they keep these starting values and the guide
-            ' lines are drawn between them.
+            ' If no row gives a positive x and y, they keep these starting values and no guide
+            ' lines are drawn.
             Dim ymin As Double = 1.0E+33
             Dim xmin As Double = 1.0E+33
 
@@ -278,6 +278,7 @@ Public Class sfPrecisionGraph
             ChtSeriesGt20.Style.Symbol = MySymGT020
 
             'Add points to lines
+            If xmax > 0 Then
             ChtSeries5.Points.Add(xmin, xmin * 0.05)
             ' Each guide line is y = k*x, which is straight on log-log axes, so the two end points
             ' at xmin and xmax are enough. For example, xmin = 2 puts the left end of the 10% line
@@ -291,6 +292,7 @@ Public Class sfPrecisionGraph
             ' of 0 and 10 gives x = 5 and y = 5, so it sits on this line.
             chtseriesLimit.Points.Add(xmin, xmin)
             chtseriesLimit.Points.Add(xmax, xmax)
+            End If
 
             ' Setting colours for lines
             ChtSeries5.Style.Interior = New Syncfusion.Drawing.BrushInfo(Syncfusion.Drawing.PatternStyle.None, Color.DarkGreen, Color.DarkGreen)
