@@ -100,7 +100,7 @@ Public Class CompositesToolsTests
     Public Sub J1_CompositeByReefDesignationWritesTheDesignatedIntervals()
         OpenAssayDatabase()
         Run(DB, "CREATE TABLE Reefs (Project varchar(100), hole_id varchar(100), depth_from double, depth_to double, Reef varchar(50))")
-        Run(DB, "INSERT INTO Reefs VALUES ('P1','BH1',0.5,2,'Reef'),('P1','BH1',2,5,'Footwall')")
+        Run(DB, "INSERT INTO Reefs VALUES ('P1','BH1',0.5,2,'Reef'),('P1','BH1',2,5,'Footwall'),('P1','BH2',2.5,3,'Reef')")
         RefreshSchemas(False)
         Dim Messages = Answering(Sub()
                                      Forms.DatabaseExplorer.CreateCompositesToolStripMenuItem.PerformClick()
@@ -116,6 +116,8 @@ Public Class CompositesToolsTests
         Assert.Equal({Done}, Messages)
         ' The assays, padded with 0 to the end of the hole, cut at the designations' depths.
         Assert.Equal("0.5-1 Reef 2,1-2 Reef 4,2-4 Footwall 1,4-5 Footwall 0", Run(DB, "SELECT GROUP_CONCAT(depth_from,'-',depth_to,' ',Reef,' ',Au ORDER BY depth_from) FROM ReefComp WHERE hole_id='BH1'"))
+        ' A designation inside one assay interval is that interval's piece alone.
+        Assert.Equal("2.5-3 Reef 1", Run(DB, "SELECT GROUP_CONCAT(depth_from,'-',depth_to,' ',Reef,' ',Au ORDER BY depth_from) FROM ReefComp WHERE hole_id='BH2'"))
     End Sub
 
     <Fact>
@@ -178,6 +180,12 @@ Public Class CompositesToolsTests
         Calculator.txdecdeg.Text = "10.5125"
         Calculator.Button2.PerformClick()
         Assert.Equal({"10", "30", "45.00"}, {Calculator.txdeg.Text, Calculator.txmin.Text, Calculator.txsec.Text})
+        ' An angle between -1 and 0 keeps its sign both ways.
+        Calculator.txdeg.Text = "-0" : Calculator.txmin.Text = "30" : Calculator.txsec.Text = "0"
+        Calculator.Button1.PerformClick()
+        Assert.Equal("-0.5", Calculator.txdecdeg.Text)
+        Calculator.Button2.PerformClick()
+        Assert.Equal({"-0", "30", "00.00"}, {Calculator.txdeg.Text, Calculator.txmin.Text, Calculator.txsec.Text})
         Calculator.Close()
     End Sub
 
@@ -210,8 +218,11 @@ Public Class CompositesToolsTests
         OpenStructuredDatabase()
         Run(DB, "INSERT INTO collar (Project, hole_id, max_depth, x, y, z) VALUES ('P1','BH1',50,0,0,0)")
         Run(DB, "INSERT INTO survey (Project, hole_id, depth, azimuth, dip) VALUES ('P1','BH1',0,90,-60)")
+        ' BH2 has the same attitude from two surveys, so its hole dip comes from between them.
+        Run(DB, "INSERT INTO collar (Project, hole_id, max_depth, x, y, z) VALUES ('P1','BH2',50,0,0,0)")
+        Run(DB, "INSERT INTO survey (Project, hole_id, depth, azimuth, dip) VALUES ('P1','BH2',0,90,-60),('P1','BH2',40,90,-60)")
         Run(DB, "ALTER TABLE Structure ADD alpha double, ADD beta double")
-        Run(DB, "INSERT INTO Structure (Project, hole_id, depth, alpha, beta) VALUES ('P1','BH1',10,30,0)")
+        Run(DB, "INSERT INTO Structure (Project, hole_id, depth, alpha, beta) VALUES ('P1','BH1',10,30,0),('P1','BH2',10,30,0)")
         Dim Form = Forms.frmOrientedCore
         Dim Messages = Answering(Sub()
                                      Forms.DatabaseExplorer.CalculateDipDirectionFromAToolStripMenuItem.PerformClick()
@@ -222,7 +233,9 @@ Public Class CompositesToolsTests
                                      Form.cboAlpha.Text = "alpha" : Form.cboBeta.Text = "beta" : Form.cboDip.Text = "PlaneDip" : Form.cboDipDir.Text = "PlaneDipDir"
                                      Form.butOK.PerformClick()
                                  End Sub, Sub(W) W.DialogResult = DialogResult.Yes)
-        Assert.Equal({Form.txPlaneDip.Text, Form.txPlaneDipDir.Text}, {Format(CDbl(Run(DB, "SELECT PlaneDip FROM Structure")), "0.00"), Format(CDbl(Run(DB, "SELECT PlaneDipDir FROM Structure")), "0.00")})
+        For Each Borehole In {"BH1", "BH2"}
+            Assert.Equal({Form.txPlaneDip.Text, Form.txPlaneDipDir.Text}, {Format(CDbl(Run(DB, "SELECT PlaneDip FROM Structure WHERE hole_id='" & Borehole & "'")), "0.00"), Format(CDbl(Run(DB, "SELECT PlaneDipDir FROM Structure WHERE hole_id='" & Borehole & "'")), "0.00")})
+        Next
         Assert.Contains("Plane Calculation: Calculation Complete, Close Form?", Messages)
     End Sub
 
@@ -403,6 +416,8 @@ Public Class CompositesToolsTests
                                  End Sub, Sub(W) If TypeOf W Is diaSelectProject Then CType(W, diaSelectProject).OK_Button.PerformClick())
         Assert.Contains("P1 : Results in table : NormalisedFractions", String.Join(vbLf, Messages))
         Assert.Equal(55.0, CDbl(Run(DB, "SELECT Yield FROM NormalisedFractions WHERE samp_id='S1' AND FloatRD=1.5")))
+        ' The default densities run from 1.2 to 1.95 in steps of 0.05, the last one included.
+        Assert.Equal(1L, CLng(Run(DB, "SELECT COUNT(*) FROM NormalisedFractions WHERE samp_id='S1' AND FloatRD=1.95")))
     End Sub
 
     ''' <summary>Composites the proximate fractions of S1 and S2 over seam A through the menu, as J3 does.</summary>

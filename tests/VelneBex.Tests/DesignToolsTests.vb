@@ -127,6 +127,9 @@ Public Class DesignToolsTests
         Assert.Equal(5, Node.ImageIndex)
         Value("UPDATE Geology SET depth_from=6 WHERE depth_from=5")
         Assert.Equal(0L, Errors())
+        ' A hole with a single reversed interval fails too.
+        Value("INSERT INTO Geology (project, hole_id, depth_from, depth_to) VALUES ('P1','BH2',6,4)")
+        Assert.False(ValidateBHTableDepths("P1", "BH2", "Geology"))
     End Sub
 
     <Fact>

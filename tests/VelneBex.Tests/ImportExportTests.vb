@@ -140,7 +140,7 @@ Public Class ImportExportTests
     <Fact>
     Public Sub G2_ExportProjectTablesToFolder()
         NewDatabase()
-        Run(Db, "INSERT INTO lith (Project, hole_id, depth_from, depth_to, rock) VALUES ('P1', 'BH1', 0, 1.5, 'Sand'), ('P2', 'BH9', 0, 2, 'Clay')")
+        Run(Db, "INSERT INTO lith (Project, hole_id, depth_from, depth_to, rock) VALUES ('P1', 'BH1', 0, 1.5, 'Sand'), ('P2', 'BH9', 0, 2, 'Clay'), ('P1', 'BH2', 0, 1, 'Sand, fine')")
         Run(Db, "INSERT INTO collar (project, hole_id) VALUES ('P2', 'BH9')")
         Dim Shown = Answering(Sub()
                                   ExportProjectToFolderCSV("P1", Work)
@@ -149,6 +149,7 @@ Public Class ImportExportTests
                               End Sub)
         Assert.Equal(3, Shown.Where(Function(s) s.EndsWith("Finished Export")).Count)
         Assert.Contains("P1,BH1,0,1.5,Sand", File.ReadAllText(Path.Combine(Work, "P1", "lith.csv")))
+        Assert.Contains("P1,BH2,0,1,""Sand, fine"",", File.ReadAllText(Path.Combine(Work, "P1", "lith.csv")))
         Assert.DoesNotContain("BH9", File.ReadAllText(Path.Combine(Work, "P1", "lith.csv")))
         For Each Extension In {"xls", "xlsx"}
             Using Stream As New FileStream(Path.Combine(Work, "P1", "lith." & Extension), FileMode.Open)
@@ -181,10 +182,11 @@ Public Class ImportExportTests
     Public Sub G3_ExportBoreholeToBxf()
         NewDatabase()
         Dim FileName = Path.Combine(Work, "BH1.bxf")
-        Assert.Contains("Export Borehole To a File: Successfully exported borehole BH1 To " & FileName, ExportBH1(FileName))
+        Assert.Contains("Export Borehole To a File: Successfully exported borehole BH1 To " & FileName, ExportBH1(FileName, "('P1', 'BH1', 0, 1.5, 'Sand'), ('P1', 'BH1', 1.5, 2, 'Grit 5""')"))
         Dim Text = File.ReadAllText(FileName)
         Assert.Contains("Project|P1" & vbLf & "Borehole Name|BH1", Text.Replace(vbCr, ""))
         Assert.Contains("rock|'Sand'|VARCHAR", Text)
+        Assert.Contains("rock|'Grit 5""'|VARCHAR", Text)
         Assert.Contains("x|1000|DOUBLE", Text)
     End Sub
 
