@@ -14,7 +14,7 @@ Imports devDept.Graphics
 
 Partial Module GeneralFunctions
 
-#Region "General Functions part 6"
+#Region "General Functions: Geo-EAS"
 
     ''' <summary>
     ''' Go through a drillhole and adds blanks
@@ -581,6 +581,6 @@ Partial Module GeneralFunctions
     End Function
 
 
-#End Region  ' General Functions part 6
+#End Region  ' General Functions: Geo-EAS
 
 End Module

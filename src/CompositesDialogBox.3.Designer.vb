@@ -1,4 +1,0 @@
-Partial Class CompositesDialogBox
-    Inherits System.Windows.Forms.Form
-
-End Class
