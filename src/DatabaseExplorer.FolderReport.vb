@@ -112,12 +112,12 @@ Partial Public Class DatabaseExplorer
     Private Sub GanToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GanToolStripMenuItem.Click
         Try
             UseWaitCursor = True
-            Dim GanP As New frmGanttChart
-            GanP.Project = CurrentProject
-            GanP.DateCompletedField = "DateCompleted"
-            GanP.DateStartedField = "DateStarted"
-            GanP.PopulateGantt()
-            GanP.Show()
+            Dim GanttForm As New frmGanttChart
+            GanttForm.Project = CurrentProject
+            GanttForm.DateCompletedField = "DateCompleted"
+            GanttForm.DateStartedField = "DateStarted"
+            GanttForm.PopulateGantt()
+            GanttForm.Show()
         Catch ex As Exception
             FormatError(ex, " Gantt Chart", False, 0)
         Finally

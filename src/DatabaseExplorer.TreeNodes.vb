@@ -195,7 +195,7 @@ Partial Public Class DatabaseExplorer
             If DeleteProject Then
                 res = MsgBox("Project " & ProjectName & " successfully deleted.", CType(vbInformation + vbOKOnly, MsgBoxStyle))
             Else
-                res = MsgBox("Project " & ProjectName & " was not fully deleted. Some tables may still hold its data.", CType(vbCritical + vbOKOnly, MsgBoxStyle))
+                MsgBox("Project " & ProjectName & " was not fully deleted. Some tables may still hold its data.", MsgBoxStyle.Critical)
             End If
 
         End If

@@ -348,20 +348,20 @@ Partial Module GeneralFunctions
     Try
       ' This is the position of value within the scale, from 0 to 1. For example, a scale of 0 to
       ' 100 with value 45 gives 0.45, which is LightGreen. Values below the scale give Black and
-      ' values above it give Magenta. If ScaleFrom equals ScaleTo, munu is NaN or infinite; NaN
+      ' values above it give Magenta. If ScaleFrom equals ScaleTo, Fraction is NaN or infinite; NaN
       ' matches no band and the default Color is returned.
-      Dim munu As Double = (value - ScaleFrom) / (ScaleTo - ScaleFrom)
+      Dim Fraction As Double = (value - ScaleFrom) / (ScaleTo - ScaleFrom)
 
-      If munu < 0.1 Then GetColourForScale = Color.Black
-      If munu >= 0.1 And munu < 0.2 Then GetColourForScale = Color.DarkBlue
-      If munu >= 0.2 And munu < 0.3 Then GetColourForScale = Color.Blue
-      If munu >= 0.3 And munu < 0.4 Then GetColourForScale = Color.Turquoise
-      If munu >= 0.4 And munu < 0.5 Then GetColourForScale = Color.LightGreen
-      If munu >= 0.5 And munu < 0.6 Then GetColourForScale = Color.Yellow
-      If munu >= 0.6 And munu < 0.7 Then GetColourForScale = Color.Orange
-      If munu >= 0.7 And munu < 0.8 Then GetColourForScale = Color.OrangeRed
-      If munu >= 0.8 And munu < 0.9 Then GetColourForScale = Color.Red
-      If munu >= 0.9 Then GetColourForScale = Color.Magenta
+      If Fraction < 0.1 Then GetColourForScale = Color.Black
+      If Fraction >= 0.1 And Fraction < 0.2 Then GetColourForScale = Color.DarkBlue
+      If Fraction >= 0.2 And Fraction < 0.3 Then GetColourForScale = Color.Blue
+      If Fraction >= 0.3 And Fraction < 0.4 Then GetColourForScale = Color.Turquoise
+      If Fraction >= 0.4 And Fraction < 0.5 Then GetColourForScale = Color.LightGreen
+      If Fraction >= 0.5 And Fraction < 0.6 Then GetColourForScale = Color.Yellow
+      If Fraction >= 0.6 And Fraction < 0.7 Then GetColourForScale = Color.Orange
+      If Fraction >= 0.7 And Fraction < 0.8 Then GetColourForScale = Color.OrangeRed
+      If Fraction >= 0.8 And Fraction < 0.9 Then GetColourForScale = Color.Red
+      If Fraction >= 0.9 Then GetColourForScale = Color.Magenta
 
     Catch ex As Exception
 

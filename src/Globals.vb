@@ -18,7 +18,7 @@ Public Module Globals
     Public ProductID As String
     Public foundType As Type = Nothing
     Public AutoDeskConstructor As ConstructorInfo
-    Public Var1, Var2, Var3 'Various parameters that generally hold VBScript code, for transformations etc.
+    Public RangeStartDepth, RangeEndDepth, RangeStep 'The start depth, end depth and step that the depth range dialog returns
     Public QuickMapHandle, View3DHandle
     Public Company As String
     Public EvaluationVersion As Boolean

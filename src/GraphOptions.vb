@@ -70,7 +70,7 @@ Public Class GraphOptions
         SaveDefaults(Me, cboXField)
         SaveDefaults(Me, cboYField)
 
-        Dim DBFunctions As MyDBConnection = Nothing
+        Dim DBConnection As MyDBConnection = Nothing
         Try
             If cboProject.Text = "" Or cboBorehole.Text = "" Or cboTable.Text = "" Or cboXField.Text = "" Or cboYField.Text = "" Then
                 MsgBox("Invalid selection", MsgBoxStyle.Critical, "Error ")
@@ -102,10 +102,10 @@ Public Class GraphOptions
             Debug.Print(SQl)
 
 
-            DBFunctions = New MyDBConnection
+            DBConnection = New MyDBConnection
 
 
-            Dim sqlCmd = DBFunctions.Connection.CreateCommand
+            Dim sqlCmd = DBConnection.Connection.CreateCommand
             sqlCmd.CommandText = SQl
             ' @Project and @Borehole are added only under the same test that puts them into the
             ' SQL text, and the two tests must stay matched.
@@ -138,8 +138,8 @@ Public Class GraphOptions
             sqlReader.Close()
             sqlCmd.Dispose()
             sqlCmd.dispose()
-            DBFunctions.Dispose()
-            DBFunctions = Nothing
+            DBConnection.Dispose()
+            DBConnection = Nothing
 
             ' These are the settings for a graph type not listed below, and that case also leaves
             ' graph.GraphType unset here.
@@ -182,7 +182,7 @@ DoneReading:
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Error ")
         Finally
-            If DBFunctions IsNot Nothing Then DBFunctions.Dispose()
+            If DBConnection IsNot Nothing Then DBConnection.Dispose()
         End Try
 
     End Sub

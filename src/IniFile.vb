@@ -65,8 +65,8 @@ Public Class IniFile
         If i < 0 Then Return -1
         For i = i + 1 To Lines.Count - 1
             If Lines(i).TrimStart.StartsWith("[") Then Exit For
-            Dim Equals As Integer = Lines(i).IndexOf("="c)
-            If Equals > 0 AndAlso String.Equals(Lines(i).Substring(0, Equals).Trim, Key, StringComparison.OrdinalIgnoreCase) Then Return i
+            Dim EqualsAt As Integer = Lines(i).IndexOf("="c)
+            If EqualsAt > 0 AndAlso String.Equals(Lines(i).Substring(0, EqualsAt).Trim, Key, StringComparison.OrdinalIgnoreCase) Then Return i
         Next
         Return -1
     End Function

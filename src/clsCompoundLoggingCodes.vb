@@ -25,7 +25,7 @@ Public Class clsCompoundLoggingCodes
     Public Function LoadCompoundLoggingCodes() As Boolean
         Dim dbConnection As Globals.MyDBConnection = Nothing
         Dim cmd = Nothing
-        Dim varBusObj = Nothing
+        Dim Reader = Nothing
         Try
             ' Clearing first makes a reload replace earlier data instead of adding to it.
             Codes.Clear()
@@ -43,34 +43,34 @@ Public Class clsCompoundLoggingCodes
             Dim ErrorCd As Boolean = False
             cmd = dbConnection.Connection.CreateCommand
             cmd.CommandText = sql
-            varBusObj = cmd.ExecuteReader()
+            Reader = cmd.ExecuteReader()
 
             Dim ThisTbl As String = ""
             Dim ThisField As String = ""
             Dim ThisCode As String = ""
             Dim ThisRcd As String = ""
-            Do While varBusObj.[Read]()
+            Do While Reader.[Read]()
                 HasCompoundCodes = True
                 tmpobj = New CompoundCode()
                 Do
-                    If varBusObj(0) <> ThisTbl Or varBusObj(1) <> ThisField Or varBusObj(2) <> ThisCode Then
+                    If Reader(0) <> ThisTbl Or Reader(1) <> ThisField Or Reader(2) <> ThisCode Then
                         ' The key is upper-cased, so table "Samples", field "Rock", code "ss"
                         ' gives "SAMPLES|ROCK|SS".
-                        ThisRcd = UCase(varBusObj(0)) & "|" & UCase(varBusObj(1)) & "|" & UCase(varBusObj(2))
-                        ThisTbl = varBusObj(0)
-                        ThisField = varBusObj(1)
-                        ThisCode = varBusObj(2)
+                        ThisRcd = UCase(Reader(0)) & "|" & UCase(Reader(1)) & "|" & UCase(Reader(2))
+                        ThisTbl = Reader(0)
+                        ThisField = Reader(1)
+                        ThisCode = Reader(2)
                     End If
                     ' Collects every following row with the same table, field and code into one
                     ' CompoundCode.
-                    Do While ThisTbl = varBusObj(0) And ThisField = varBusObj(1) And ThisCode = varBusObj(2)
-                        tmpobj.FieldsList.Add(varBusObj(3).ToString)
-                        tmpobj.Valueslist.Add(varBusObj(4).ToString)
+                    Do While ThisTbl = Reader(0) And ThisField = Reader(1) And ThisCode = Reader(2)
+                        tmpobj.FieldsList.Add(Reader(3).ToString)
+                        tmpobj.Valueslist.Add(Reader(4).ToString)
                         ' Reading a column after the last row throws. ErrorCd then ends both loops
                         ' once the final group is stored.
                         Try
-                            varBusObj.read()
-                            S1 = varBusObj(2)
+                            Reader.read()
+                            S1 = Reader(2)
                         Catch ex As Exception
                             ErrorCd = True
                             Exit Do
@@ -86,12 +86,12 @@ Public Class clsCompoundLoggingCodes
                 Loop
 
             Loop
-            varBusObj.Close()
+            Reader.Close()
             cmd.Dispose()
             dbconnection.Dispose()
             Return True
         Catch ex As Exception
-            If varBusObj IsNot Nothing Then varBusObj.Close()
+            If Reader IsNot Nothing Then Reader.Close()
             If cmd IsNot Nothing Then cmd.Dispose()
             If dbConnection IsNot Nothing Then dbConnection.Dispose()
             Return False

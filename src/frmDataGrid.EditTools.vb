@@ -184,25 +184,25 @@ Partial Public Class frmDataGrid
         ' Pending edits are saved first because the grid is reloaded from the table after the
         ' insert. Any unsaved edits would otherwise be lost.
         SaveData(False)
-        Var1 = Nothing
-        Var2 = Nothing
-        Var3 = Nothing
+        RangeStartDepth = Nothing
+        RangeEndDepth = Nothing
+        RangeStep = Nothing
         DepthRangeDialog.ShowDialog()
-        ' Var1, Var2 and Var3 are cleared before the dialog so values from an earlier run are not
+        ' RangeStartDepth, RangeEndDepth and RangeStep are cleared before the dialog so values from an earlier run are not
         ' reused.
         If DepthRangeDialog.DialogResult = Windows.Forms.DialogResult.OK Then
             Try
                 Dim iDep As Double, strSQL As String, EndDep As Double, StartDep As Double
-                StartDep = Var1
-                EndDep = (Var2 - Var3)
-                ' Each pass inserts one interval from iDep to iDep plus Var3. The loop stops at
-                ' Var2 minus Var3, so the last interval ends at Var2. For example, Var1 = 0, Var2
-                ' = 10 and Var3 = 2 give five rows: 0-2, 2-4, 4-6, 6-8 and 8-10.
-                For iDep = StartDep To EndDep + Var3 / 1000 Step Var3
+                StartDep = RangeStartDepth
+                EndDep = (RangeEndDepth - RangeStep)
+                ' Each pass inserts one interval from iDep to iDep plus RangeStep. The loop stops at
+                ' RangeEndDepth minus RangeStep, so the last interval ends at RangeEndDepth. For example, RangeStartDepth = 0, RangeEndDepth
+                ' = 10 and RangeStep = 2 give five rows: 0-2, 2-4, 4-6, 6-8 and 8-10.
+                For iDep = StartDep To EndDep + RangeStep / 1000 Step RangeStep
                     strSQL = "INSERT INTO " & Me.TableName & " (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & "," & fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & ") "
                     ' Single quotes in the project and borehole names are doubled so they stay
                     ' inside the SQL string literals.
-                    strSQL = strSQL & " VALUES ('" & Replace(CurrentProject, "'", "''") & "','" & Replace(Borehole, "'", "''") & "'," & CStr(iDep) & "," & (iDep + Var3) & ");"
+                    strSQL = strSQL & " VALUES ('" & Replace(CurrentProject, "'", "''") & "','" & Replace(Borehole, "'", "''") & "'," & CStr(iDep) & "," & (iDep + RangeStep) & ");"
                     ExecuteSQL(strSQL, True, False, Nothing, Nothing)
                 Next
             Catch ex As Exception

@@ -44,10 +44,10 @@ Public Class frmSavedSQL
         NewCol2.Items.Add("Database Closed")
         NewCol2.Items.Add("")
 
-        Dim BCEl As DataGridViewButtonCell = DataGridView1.Item(2, 0)
+        Dim RunNowCell As DataGridViewButtonCell = DataGridView1.Item(2, 0)
 
-        BCEl.ToolTipText = "Click here to run the SQL now"
-        BCEl.Value = "Run Now"
+        RunNowCell.ToolTipText = "Click here to run the SQL now"
+        RunNowCell.Value = "Run Now"
 
         GridEdited = False
 

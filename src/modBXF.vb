@@ -306,11 +306,11 @@ Module modBXF
 
             Dim dsql As String = ""
 
-            Dim bvListt As New List(Of Byte())
+            Dim bvList As New List(Of Byte())
             Dim bnList As New List(Of String)
             For Each itm As bxfRecord In bxfTable.Records
                 dsql = "UPDATE " & fPar(bxfTable.Tablename) & " SET "
-                bvListt = New List(Of Byte())
+                bvList = New List(Of Byte())
                 bnList = New List(Of String)
                 For Each bitem As bxfItem In itm.Items
                     If Not CheckIfFieldExists(bxfTable.Tablename, bitem.FieldName) Then
@@ -319,7 +319,7 @@ Module modBXF
 
                     If bitem.FieldName <> ProjectFieldName And bitem.FieldName <> BoreholeFieldName Then
                         If bitem.FieldType = "LONGBINARY" Then
-                            bvListt.Add(System.Convert.FromBase64String(bitem.Value))
+                            bvList.Add(System.Convert.FromBase64String(bitem.Value))
                             bnList.Add("@" & bitem.FieldName)
                             dsql = dsql & " " & fPar(bitem.FieldName) & "=? ,"
                             Debug.Print(dsql)
@@ -333,7 +333,7 @@ Module modBXF
                 dsql = Left(dsql, Len(dsql) - 1)
                 dsql = dsql & " WHERE " & fPar(ProjectFieldName) & "='" & Replace(Projectname, "'", "''") & "' AND " & fPar(BoreholeFieldName) & "='" & Replace(Boreholename, "'", "''") & "';"
                 Debug.Print(dsql)
-                ExecuteSQL(dsql, True, False, bvListt, bnList)
+                ExecuteSQL(dsql, True, False, bvList, bnList)
             Next
             Exit Function
         Catch ex As Exception

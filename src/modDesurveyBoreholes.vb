@@ -428,7 +428,7 @@ Module modDesurveyBoreholes
             Dim CurrentBHid As String = ""
             Dim NextBHid As String = ""
             Dim BorHistCount As Long
-            Dim CurrentProject As String = ""
+            Dim CurrentBHProject As String = ""
 
             Connection = New MyDBConnection
             Dim sqlCommand = Connection.Connection.CreateCommand
@@ -442,7 +442,7 @@ Module modDesurveyBoreholes
 
             Do While Reader.Read()
 
-                If Reader.Item(0) <> CurrentBHid Or Reader.Item(9).ToString <> CurrentProject Then
+                If Reader.Item(0) <> CurrentBHid Or Reader.Item(9).ToString <> CurrentBHProject Then
                     BHCount = BHCount + 1
                     ReDim Preserve BoreholeLayer.Boreholes(BHCount)
                     BoreholeLayer.Boreholes(BHCount) = New BoreholeTrace
@@ -462,7 +462,7 @@ Module modDesurveyBoreholes
                     BoreholeLayer.Boreholes(BHCount).Project = Reader.Item(9)
 
                     CurrentBHid = Reader.Item(0)
-                    CurrentProject = Reader.Item(9).ToString
+                    CurrentBHProject = Reader.Item(9).ToString
                     BorHistCount = 0
                 End If
                 ' Every row adds a survey entry, including the row that started the hole. -1 in a

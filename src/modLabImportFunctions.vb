@@ -96,14 +96,14 @@ Errors:
 End Function
 
 Function CheckIfLabrefExists(Labref) As Boolean
-Dim MyDBConnection As MyDBConnection = Nothing
+Dim Connection As MyDBConnection = Nothing
 Dim command As Object = Nothing
 Dim reader As Object = Nothing
 Try
         Dim queryString As String = "SELECT LaboratoryReturns.LaboratoryReference FROM(LaboratoryReturns) WHERE (((LaboratoryReturns.LaboratoryReference)='" & Replace(Labref & "", "'", "''") & "'));"
 
-        MyDBConnection = New MyDBConnection
-        command = MyDBConnection.Connection.CreateCommand
+        Connection = New MyDBConnection
+        command = Connection.Connection.CreateCommand
         command.commandtext = querystring
         reader = command.ExecuteReader
         reader.read
@@ -118,14 +118,14 @@ Try
 
         reader.close()
         command.dispose
-        MyDBConnection.dispose
+        Connection.dispose
 
 Exit Function
 
 Catch ex As Exception
         If reader IsNot Nothing Then reader.close()
         If command IsNot Nothing Then command.dispose()
-        If MyDBConnection IsNot Nothing Then MyDBConnection.dispose()
+        If Connection IsNot Nothing Then Connection.dispose()
         Return FALSE
     End Try
 End Function
