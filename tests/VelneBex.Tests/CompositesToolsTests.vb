@@ -41,7 +41,7 @@ Public Class CompositesToolsTests
     Private Const Done As String = "Compositing: Compositing Successful!" & vbCr & "Close form?"
 
     <Fact>
-    Public Sub J1_CompositeIntervalsAndFixedLengthFillTheResultsTables()
+    Public Sub CompositeIntervalsAndFixedLengthFillTheResultsTables()
         OpenAssayDatabase()
         Run(DB, "CREATE TABLE Zones (Project varchar(100), hole_id varchar(100), depth_from double, depth_to double, Zone varchar(50))")
         Run(DB, "INSERT INTO Zones VALUES ('P1','BH1',0,2,'Ore'),('P1','BH1',2,4,'Waste'),('P1','BH2',0,2,'Ore'),('P1','BH2',2,4,'Waste')")
@@ -74,7 +74,7 @@ Public Class CompositesToolsTests
     End Sub
 
     <Fact>
-    Public Sub J1_ClassifyByValueWritesTheClassIntervals()
+    Public Sub ClassifyByValueWritesTheClassIntervals()
         OpenAssayDatabase()
         RefreshSchemas(False)
         Dim Messages = Answering(Sub()
@@ -97,7 +97,7 @@ Public Class CompositesToolsTests
     End Sub
 
     <Fact>
-    Public Sub J1_CompositeByReefDesignationWritesTheDesignatedIntervals()
+    Public Sub CompositeByReefDesignationWritesTheDesignatedIntervals()
         OpenAssayDatabase()
         Run(DB, "CREATE TABLE Reefs (Project varchar(100), hole_id varchar(100), depth_from double, depth_to double, Reef varchar(50))")
         Run(DB, "INSERT INTO Reefs VALUES ('P1','BH1',0.5,2,'Reef'),('P1','BH1',2,5,'Footwall'),('P1','BH2',2.5,3,'Reef')")
@@ -121,7 +121,7 @@ Public Class CompositesToolsTests
     End Sub
 
     <Fact>
-    Public Sub J1_ABoreholeWithNoIntervalsIsReportedAndKeepsItsResults()
+    Public Sub ABoreholeWithNoIntervalsIsReportedAndKeepsItsResults()
         OpenStructuredDatabase()
         Run(DB, "INSERT INTO collar (Project, hole_id, max_depth) VALUES ('P1','BH1',10)")
         Run(DB, "CREATE TABLE Assays (Project varchar(100), hole_id varchar(100), depth_from double, depth_to double, Au double)")
@@ -170,7 +170,7 @@ Public Class CompositesToolsTests
     End Function
 
     <Fact>
-    Public Sub K1_DmsToDegreesAndBack()
+    Public Sub DmsToDegreesAndBack()
         OpenStructuredDatabase()
         Forms.DatabaseExplorer.DMSToDegreesToolStripMenuItem.PerformClick()
         Dim Calculator = OpenWindow(Of dmscalculator)()
@@ -190,7 +190,7 @@ Public Class CompositesToolsTests
     End Sub
 
     <Fact>
-    Public Sub K2_CoreSampleVolumeAndMass()
+    Public Sub CoreSampleVolumeAndMass()
         OpenStructuredDatabase()
         Forms.DatabaseExplorer.CoreSampleMassToolStripMenuItem.PerformClick()
         Dim Calculator = OpenWindow(Of CoreSampleVolumeCalculator)()
@@ -203,7 +203,7 @@ Public Class CompositesToolsTests
     End Sub
 
     <Fact>
-    Public Sub K3_PeriodicTableShowsEveryElement()
+    Public Sub PeriodicTableShowsEveryElement()
         OpenStructuredDatabase()
         Forms.DatabaseExplorer.PeriodicTableToolStripMenuItem.PerformClick()
         Dim Table = Forms.frmPeriodicTable1
@@ -214,7 +214,7 @@ Public Class CompositesToolsTests
     End Sub
 
     <Fact>
-    Public Sub K4_DipAndDipDirectionFromAlphaBeta()
+    Public Sub DipAndDipDirectionFromAlphaBeta()
         OpenStructuredDatabase()
         Run(DB, "INSERT INTO collar (Project, hole_id, max_depth, x, y, z) VALUES ('P1','BH1',50,0,0,0)")
         Run(DB, "INSERT INTO survey (Project, hole_id, depth, azimuth, dip) VALUES ('P1','BH1',0,90,-60)")
@@ -240,7 +240,7 @@ Public Class CompositesToolsTests
     End Sub
 
     <Fact>
-    Public Sub K5_CreateBoreholeFolderStructure()
+    Public Sub CreateBoreholeFolderStructure()
         OpenStructuredDatabase()
         Run(DB, "INSERT INTO collar (Project, hole_id, max_depth) VALUES ('P1','BH1',10),('P1','BH2',10),('P2','BH3',10)")
         Dim Root = Path.Combine(Path.GetTempPath, "vbt_comp_folders")
@@ -311,7 +311,7 @@ Public Class CompositesToolsTests
     <Theory>
     <InlineData(False)>
     <InlineData(True)>
-    Public Sub L1_L3_AddViewAndDeleteABoreholeDocument(Embed As Boolean)
+    Public Sub AddViewAndDeleteABoreholeDocument(Embed As Boolean)
         OpenWithBH1(Embed)
         Dim Document = Path.Combine(Path.GetTempPath, "vbt_comp_log.txt")
         File.WriteAllText(Document, "core log")
@@ -330,7 +330,7 @@ Public Class CompositesToolsTests
     End Sub
 
     <Fact>
-    Public Sub L1_ADocumentAddedAgainUnderItsNameReplacesOnlyThatBoreholes()
+    Public Sub ADocumentAddedAgainUnderItsNameReplacesOnlyThatBoreholes()
         OpenWithBH1(True)
         Run(DB, "INSERT INTO collar (Project, hole_id, max_depth) VALUES ('P1','BH2',10)")
         ReopenExplorer()
@@ -407,7 +407,7 @@ Public Class CompositesToolsTests
     End Sub
 
     <Fact>
-    Public Sub J2_NormaliseProximateFractions()
+    Public Sub NormaliseProximateFractions()
         OpenCoalDatabase()
         Assert.True(Forms.DatabaseExplorer.mnuCoalCompositing.Enabled)
         Dim Messages = Answering(Sub()
@@ -420,7 +420,7 @@ Public Class CompositesToolsTests
         Assert.Equal(1L, CLng(Run(DB, "SELECT COUNT(*) FROM NormalisedFractions WHERE samp_id='S1' AND FloatRD=1.95")))
     End Sub
 
-    ''' <summary>Composites the proximate fractions of S1 and S2 over seam A through the menu, as J3 does.</summary>
+    ''' <summary>Composites the proximate fractions of S1 and S2 over seam A through the menu.</summary>
     Private Shared Function CompositeSeams() As List(Of String)
         OpenCoalDatabase(True)
         Return Answering(Sub()
@@ -434,7 +434,7 @@ Public Class CompositesToolsTests
     End Function
 
     <Fact>
-    Public Sub J3_CompositeProximateFractionsOverSeams()
+    Public Sub CompositeProximateFractionsOverSeams()
         Dim Messages = CompositeSeams()
         Assert.Equal("Select the intervals to composite over", Messages(0))
         ' S1 (1 m, RD 1.5) gives a cumulative yield of 55 at 1.5, S2 (2 m, RD 1.8) 30, weighted by metres times RD.
@@ -443,7 +443,7 @@ Public Class CompositesToolsTests
     End Sub
 
     <Fact>
-    Public Sub J4_CalculateWashProducts()
+    Public Sub CalculateWashProducts()
         CompositeSeams()
         ' As in a new session, where no job has filled the field names yet.
         Array.Clear(FieldNamesArray, 0, FieldNamesArray.Length)
@@ -455,7 +455,7 @@ Public Class CompositesToolsTests
                       Dialog.cboSpec1Field.Text = "FloatRD" : Dialog.txSpec1Value.Text = "1.5" : Dialog.txSpec2Value.Text = ""
                       Messages = Answering(Sub() Dialog.OK_Button.PerformClick())
                   End Sub)
-        ' Product 1 is seam A's cumulative float at 1.5 (J3's 37.35), product 3 the rest.
+        ' Product 1 is seam A's cumulative float at 1.5 (37.35, as CompositeSeams gives it), product 3 the rest.
         Assert.Equal({37.4, 62.6}, {CDbl(Run(DB, "SELECT `1_Yield` FROM WashProducts WHERE samp_id='A'")), CDbl(Run(DB, "SELECT `3_Yield` FROM WashProducts WHERE samp_id='A'"))})
         Assert.True(CLng(Run(DB, "SELECT COUNT(*) FROM PrimaryWashSinks")) > 0)
         Assert.DoesNotContain(Messages, Function(M) M.StartsWith("Error:"))
@@ -473,7 +473,7 @@ Public Class CompositesToolsTests
     End Function
 
     <Fact>
-    Public Sub K6_ReportFolderStructure()
+    Public Sub ReportFolderStructure()
         OpenStructuredDatabase()
         Dim Root = MakeFolder("vbt_comp_report", "P1/BH1/a.txt", "P1/BH1/b.txt", "P1/BH2/c.txt")
         Forms.DatabaseExplorer.FolderBrowserDialog1.SelectedPath = Root
@@ -486,7 +486,7 @@ Public Class CompositesToolsTests
     End Sub
 
     <Fact>
-    Public Sub K7_BackupFolder()
+    Public Sub BackupFolder()
         OpenStructuredDatabase()
         Dim Source = MakeFolder("vbt_comp_source", "a.txt", "Logs/b.txt")
         Dim Backup = MakeFolder("vbt_comp_backup")
@@ -505,7 +505,7 @@ Public Class CompositesToolsTests
     End Sub
 
     <Fact>
-    Public Sub J5_WashDatasheetAndGraphOfASample()
+    Public Sub WashDatasheetAndGraphOfASample()
         OpenCoalDatabase()
         Dim Messages = Answering(Sub()
                                      ClickNode("Projects", "P1", "Boreholes", "BH1", "Samples", "S1")
@@ -521,7 +521,7 @@ Public Class CompositesToolsTests
     End Sub
 
     <Fact>
-    Public Sub L1_AddProjectAndLabResultsDocuments()
+    Public Sub AddProjectAndLabResultsDocuments()
         OpenWithBH1(False)
         Dim Document = Path.Combine(Path.GetTempPath, "vbt_comp_report.txt")
         File.WriteAllText(Document, "lab report")

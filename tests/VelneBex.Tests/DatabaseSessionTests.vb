@@ -37,7 +37,7 @@ Public Class DatabaseSessionTests
                End Sub
     End Function
 
-    ''' <summary>A5 (MySQL): a new connection to an existing database writes the .DBdef and opens the explorer.</summary>
+    ''' <summary>MySQL: a new connection to an existing database writes the .DBdef and opens the explorer.</summary>
     <Fact>
     Public Sub WizardNewMySQLConnectionWritesTheSettingsFileAndOpensTheExplorer()
         OpenNewGenericDatabase()
@@ -59,7 +59,7 @@ Public Class DatabaseSessionTests
         Assert.Equal("vbt_wizard", Forms.DatabaseExplorer.TreeView.Nodes(0).Text)
     End Sub
 
-    ''' <summary>A5: an empty settings-file name gives its message and keeps the wizard on the Data Source tab.</summary>
+    ''' <summary>An empty settings-file name gives its message and keeps the wizard on the Data Source tab.</summary>
     <Fact>
     Public Sub WizardAsksForASettingsFileName()
         OpenTestDatabase("vbt_session")
@@ -74,7 +74,7 @@ Public Class DatabaseSessionTests
         Forms.DBConnectionWizard.Close()
     End Sub
 
-    ''' <summary>A5: a wrong password gives the failed-connection message.</summary>
+    ''' <summary>A wrong password gives the failed-connection message.</summary>
     <Fact>
     Public Sub WizardReportsAWrongPassword()
         OpenTestDatabase("vbt_session")
@@ -97,7 +97,7 @@ Public Class DatabaseSessionTests
                          End Sub)
     End Function
 
-    ''' <summary>A6: the explorer's Load on a new database creates the chosen structure and the tree shows it.</summary>
+    ''' <summary>The explorer's Load on a new database creates the chosen structure and the tree shows it.</summary>
     <Fact>
     Public Sub ExplorerLoadCreatesTheChosenStructureInANewDatabase()
         Dim Messages = OpenNewGenericDatabase()
@@ -111,7 +111,7 @@ Public Class DatabaseSessionTests
         Assert.Contains("AssayResults", TreeTables)
     End Sub
 
-    ''' <summary>A6 through the wizard: "Configure an empty database" with Coal wash and Logging codes creates the wash tables and the codes.</summary>
+    ''' <summary>Through the wizard: "Configure an empty database" with Coal wash and Logging codes creates the wash tables and the codes.</summary>
     <Fact>
     Public Sub WizardConfiguresAnEmptyDatabaseWithCoalWashAndLoggingCodes()
         OpenTestDatabase("vbt_session")
@@ -147,7 +147,7 @@ Public Class DatabaseSessionTests
         Next
     End Sub
 
-    ''' <summary>A1: Open from the list opens the explorer on it, and the list selects it next time.</summary>
+    ''' <summary>Open from the list opens the explorer on it, and the list selects it next time.</summary>
     <Fact>
     Public Sub OpenFromTheListOpensTheExplorerAndIsSelectedNextTime()
         OpenNewGenericDatabase()
@@ -165,7 +165,7 @@ Public Class DatabaseSessionTests
         Assert.Equal("vbt_session", SelectDatabase().lvDatabases.SelectedItems(0).Text)
     End Sub
 
-    ''' <summary>A8: the wizard's "Connect ... using a stored connection" opens the list, and opening from it opens the explorer.</summary>
+    ''' <summary>The wizard's "Connect ... using a stored connection" opens the list, and opening from it opens the explorer.</summary>
     <Fact>
     Public Sub WizardStoredConnectionOpensTheChosenDatabase()
         OpenNewGenericDatabase()
@@ -188,7 +188,7 @@ Public Class DatabaseSessionTests
         Assert.Equal("vbt_session", Forms.DatabaseExplorer.TreeView.Nodes(0).Text)
     End Sub
 
-    ''' <summary>A2: Remove From List deletes the settings file once the user says Yes.</summary>
+    ''' <summary>Remove From List deletes the settings file once the user says Yes.</summary>
     <Fact>
     Public Sub RemoveFromListDeletesTheSettingsFile()
         OpenTestDatabase("vbt_session")
@@ -202,7 +202,7 @@ Public Class DatabaseSessionTests
         Assert.DoesNotContain("vbt_session", List.lvDatabases.Items.Cast(Of ListViewItem).Select(Function(I) I.Text))
     End Sub
 
-    ''' <summary>A3: Sort Descending and Ascending order the list.</summary>
+    ''' <summary>Sort Descending and Ascending order the list.</summary>
     <Fact>
     Public Sub SortOrdersTheList()
         OpenTestDatabase("vbt_session")
@@ -216,7 +216,7 @@ Public Class DatabaseSessionTests
         File.Delete(VGFileFolder & "\vbt_a.DBdef")
     End Sub
 
-    ''' <summary>A9: Tools > Options saves to the .DBdef, and LoadGlobals reads it back.</summary>
+    ''' <summary>Tools > Options saves to the .DBdef, and LoadGlobals reads it back.</summary>
     <Fact>
     Public Sub OptionsSaveToTheSettingsFile()
         OpenNewGenericDatabase()
@@ -234,7 +234,7 @@ Public Class DatabaseSessionTests
         Assert.True(UseQueries)
     End Sub
 
-    ''' <summary>A12: Close Database closes the explorer and runs the SQL saved to run on closing.</summary>
+    ''' <summary>Close Database closes the explorer and runs the SQL saved to run on closing.</summary>
     <Fact>
     Public Sub CloseDatabaseClosesTheExplorerAndRunsTheClosingSQL()
         OpenNewGenericDatabase()
@@ -249,7 +249,7 @@ Public Class DatabaseSessionTests
         Assert.Equal(1L, Run("vbt_session", "SELECT COUNT(*) FROM information_schema.TABLES WHERE TABLE_SCHEMA='vbt_session' AND TABLE_NAME='ClosedMark'"))
     End Sub
 
-    ''' <summary>A13: Exit asks every window to close (the test cancels, so the run goes on).</summary>
+    ''' <summary>Exit asks every window to close (the test cancels, so the run goes on).</summary>
     <Fact>
     Public Sub ExitClosesTheApplication()
         OpenNewGenericDatabase()
@@ -265,7 +265,7 @@ Public Class DatabaseSessionTests
         Assert.Contains(CloseReason.ApplicationExitCall, Reasons)
     End Sub
 
-    ''' <summary>A14: Print Setup shows the print dialog.</summary>
+    ''' <summary>Print Setup shows the print dialog.</summary>
     <Fact>
     Public Sub PrintSetupShowsThePrintDialog()
         OpenNewGenericDatabase()
@@ -273,7 +273,7 @@ Public Class DatabaseSessionTests
         Assert.Equal(1, Messages.Count)
     End Sub
 
-    ''' <summary>A10: the licence request mails the form's details to the SMTP server named in the defaults file.</summary>
+    ''' <summary>The licence request mails the form's details to the SMTP server named in the defaults file.</summary>
     <Fact>
     Public Sub LicenceRequestSendsTheMail()
         Forms.frmVelneBex.Show()
@@ -322,7 +322,7 @@ Public Class DatabaseSessionTests
         Return Log.ToString
     End Function
 
-    ''' <summary>A5 (ODBC): a new connection through the test DSN (unixODBC, MariaDB driver) opens the explorer on it.</summary>
+    ''' <summary>ODBC: a new connection through the test DSN (unixODBC, MariaDB driver) opens the explorer on it.</summary>
     <Fact>
     Public Sub WizardNewODBCConnectionOpensTheExplorerOnTheDSN()
         OpenNewGenericDatabase()

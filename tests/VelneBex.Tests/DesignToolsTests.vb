@@ -84,19 +84,19 @@ Public Class DesignToolsTests
     End Function
 
     <Fact>
-    Public Sub D1_ToolsAddBoreholeInsertsTheCollarRow()
+    Public Sub ToolsAddBoreholeInsertsTheCollarRow()
         Answering(Sub() E.tsmiAddBorehole.PerformClick(), Typing("P1", "BH2", "120"))
         Assert.Equal(120.0, CDbl(Value("SELECT max_depth FROM collar WHERE project='P1' AND hole_id='BH2'")))
     End Sub
 
     <Fact>
-    Public Sub D1_AnEmptyBoreholeNameInsertsNothing()
+    Public Sub AnEmptyBoreholeNameInsertsNothing()
         Answering(Sub() E.AddBoreholeToolStripMenuItem.PerformClick(), Typing("P1", ""))
         Assert.Equal(1L, CLng(Value("SELECT COUNT(*) FROM collar")))
     End Sub
 
     <Fact>
-    Public Sub D2_ToolsRenameBoreholeRenamesItInEveryTable()
+    Public Sub ToolsRenameBoreholeRenamesItInEveryTable()
         RightClick("Projects", "P1", "Boreholes", "BH1")
         Answering(Sub() E.stmiRenameBorehole.PerformClick(), Typing("P2", "BH9"))
         Assert.Equal(1L, CLng(Value("SELECT COUNT(*) FROM collar WHERE project='P2' AND hole_id='BH9'")))
@@ -104,7 +104,7 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub D3_ToolsDeleteBoreholeDeletesItsRowsAfterABackup()
+    Public Sub ToolsDeleteBoreholeDeletesItsRowsAfterABackup()
         RightClick("Projects", "P1", "Boreholes", "BH1")
         Answering(Sub() E.tsmiDeleteBorehole.PerformClick(), Typing("OK"))
         Assert.Equal(0L, CLng(Value("SELECT COUNT(*) FROM collar")))
@@ -113,7 +113,7 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub D4_ValidateBoreholeRecordsTheOverlapFlagsTheNodeAndClearsItOnceMended()
+    Public Sub ValidateBoreholeRecordsTheOverlapFlagsTheNodeAndClearsItOnceMended()
         Dim Node = RightClick("Projects", "P1", "Boreholes", "BH1")
         Dim Errors = Function()
                          Answering(Sub() E.ValidateBoreholeToolStripMenuItem.PerformClick(), Typing("Validate"))
@@ -133,7 +133,7 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub D5_ValidateProjectListsTheErrorsInAGrid()
+    Public Sub ValidateProjectListsTheErrorsInAGrid()
         RightClick("Projects", "P1")
         E.ValidateProjectToolStripMenuItem.PerformClick()
         Forms.frmValidation.chkOverlaps.Checked = True
@@ -148,7 +148,7 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub D7_RenameProjectRenamesItInEveryTable()
+    Public Sub RenameProjectRenamesItInEveryTable()
         RightClick("Projects", "P1")
         Answering(Sub() E.RenameProjectToolStripMenuItem.PerformClick(), Typing("P7", "OK"))
         Dim Until = Now.AddSeconds(20)
@@ -160,7 +160,7 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub D8_DeleteProjectAfterThreeConfirmationsDeletesItsRows()
+    Public Sub DeleteProjectAfterThreeConfirmationsDeletesItsRows()
         RightClick("Projects", "P1")
         Answering(Sub() E.DeleteProjectToolStripMenuItem.PerformClick(), Typing("OK", "OK", "OK", "OK"))
         Assert.Equal(0L, CLng(Value("SELECT COUNT(*) FROM collar")))
@@ -168,13 +168,13 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub D17_RunSQLStatementRunsTheTypedSQL()
+    Public Sub RunSQLStatementRunsTheTypedSQL()
         Answering(Sub() E.RunSQLStatementToolStripMenuItem.PerformClick(), Typing("UPDATE collar SET max_depth=55"))
         Assert.Equal(55.0, CDbl(Value("SELECT max_depth FROM collar")))
     End Sub
 
     <Fact>
-    Public Sub D18_SavedSQLIsSavedAndRunsWhenTheDatabaseOpens()
+    Public Sub SavedSQLIsSavedAndRunsWhenTheDatabaseOpens()
         E.RunSavedSQLStatementToolStripMenuItem.PerformClick()
         Dim Saved = Forms.frmVelneBex.MdiChildren.OfType(Of frmSavedSQL).Single
         Saved.DataGridView1.Item(0, 0).Value = "Deepen"
@@ -195,7 +195,7 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub D18_RunNowRunsTheSQLOfItsRow()
+    Public Sub RunNowRunsTheSQLOfItsRow()
         E.RunSavedSQLStatementToolStripMenuItem.PerformClick()
         Dim Saved = Forms.frmVelneBex.MdiChildren.OfType(Of frmSavedSQL).Single
         Saved.DataGridView1.Item(3, 0).Value = "UPDATE collar SET max_depth=66"
@@ -209,7 +209,7 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub E1_NewTableFromTemplatesCreatesTheTables()
+    Public Sub NewTableFromTemplatesCreatesTheTables()
         Answering(Sub()
                       E.IntervalTableToolStripMenuItem.PerformClick()
                       E.DensityTableToolStripMenuItem.PerformClick()
@@ -222,7 +222,7 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub E2_DeleteTableBacksItUpAndDropsIt()
+    Public Sub DeleteTableBacksItUpAndDropsIt()
         Answering(Sub() E.DeleteTableToolStripMenuItem.PerformClick(), Typing("Geology", "OK"))
         Assert.Equal(0L, CLng(Value("SELECT COUNT(*) FROM information_schema.TABLES WHERE TABLE_SCHEMA='vbt_design' AND TABLE_NAME='Geology'")))
         Assert.True(File.Exists(VGBackupsFolder & "/Geology Deleted " & Format(Now, "dd-MMMM-yyyy") & ".csv"))
@@ -239,7 +239,7 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub E3_RenameTableAndField()
+    Public Sub RenameTableAndField()
         Dim Shown = Answering(Sub()
                                   E.RenameTableToolStripMenuItem.PerformClick()
                                   E.RenameFieldToolStripMenuItem.PerformClick()
@@ -249,13 +249,13 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub E4_AddFieldAddsTheColumn()
+    Public Sub AddFieldAddsTheColumn()
         Answering(Sub() E.AddFieldToTableToolStripMenuItem.PerformClick(), Typing("Geology|Colour|VARCHAR"))
         Assert.Equal("varchar(255)", Value("SELECT COLUMN_TYPE FROM information_schema.COLUMNS WHERE TABLE_SCHEMA='vbt_design' AND TABLE_NAME='Geology' AND COLUMN_NAME='Colour'"))
     End Sub
 
     <Fact>
-    Public Sub E5_DeleteFieldDropsTheColumn()
+    Public Sub DeleteFieldDropsTheColumn()
         Dim Backup = VGBackupsFolder & "/Geology Deleted " & Format(Now, "dd-MMMM-yyyy") & ".csv"
         File.Delete(Backup)
         Answering(Sub() E.DeleteFieldFromTableToolStripMenuItem.PerformClick(), Typing("Geology|modifiedby", "Yes", "OK"))
@@ -264,7 +264,7 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub E8_AddProjectFieldGivesEveryRowTheProject()
+    Public Sub AddProjectFieldGivesEveryRowTheProject()
         Answering(Sub()
                       ExecuteSQL("CREATE TABLE Photos (hole_id varchar(20))")
                       ExecuteSQL("INSERT INTO Photos VALUES ('BH1')")
@@ -274,7 +274,7 @@ Public Class DesignToolsTests
         Assert.Equal("P5", Value("SELECT Project FROM Photos"))
     End Sub
     <Fact>
-    Public Sub E6_AddTrackingFieldsAddsDateModifiedAndModifiedBy()
+    Public Sub AddTrackingFieldsAddsDateModifiedAndModifiedBy()
         Answering(Sub()
                       ExecuteSQL("CREATE TABLE Photos (hole_id varchar(20))")
                       RefreshSchemas(False)
@@ -284,7 +284,7 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub E7_AddDefaultRockCodesFillsLoggingCodes()
+    Public Sub AddDefaultRockCodesFillsLoggingCodes()
         Answering(Sub()
                       CreateLoggingCodesTable()
                       E.AddDefaultRockCodesToolStripMenuItem.PerformClick()
@@ -293,7 +293,7 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub E10_InitialiseSchedulingCreatesTheScheduleTables()
+    Public Sub InitialiseSchedulingCreatesTheScheduleTables()
         Dim Shown = Answering(Sub() E.InitialiseToolStripMenuItem.PerformClick())
         Assert.Equal(3L, CLng(Value("SELECT COUNT(*) FROM information_schema.TABLES WHERE TABLE_SCHEMA='vbt_design' AND TABLE_NAME IN ('schedShutDowns','schedTargetPriority','schedRigs')")))
         Assert.DoesNotContain(Shown, Function(S) S.StartsWith("Error"))
@@ -326,7 +326,7 @@ Public Class DesignToolsTests
     End Function
 
     <Fact>
-    Public Sub D9_CreateProjectsFromFieldMovesEachBoreholeToItsValue()
+    Public Sub CreateProjectsFromFieldMovesEachBoreholeToItsValue()
         Answering(Sub()
                       ExecuteSQL("ALTER TABLE collar ADD area varchar(20)")
                       ExecuteSQL("UPDATE collar SET area='North'")
@@ -344,21 +344,21 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub D10_UpdateMaxDepthRaisesItToTheDeepestInterval()
+    Public Sub UpdateMaxDepthRaisesItToTheDeepestInterval()
         Run(DB, "UPDATE collar SET max_depth=4")
         Answering(Sub() E.UpdateMaxDepthFieldToolStripMenuItem.PerformClick(), Replying("P1", "=Yes", "=No", "=OK"))
         Assert.Equal(10.0, CDbl(Value("SELECT max_depth FROM collar")))
     End Sub
 
     <Fact>
-    Public Sub D10_NoAnswerToTheDepthLeavesIt()
+    Public Sub NoAnswerToTheDepthLeavesIt()
         Run(DB, "UPDATE collar SET max_depth=4")
         Answering(Sub() E.UpdateMaxDepthFieldToolStripMenuItem.PerformClick(), Replying("P1", "=No"))
         Assert.Equal(4.0, CDbl(Value("SELECT max_depth FROM collar")))
     End Sub
 
     <Fact>
-    Public Sub D13_FindSampleOpensAGridOfTheTableHoldingIt()
+    Public Sub FindSampleOpensAGridOfTheTableHoldingIt()
         Answering(Sub()
                       ExecuteSQL("ALTER TABLE Geology ADD samp_id varchar(20)")
                       ExecuteSQL("UPDATE Geology SET samp_id='S1' WHERE depth_from=0")
@@ -371,7 +371,7 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub D14_ListUniqueEntriesCountsEachValue()
+    Public Sub ListUniqueEntriesCountsEachValue()
         Answering(Sub() E.ListUniqueEntriesInAFieldToolStripMenuItem.PerformClick(),
                   Sub(Window)
                       With CType(Window, frmSelectTable)
@@ -383,14 +383,14 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub D15_ListMissingEntriesListsBoreholesWithoutRows()
+    Public Sub ListMissingEntriesListsBoreholesWithoutRows()
         Run(DB, "INSERT INTO collar (project, hole_id) VALUES ('P1','BH2')")
         Answering(Sub() E.ListMissingEntriesInATableToolStripMenuItem.PerformClick(), Typing("Geology"))
         Assert.Equal({"P1|BH2"}, GridRows())
     End Sub
 
     <Fact>
-    Public Sub D16_MultiFindAndReplaceReplacesEachListedValue()
+    Public Sub MultiFindAndReplaceReplacesEachListedValue()
         Answering(Sub() E.FindAndReplaceEntriesInATableToolStripMenuItem.PerformClick(),
                   Sub(Window)
                       Dim F = CType(Window, MultiFindAndReplace)
@@ -402,7 +402,7 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub D16_NoTableOrFieldAsksForThem()
+    Public Sub NoTableOrFieldAsksForThem()
         Dim Shown As New List(Of String)
         Answering(Sub() E.FindAndReplaceEntriesInATableToolStripMenuItem.PerformClick(),
                   Sub(Window) Shown.AddRange(Answering(Sub() CType(Window, MultiFindAndReplace).OK_Button.PerformClick())))
@@ -410,7 +410,7 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub D20_RecordCountReportCountsEachTablesRows()
+    Public Sub RecordCountReportCountsEachTablesRows()
         Answering(Sub() E.DataReToolStripMenuItem.PerformClick(), Replying("P1"))
         Dim Lines = File.ReadAllLines("P1 Validation.csv")
         File.Delete("P1 Validation.csv")
@@ -419,14 +419,14 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub D21_DrillingSummaryGivesTheBoreholesAndMetres()
+    Public Sub DrillingSummaryGivesTheBoreholesAndMetres()
         RightClick("Projects", "P1")
         Dim Shown = Answering(Sub() E.ProjectDataSummaryToolStripMenuItem.PerformClick())
         Assert.Contains("P1: P1 contains 1 boreholes with a total meterage of 10m.", Shown)
     End Sub
 
     <Fact>
-    Public Sub D11_ConcatenateFieldsWritesEachRowsValues()
+    Public Sub ConcatenateFieldsWritesEachRowsValues()
         Run(DB, "ALTER TABLE Geology ADD lith varchar(10)")
         Run(DB, "UPDATE Geology SET lith='SST'")
         Answering(Sub()
@@ -442,7 +442,7 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub D12_InsertBlankSamplesFillsTheGapsToTheMaxDepth()
+    Public Sub InsertBlankSamplesFillsTheGapsToTheMaxDepth()
         Run(DB, "ALTER TABLE Geology ADD samp_id varchar(20)")
         Run(DB, "UPDATE Geology SET depth_from=8 WHERE depth_from=5")
         Run(DB, "UPDATE collar SET max_depth=12")
@@ -459,7 +459,7 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub D19_RepairIndexesAndKeysGivesAnIntervalTableItsKeyAndIndexes()
+    Public Sub RepairIndexesAndKeysGivesAnIntervalTableItsKeyAndIndexes()
         Run(DB, "CREATE TABLE Lith (project varchar(100) NOT NULL, hole_id varchar(100) NOT NULL, depth_from double NOT NULL, depth_to double)")
         Answering(Sub()
                       RefreshSchemas(False)
@@ -470,7 +470,7 @@ Public Class DesignToolsTests
     End Sub
 
     <Fact>
-    Public Sub E9_LoggingCodesEditorOpensTheCodesForEditing()
+    Public Sub LoggingCodesEditorOpensTheCodesForEditing()
         Answering(Sub()
                       CreateLoggingCodesTable()
                       ExecuteSQL("INSERT INTO LoggingCodes (Type, Code, Description) VALUES ('Rock','SST','Sandstone')")

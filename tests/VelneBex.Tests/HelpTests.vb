@@ -13,7 +13,7 @@ Public Class HelpTests
     End Function
 
     <Fact>
-    Public Sub M_HelpWindowShowsTheTopicPageAndTheMessageLog()
+    Public Sub HelpWindowShowsTheTopicPageAndTheMessageLog()
         Forms.frmVelneBex.Show()
         File.Delete(Helpfolder() & "VelneBex.html")
         Dim Messages = Answering(Sub()

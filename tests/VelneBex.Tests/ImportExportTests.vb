@@ -44,7 +44,7 @@ Public Class ImportExportTests
     End Function
 
     <Fact>
-    Public Sub F1_ImportCsvAddsMissingField()
+    Public Sub ImportCsvAddsMissingField()
         NewDatabase()
         Dim Shown = ImportIntoLith(ReadXLSintoArray(Path.Combine(DataFolder, "lith.csv"), False),
                                    Sub(Window)
@@ -61,7 +61,7 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
-    Public Sub F1_ColumnMappedByItsHeader()
+    Public Sub ColumnMappedByItsHeader()
         NewDatabase()
         Dim Shown = ImportIntoLith(ReadXLSintoArray(Path.Combine(DataFolder, "lith.csv"), False), Sub(Window) If Window Is Forms.FieldSelectorCombo Then Forms.FieldSelectorCombo.cboField.SelectedItem = "Ignore", 4)
         Assert.Equal({"Form4", "Import: Successful Import!"}, Shown)
@@ -69,7 +69,7 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
-    Public Sub F1_ColumnRefusedIsIgnored()
+    Public Sub ColumnRefusedIsIgnored()
         NewDatabase()
         Dim Shown = ImportIntoLith(ReadXLSintoArray(Path.Combine(DataFolder, "lith.csv"), False), Sub(Window) If Window.Text = "Data Import" Then Window.DialogResult = DialogResult.No)
         Assert.Contains("Import: Successful Import!", Shown)
@@ -80,7 +80,7 @@ Public Class ImportExportTests
     <Theory>
     <InlineData("xlsx")>
     <InlineData("xls")>
-    Public Sub F1_ReadsTheSheetPicked(Extension As String)
+    Public Sub ReadsTheSheetPicked(Extension As String)
         NewDatabase()
         Dim Book As IWorkbook = If(Extension = "xls", CType(New NPOI.HSSF.UserModel.HSSFWorkbook, IWorkbook), New NPOI.XSSF.UserModel.XSSFWorkbook)
         Book.CreateSheet("Other").CreateRow(0).CreateCell(0).SetCellValue("x")
@@ -107,7 +107,7 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
-    Public Sub G1_ExportTableToCsvXlsAndXlsx()
+    Public Sub ExportTableToCsvXlsAndXlsx()
         NewDatabase()
         Run(Db, "INSERT INTO lith (Project, hole_id, depth_from, depth_to, rock) VALUES ('P1', 'BH1', 0, 1.5, 'Sand'), ('P2', 'BH9', 0, 2, 'Clay')")
         For Each Extension In {"csv", "xls", "xlsx"}
@@ -138,7 +138,7 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
-    Public Sub G2_ExportProjectTablesToFolder()
+    Public Sub ExportProjectTablesToFolder()
         NewDatabase()
         Run(Db, "INSERT INTO lith (Project, hole_id, depth_from, depth_to, rock) VALUES ('P1', 'BH1', 0, 1.5, 'Sand'), ('P2', 'BH9', 0, 2, 'Clay'), ('P1', 'BH2', 0, 1, 'Sand, fine')")
         Run(Db, "INSERT INTO collar (project, hole_id) VALUES ('P2', 'BH9')")
@@ -161,7 +161,7 @@ Public Class ImportExportTests
         Next
     End Sub
 
-    ''' <summary>G3 as the menu handler's frmBXFExport does it, for the collar, survey and lith tables of P1/BH1, after adding the lith Rows.</summary>
+    ''' <summary>Exports BH1 to a .BXF file as the menu handler's frmBXFExport does it, for the collar, survey and lith tables of P1/BH1, after adding the lith Rows.</summary>
     Private Shared Function ExportBH1(FileName As String, Optional Rows As String = "('P1', 'BH1', 0, 1.5, 'Sand')") As List(Of String)
         Run(Db, "INSERT INTO lith (Project, hole_id, depth_from, depth_to, rock) VALUES " & Rows)
         Return Answering(Sub()
@@ -179,7 +179,7 @@ Public Class ImportExportTests
     End Function
 
     <Fact>
-    Public Sub G3_ExportBoreholeToBxf()
+    Public Sub ExportBoreholeToBxf()
         NewDatabase()
         Dim FileName = Path.Combine(Work, "BH1.bxf")
         Assert.Contains("Export Borehole To a File: Successfully exported borehole BH1 To " & FileName, ExportBH1(FileName, "('P1', 'BH1', 0, 1.5, 'Sand'), ('P1', 'BH1', 1.5, 2, 'Grit 5""')"))
@@ -191,7 +191,7 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
-    Public Sub F2_ImportBoreholeFromBxfReplacesTable()
+    Public Sub ImportBoreholeFromBxfReplacesTable()
         NewDatabase()
         Dim FileName = Path.Combine(Work, "BH1.bxf")
         Run(Db, "INSERT INTO survey (project, hole_id, depth, azimuth, dip) VALUES ('P1', 'BH1', 0, 90, -90)")
@@ -221,7 +221,7 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
-    Public Sub F2_MergeIntoAnIntervalTableReplacesTheIntervalsTheFileCovers()
+    Public Sub MergeIntoAnIntervalTableReplacesTheIntervalsTheFileCovers()
         NewDatabase()
         Dim FileName = Path.Combine(Work, "BH1.bxf")
         Run(Db, "ALTER TABLE lith ADD PRIMARY KEY (Project, hole_id, depth_from)")
@@ -246,7 +246,7 @@ Public Class ImportExportTests
     End Function
 
     <Fact>
-    Public Sub F2_MergeInsideOneIntervalSplitsIt()
+    Public Sub MergeInsideOneIntervalSplitsIt()
         NewDatabase()
         Dim FileName = Path.Combine(Work, "BH1.bxf")
         ExportBH1(FileName, "('P1', 'BH1', 40, 50, 'Sand'), ('P1', 'BH1', 50, 60, 'Clay')")
@@ -259,7 +259,7 @@ Public Class ImportExportTests
     <Theory>
     <InlineData("Merge")>
     <InlineData("Replace")>
-    Public Sub F2_DatesComeBackAsTheyWere(Action As String)
+    Public Sub DatesComeBackAsTheyWere(Action As String)
         NewDatabase()
         Dim FileName = Path.Combine(Work, "BH1.bxf")
         Run(Db, "ALTER TABLE lith MODIFY datemodified DATE")
@@ -277,7 +277,7 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
-    Public Sub F2_TwoFilesPickedAtOnceAreBothImported()
+    Public Sub TwoFilesPickedAtOnceAreBothImported()
         NewDatabase()
         Dim FileName = Path.Combine(Work, "BH1.bxf")
         ExportBH1(FileName)
@@ -304,7 +304,7 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
-    Public Sub G5_DesurveyAndExportIntervalTable()
+    Public Sub DesurveyAndExportIntervalTable()
         NewDatabase()
         Run(Db, "INSERT INTO lith (Project, hole_id, depth_from, depth_to, rock) VALUES ('P1', 'BH1', 0, 2, 'Sand'), ('P1', 'BH1', 2, 4, 'Clay')")
         Run(Db, "INSERT INTO survey (project, hole_id, depth, azimuth, dip) VALUES ('P1', 'BH1', 0, 90, -90), ('P1', 'BH1', 10, 90, -90)")
@@ -339,7 +339,7 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
-    Public Sub F4_CorePhotoSavedAndReadBack()
+    Public Sub CorePhotoSavedAndReadBack()
         NewDatabase()
         Dim Photo = Path.Combine(Work, "core.jpg")
         Using Picture As New Bitmap(40, 20), Stream As New FileStream(Photo, FileMode.Create)
@@ -399,7 +399,7 @@ Public Class ImportExportTests
     <Theory>
     <InlineData("csv")>
     <InlineData("xlsx")>
-    Public Sub F3_AssayResultsImport(Extension As String)
+    Public Sub AssayResultsImport(Extension As String)
         NewDatabase()
         Run(Db, "INSERT INTO Samples (Project, hole_id, depth_from, depth_to, samp_id) VALUES ('P1', 'BH1', 0, 1, 'S001'), ('P1', 'BH1', 1, 2, 'S002')")
         Dim FileName = Path.Combine(DataFolder, "lab.csv")
@@ -434,7 +434,7 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
-    Public Sub F3_LabFileWithNoHeaderRow()
+    Public Sub LabFileWithNoHeaderRow()
         NewDatabase()
         Dim Shown = ImportLabFile("lab_noheader.csv", New List(Of Tuple(Of String, Integer()())) From {Tuple.Create("btnSampleNumbers", {({0, 0}), ({0, 1})})})
         Assert.Contains("VelneBex: Select the header fields", Shown)
@@ -442,7 +442,7 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
-    Public Sub F3_ReimportOverwritesExistingResults()
+    Public Sub ReimportOverwritesExistingResults()
         NewDatabase()
         Run(Db, "INSERT INTO Samples (Project, hole_id, depth_from, depth_to, samp_id) VALUES ('P1', 'BH1', 0, 1, 'S001')")
         Dim Marks = New List(Of Tuple(Of String, Integer()())) From {Tuple.Create("btnSampleNumbers", {({0, 1})}), Tuple.Create("btnResultColumns", {({1, 0})})}
@@ -454,7 +454,7 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
-    Public Sub F1_ImportLasLog()
+    Public Sub ImportLasLog()
         NewDatabase()
         Run(Db, "CREATE TABLE gamma (Project varchar(100), hole_id varchar(100), DEPT double, GR double, datemodified datetime, modifiedby varchar(100))")
         RefreshSchemas(False)
@@ -482,7 +482,7 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
-    Public Sub F5_CoreTrayImagesSaved()
+    Public Sub CoreTrayImagesSaved()
         NewDatabase()
         Dim Photo = Path.Combine(DataFolder, "tray.jpg")
         Dim Tray As frmProcessCoreTray = Nothing
@@ -543,7 +543,7 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
-    Public Sub G4_ExportOneBoreholeTableToBxf()
+    Public Sub ExportOneBoreholeTableToBxf()
         NewDatabase()
         Run(Db, "INSERT INTO lith (Project, hole_id, depth_from, depth_to, rock) VALUES ('P1', 'BH1', 0, 1.5, 'Sand')")
         CurrentBorehole = "BH1"
