@@ -324,7 +324,7 @@ Partial Module DatabaseFunctions
             sql = "SELECT " & fPar(ObjectFieldName) & " FROM " & fPar(ObjectTablename) & " WHERE " & fPar(ProjectFieldName) & " = '" & Replace(Project, "'", "''") & "' AND " & fPar(BoreholeFieldName) & " = '" & Replace(Borehole, "'", "''") & "' "
             ' A negative depthfrom drops the depth filter and matches any depth for the borehole.
             If depthfrom >= 0 Then
-                sql = sql & " AND " & fPar(DepthFromFieldName) & " = " & depthfrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
+                sql = sql & " AND " & fPar(DepthFromFieldName) & " = " & InvariantText(depthfrom) & " "
             End If
             Debug.Print(sql)
             Dim mydb As New MyDBConnection

@@ -19,14 +19,14 @@ Partial Module DatabaseFunctions
             BoreholeName = Replace(BoreholeName, "'", "''")
 
             Dim Sqlstring As String = "DELETE * FROM " & fPar(TableName) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "' AND "
-            Sqlstring = Sqlstring & fPar(DepthFromFieldName) & ">=" & DepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & fPar(DepthToFieldName) & "<=" & DepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ";"
+            Sqlstring = Sqlstring & fPar(DepthFromFieldName) & ">=" & InvariantText(DepthFrom) & " AND " & fPar(DepthToFieldName) & "<=" & InvariantText(DepthTo) & ";"
             If CurrentDBType <> "MSAccess" Then Sqlstring = Replace(Sqlstring, "DELETE * FROM", "DELETE FROM")
             Debug.Print(Sqlstring)
             ExecuteSQL(Sqlstring, False, False, Nothing, Nothing)
 
             'then for records where deletion interval is internal but intersects an existing interval
             Sqlstring = "SELECT " & fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & " FROM " & fPar( _
-                TableName) & " WHERE " & fPar(DepthFromFieldName) & "<" & DepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & fPar(DepthToFieldName) & ">" & DepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                TableName) & " WHERE " & fPar(DepthFromFieldName) & "<" & InvariantText(DepthFrom) & " AND " & fPar(DepthToFieldName) & ">" & InvariantText(DepthTo)
             Sqlstring = Sqlstring & " AND " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & _
                ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "';"
             Debug.Print(Sqlstring)
@@ -50,16 +50,16 @@ Partial Module DatabaseFunctions
                 If (cDepthFrom <> -1) And (cDepthTo <> -1) And SplitRecords Then
                     'split recort into 2
                     Dim NewTableName As String = "VGBTemp" & Int(Rnd() * 1000)
-                    Sqlstring = "UPDATE " & fPar(TableName) & " Set " & fPar(DepthToFieldName) & " = " & DepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "' AND "
-                    Sqlstring = Sqlstring & fPar(DepthFromFieldName) & "=" & cDepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & fPar(DepthToFieldName) & "=" & cDepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ";"
+                    Sqlstring = "UPDATE " & fPar(TableName) & " Set " & fPar(DepthToFieldName) & " = " & InvariantText(DepthFrom) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "' AND "
+                    Sqlstring = Sqlstring & fPar(DepthFromFieldName) & "=" & InvariantText(cDepthFrom) & " AND " & fPar(DepthToFieldName) & "=" & InvariantText(cDepthTo) & ";"
                     Debug.Print(Sqlstring)
                     ExecuteSQL(Sqlstring, False, False, Nothing, Nothing)
                     Sqlstring = "SELECT * INTO " & fPar(NewTableName) & " FROM " & fPar(TableName) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "' AND "
-                    Sqlstring = Sqlstring & fPar(DepthFromFieldName) & "=" & cDepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & fPar(DepthToFieldName) & "=" & DepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & ";"
+                    Sqlstring = Sqlstring & fPar(DepthFromFieldName) & "=" & InvariantText(cDepthFrom) & " AND " & fPar(DepthToFieldName) & "=" & InvariantText(DepthFrom) & ";"
                     If CurrentDBType = "MySQL" Then Sqlstring = Replace(Sqlstring, "SELECT * INTO " & fPar(NewTableName) & " FROM", "CREATE TABLE " & fPar(NewTableName) & " SELECT * FROM")
                     Debug.Print(Sqlstring)
                     ExecuteSQL(Sqlstring, False, False, Nothing, Nothing)
-                    Sqlstring = "UPDATE " & fPar(NewTableName) & " SET " & fPar(DepthFromFieldName) & " = " & DepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & fPar(DepthToFieldName) & " = " & cDepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                    Sqlstring = "UPDATE " & fPar(NewTableName) & " SET " & fPar(DepthFromFieldName) & " = " & InvariantText(DepthTo) & "," & fPar(DepthToFieldName) & " = " & InvariantText(cDepthTo)
                     Debug.Print(Sqlstring)
                     ExecuteSQL(Sqlstring, False, False, Nothing, Nothing)
 
@@ -73,7 +73,7 @@ Partial Module DatabaseFunctions
                     cDepthTo = -1
                     'for  records with a deletion interval top that falls withing a record and the base of the deletion falls below the base of the record
                     Sqlstring = "Select " & fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & " FROM " & fPar( _
-                        TableName) & " WHERE " & fPar(DepthFromFieldName) & "<" & DepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " And " & fPar(DepthToFieldName) & ">" & DepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                        TableName) & " WHERE " & fPar(DepthFromFieldName) & "<" & InvariantText(DepthFrom) & " And " & fPar(DepthToFieldName) & ">" & InvariantText(DepthFrom)
                     Sqlstring = Sqlstring & " And " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & _
                        ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "';"
                     Debug.Print(Sqlstring)
@@ -90,14 +90,14 @@ Partial Module DatabaseFunctions
                         cDepthTo = myDataReader_A(1)
                     End While
                     myDataReader_A.Close()
-                    Sqlstring = "UPDATE " & fPar(TableName) & " Set " & fPar(DepthToFieldName) & " = " & DepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "' AND "
-                    Sqlstring = Sqlstring & fPar(DepthFromFieldName) & "=" & cDepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & fPar(DepthToFieldName) & "=" & cDepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ";"
+                    Sqlstring = "UPDATE " & fPar(TableName) & " Set " & fPar(DepthToFieldName) & " = " & InvariantText(DepthFrom) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "' AND "
+                    Sqlstring = Sqlstring & fPar(DepthFromFieldName) & "=" & InvariantText(cDepthFrom) & " AND " & fPar(DepthToFieldName) & "=" & InvariantText(cDepthTo) & ";"
                     Debug.Print(Sqlstring)
                     ExecuteSQL(Sqlstring, False, False, Nothing, Nothing)
 
                     'for records who are partially overlapped by an not fully spanned by a deletion interval top
                     Sqlstring = "SELECT " & fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & " FROM " & fPar( _
-                     TableName) & " WHERE " & fPar(DepthFromFieldName) & "<" & DepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & fPar(DepthToFieldName) & ">" & DepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                     TableName) & " WHERE " & fPar(DepthFromFieldName) & "<" & InvariantText(DepthTo) & " AND " & fPar(DepthToFieldName) & ">" & InvariantText(DepthTo)
                     Sqlstring = Sqlstring & " AND " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & _
                        ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "';"
 
@@ -117,8 +117,8 @@ Partial Module DatabaseFunctions
                     End While
                     myDataReader_B.Close()
 
-                    Sqlstring = "UPDATE " & fPar(TableName) & " SET " & fPar(DepthFromFieldName) & " = " & DepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "' AND "
-                    Sqlstring = Sqlstring & fPar(DepthFromFieldName) & "=" & cDepthFrom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & fPar(DepthToFieldName) & "=" & cDepthTo.ToString(System.Globalization.CultureInfo.InvariantCulture) & ";"
+                    Sqlstring = "UPDATE " & fPar(TableName) & " SET " & fPar(DepthFromFieldName) & " = " & InvariantText(DepthTo) & " WHERE " & fPar(TableName) & "." & fPar(ProjectFieldName) & "='" & ProjectName & "' AND " & fPar(TableName) & "." & fPar(BoreholeFieldName) & "='" & BoreholeName & "' AND "
+                    Sqlstring = Sqlstring & fPar(DepthFromFieldName) & "=" & InvariantText(cDepthFrom) & " AND " & fPar(DepthToFieldName) & "=" & InvariantText(cDepthTo) & ";"
                     Debug.Print(Sqlstring)
                     ExecuteSQL(Sqlstring, False, False, Nothing, Nothing)
 

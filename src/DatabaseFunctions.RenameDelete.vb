@@ -420,7 +420,7 @@ Partial Module DatabaseFunctions
             Dim Q As String
             Q = "DELETE FROM " & fPar(TableName) & " WHERE " & fPar(TableName) & "." & fPar(Globals.ProjectFieldName) & "='" & EscapeSQLValue(ProjectName) & "' AND "
             Q = Q & fPar(TableName) & "." & fPar(Globals.BoreholeFieldName) & "='" & EscapeSQLValue(BoreholeName) & "' AND "
-            Q = Q & fPar(Globals.PointDepthFieldName) & "=" & PointDepth.ToString(System.Globalization.CultureInfo.InvariantCulture) & ";"
+            Q = Q & fPar(Globals.PointDepthFieldName) & "=" & InvariantText(PointDepth) & ";"
 
             Debug.Print(Q)
             ExecuteSQL(Q, False, False, Nothing, Nothing)

@@ -251,7 +251,7 @@ Partial Module DatabaseFunctions
                             If temp = vbYes Then
                                 ' Quotes in names are doubled so they stay inside the SQL string
                                 ' literals.
-                                CmdUpdate = "UPDATE " & fPar(BoreholeTableName) & " SET " & MaxDepthFieldName & " = " & MaxDepthintables.ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE " & fPar(BoreholeFieldName) & " = '" & Replace(Reader(0).ToString, "'", "''") & "' AND " & fPar(ProjectFieldName) & " = '" & Replace(Reader(1).ToString, "'", "''") & "';"
+                                CmdUpdate = "UPDATE " & fPar(BoreholeTableName) & " SET " & MaxDepthFieldName & " = " & InvariantText(MaxDepthintables) & " WHERE " & fPar(BoreholeFieldName) & " = '" & Replace(Reader(0).ToString, "'", "''") & "' AND " & fPar(ProjectFieldName) & " = '" & Replace(Reader(1).ToString, "'", "''") & "';"
                                 ExecuteSQL(CmdUpdate, True, True, Nothing, Nothing)
                             End If
 
