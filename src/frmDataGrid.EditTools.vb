@@ -188,16 +188,17 @@ Partial Public Class frmDataGrid
         RangeEndDepth = Nothing
         RangeStep = Nothing
         DepthRangeDialog.ShowDialog()
-        ' RangeStartDepth, RangeEndDepth and RangeStep are cleared before the dialog so values from an earlier run are not
-        ' reused.
+        ' RangeStartDepth, RangeEndDepth and RangeStep are cleared before the dialog so values
+        ' from an earlier run are not reused.
         If DepthRangeDialog.DialogResult = Windows.Forms.DialogResult.OK Then
             Try
                 Dim iDep As Double, strSQL As String, EndDep As Double, StartDep As Double
                 StartDep = RangeStartDepth
                 EndDep = (RangeEndDepth - RangeStep)
                 ' Each pass inserts one interval from iDep to iDep plus RangeStep. The loop stops at
-                ' RangeEndDepth minus RangeStep, so the last interval ends at RangeEndDepth. For example, RangeStartDepth = 0, RangeEndDepth
-                ' = 10 and RangeStep = 2 give five rows: 0-2, 2-4, 4-6, 6-8 and 8-10.
+                ' RangeEndDepth minus RangeStep, so the last interval ends at RangeEndDepth. For
+                ' example, RangeStartDepth = 0, RangeEndDepth = 10 and RangeStep = 2 give five rows:
+                ' 0-2, 2-4, 4-6, 6-8 and 8-10.
                 For iDep = StartDep To EndDep + RangeStep / 1000 Step RangeStep
                     strSQL = "INSERT INTO " & Me.TableName & " (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & "," & fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & ") "
                     ' Single quotes in the project and borehole names are doubled so they stay
