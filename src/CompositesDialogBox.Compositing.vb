@@ -102,8 +102,8 @@ Partial Public Class CompositesDialogBox
 
             'ask if existing data in destination table is to be overwritten
             If CheckifTableHasRows(CompositeResultsTable) Then
-                ' Result is read again in the undilute branch to decide whether to clear each
-                ' borehole's rows. The other branches clear a borehole's rows whatever the answer.
+                ' Result is read again in each branch to decide whether to clear each borehole's
+                ' rows, so after No the earlier rows stay.
                 Result = MsgBox("Delete the contents of the destinations table?", MsgBoxStyle.YesNo, "Overwrite Existing Compositing Results")
                 If Result = MsgBoxResult.No Then ' User chose No.
                 End If
@@ -129,7 +129,7 @@ Partial Public Class CompositesDialogBox
                 QueryString = QueryString & " WHERE " & fPar(BoreholeTableName) & "." & fPar(ProjectFieldName) & " = '" & Replace(cboProject.Text, "'", "''") & "' "
             End If
             If Not cboBorehole.Text = "*" And Not cboBorehole.Text = "" Then
-                QueryString = QueryString & " AND " & fPar(BoreholeTableName) & "." & fPar(BoreholeFieldName) & " = '" & Replace(cboBorehole.Text, "'", "''") & "' "
+                QueryString = QueryString & If(cboProject.Text = "*", " WHERE ", " AND ") & fPar(BoreholeTableName) & "." & fPar(BoreholeFieldName) & " = '" & Replace(cboBorehole.Text, "'", "''") & "' "
             End If
 
             'get records
@@ -241,7 +241,7 @@ Partial Public Class CompositesDialogBox
 
                                 ' Runs only when the input table has rows for this borehole;
                                 ' otherwise its earlier results stay.
-                                DeleteBoreholeDataFromTable(myReader(0), myReader(1), cboDestTable.Text, True, False)
+                                If Result <> MsgBoxResult.No Then DeleteBoreholeDataFromTable(myReader(0), myReader(1), cboDestTable.Text, True, False)
 
                                 'loop through pseudo
                                 For q = 1 To Composite.count
@@ -268,7 +268,7 @@ Partial Public Class CompositesDialogBox
                                 Next
 
                                 'composite sampgrades with description
-                                DeleteBoreholeDataFromTable(myReader(0), myReader(1), cboDesigResultsTable.Text, False, False)
+                                If Result <> MsgBoxResult.No Then DeleteBoreholeDataFromTable(myReader(0), myReader(1), cboDesigResultsTable.Text, False, False)
                                 SampleAmounts.LoadUGChannel(CurrentConnectionString, cboDesigTablename.Text, cboDesigFieldname.Text, cboDesigCompositeTable.Text, ClassNames, cboDesigResultsTable.Text, ProjectName, BoreholeName)
                             Case "Composite Intervals"
                                 Dim GetIntervals As String
@@ -343,7 +343,7 @@ Partial Public Class CompositesDialogBox
                                     End If
                                     ' Reached only when both samples and intervals exist, so a
                                     ' borehole that lacks either keeps its earlier results.
-                                    DeleteBoreholeDataFromTable(myReader(0), myReader(1), cboResultsIntervalTableName.Text, False, False)
+                                    If Result <> MsgBoxResult.No Then DeleteBoreholeDataFromTable(myReader(0), myReader(1), cboResultsIntervalTableName.Text, False, False)
                                     While IntervalReader.Read = True
 
                                         CalcString = "Calculating composite : " & IntervalReader(2) & " (" &
@@ -420,10 +420,10 @@ Partial Public Class CompositesDialogBox
                                             ISamps(i).AddIntervalWithData(SampleReader(0), SampleReader(1), "", SampleReader(i + 1).ToString, "", "")
                                         Next
                                     End While
-                                    ' This clears the borehole's results before the interval table
-                                    ' is read, so a borehole with no intervals ends up with no
-                                    ' rows.
-                                    DeleteBoreholeDataFromTable(myReader(0), myReader(1), cboFixedWidthResultsTable.Text, False, False)
+                                    ' Unless the user chose No, this clears the borehole's results
+                                    ' before the interval table is read, so a borehole with no
+                                    ' intervals ends up with no rows.
+                                    If Result <> MsgBoxResult.No Then DeleteBoreholeDataFromTable(myReader(0), myReader(1), cboFixedWidthResultsTable.Text, False, False)
                                     Dim Average As Nullable(Of Double)
                                     Dim CalcString As String = "Calculating composite : "
                                     Dim CalcCount As Integer = 0
@@ -444,14 +444,14 @@ Partial Public Class CompositesDialogBox
 
                                         If IntervalReader.HasRows = False Then
                                             HelpMessage("WARNING : No composite intervals found in table : " & cboIntervalsTable.Text)
-                                            ' Moves on to the next borehole; its results were
-                                            ' already cleared above.
+                                            ' Moves on to the next borehole; unless the user
+                                            ' chose No, its results were already cleared above.
                                             Continue While
                                         End If
                                         Dim Y As Double
                                         Dim X As Double
 
-                                        DeleteBoreholeDataFromTable(myReader(0), myReader(1), cboFixedWidthResultsTable.Text, False, False)
+                                        If Result <> MsgBoxResult.No Then DeleteBoreholeDataFromTable(myReader(0), myReader(1), cboFixedWidthResultsTable.Text, False, False)
 
                                         While IntervalReader.Read = True
                                             X = IntervalReader(0)

@@ -274,16 +274,18 @@ Partial Public Class DatabaseExplorer
         ShowHelpTopic("Add Borehole")
         Dim Project As String
         Project = InputBox("Enter the project name for the new borehole", "Add Borehole", CurrentProject)
-        ' InputBox returns an empty string on Cancel, so cancelling either prompt stops before
+        ' InputBox returns an empty string on Cancel, so cancelling any prompt stops before
         ' anything is inserted.
         If Len(Project) < 1 Then Exit Sub
         Dim Borehole As String
         Borehole = InputBox("Enter the borehole name ", "Add Borehole", "")
         If Len(Borehole) < 1 Then Exit Sub
-        Dim md As Double = InputBox("Enter the end of hole depth for the new borehole", "Add Borehole", "0")
+        Dim MaxDepth As String = InputBox("Enter the end of hole depth for the new borehole", "Add Borehole", "0")
+        If Not IsNumeric(MaxDepth) Then Exit Sub
+        Dim md As Double = MaxDepth
         Dim sqlstring As String
         Try
-            sqlstring = "INSERT INTO " & fPar(BoreholeTableName) & " (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & "," & fPar(MaxDepthFieldName) & ") VALUES ('" & Replace(Project, "'", "''") & "','" & Replace(Borehole, "'", "''") & "'," & md & ");"
+            sqlstring = "INSERT INTO " & fPar(BoreholeTableName) & " (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & "," & fPar(MaxDepthFieldName) & ") VALUES ('" & Replace(Project, "'", "''") & "','" & Replace(Borehole, "'", "''") & "'," & Convert.ToString(md, Globalization.CultureInfo.InvariantCulture) & ");"
             ExecuteSQL(sqlstring, True, False, Nothing, Nothing)
         Catch ex As Exception
             FormatError(ex, "", False, 0)

@@ -58,7 +58,7 @@ Partial Public Class DatabaseExplorer
                 SQLStr = "SELECT SubmittedDuplicates.DuplicateType," &
                          "AssayResults." & fPar(Globals.SampleNumberFieldName) & ", " &
                          "AssayResults." & fPar(fParse(ClickedNode.FullPath, 7, "\")) & ", " &
-                         "AssayResults_1." & fPar(fPar(Globals.SampleNumberFieldName)) & ", " &
+                         "AssayResults_1." & fPar(Globals.SampleNumberFieldName) & ", " &
                          "AssayResults_1." & fPar(fParse(ClickedNode.FullPath, 7, "\")) & " " &
                          "FROM (SubmittedDuplicates INNER JOIN AssayResults AS " &
                          "AssayResults_1 ON (SubmittedDuplicates.Original_" & Globals.SampleNumberFieldName & "=AssayResults_1." &
@@ -188,6 +188,7 @@ Partial Public Class DatabaseExplorer
                                 With .ExecuteReader
                                     Do While .Read
                                         Incr(Cnt)
+                                        ToolStripProgressBar1.Maximum = Math.Max(ToolStripProgressBar1.Maximum, Cnt)
                                         ToolStripProgressBar1.Value = Cnt
                                     Loop
                                     .Close()

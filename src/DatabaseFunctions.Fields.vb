@@ -403,8 +403,8 @@ Partial Module DatabaseFunctions
 
     Public Sub DeleteShortcutCode(CodeType As String, Code As String)
         Try
-            Dim SQLString = "DELETE LoggingCodes.Type, LoggingCodes.Code FROM(LoggingCodes) WHERE (((LoggingCodes.Type)='" & QuoteSQLText(CodeType) & "') AND ((LoggingCodes.Code)='" & QuoteSQLText(UCase(Code)) & "'));"
-            ' SQL Server gets a plain DELETE; every other database uses the Access-style form
+            Dim SQLString = "DELETE FROM LoggingCodes WHERE (((LoggingCodes.Type)='" & QuoteSQLText(CodeType) & "') AND ((LoggingCodes.Code)='" & QuoteSQLText(UCase(Code)) & "'));"
+            ' SQL Server gets its short DELETE form; every other database uses the standard form
             ' above.
             If CurrentDBType = "SQL Server" Then SQLString = "DELETE LoggingCodes WHERE LoggingCodes.Type='" & QuoteSQLText(CodeType) & "' AND LoggingCodes.Code='" & QuoteSQLText(UCase(Code)) & "';"
 

@@ -233,7 +233,7 @@ Partial Module DatabaseFunctions
 
     Public Sub InsertBHDataRecord(TableName As String, ProjectName As String, Boreholename As String)
 
-        Dim SQLAttribList As String = "INSERT INTO " & fPar(TableName) & "(" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & ", "
+        Dim SQLAttribList As String = "INSERT INTO " & fPar(TableName) & "(" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & ","
         Dim SQLValuesList As String = " VALUES (" & NumberString(ProjectName) & "," & NumberString(Boreholename) & ","
         For Each f As DataRow In CurrentDatabaseFieldsSchema.Rows
             If (f(2) = TableName) And (f(3) <> ProjectFieldName) And (f(3) <> BoreholeFieldName) Then

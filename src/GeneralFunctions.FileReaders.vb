@@ -212,6 +212,7 @@ Partial Module GeneralFunctions
                         ' here only if it comes later in V, W, C, A order. Otherwise its header
                         ' has already been read and the outer loop skips its lines.
                         If UCase(VB.Left(CurrentLine, 2)) = "~W" Then
+                            iResult = MsgBox("Add the well information to the " & BoreholeTableName & " table?", MsgBoxStyle.YesNo, "Log ASCII Standard Import")
                             Do
                                 CurrentLine = sr.ReadLine()
                                 If CurrentLine Is Nothing Then Exit Do

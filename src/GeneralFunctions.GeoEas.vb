@@ -114,13 +114,14 @@ Partial Module GeneralFunctions
                     linestr = rd.ReadLine()
                     For c = 0 To NoofCols - 1
                         filestr = ""
-                        ' Row r maps to y = r * cellsize + yorig and column c to x = c * cellsize
-                        ' + xorig, both counted from the header corner. Example: cellsize 5, yorig
-                        ' 6796102, xorig 304487.5, row 2 and column 3 give y 6796112 and x
-                        ' 304502.5. Y is written before X.
-                        filestr = filestr & CStr(r * cellsize + yorig) & ","
+                        ' The first row is the top one, so row r maps to y = (nrows - 1 - r) *
+                        ' cellsize + yorig and column c to x = c * cellsize + xorig, both counted
+                        ' from the lower left corner. Example: nrows 5, cellsize 5, yorig 6796102,
+                        ' xorig 304487.5, row 2 and column 3 give y 6796112 and x 304502.5. Y is
+                        ' written before X.
+                        filestr = filestr & CStr((NoofRows - 1 - r) * cellsize + yorig) & ","
                         filestr = filestr & CStr(c * cellsize + xorig) & ","
-                        filestr = filestr & Val(fParse(linestr, CInt(c), " "))
+                        filestr = filestr & Val(fParse(linestr, CInt(c) + 1, " "))
                         wd.Write(filestr + vbCrLf)
                     Next
                 Next

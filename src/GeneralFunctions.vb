@@ -98,7 +98,7 @@ Partial Module GeneralFunctions
                 file2 = New System.IO.FileInfo(FolderTo & RelativePath)
                 ' A destination file that does not exist reports the earliest time FileInfo can
                 ' hold, so missing files always count as newer and are copied.
-                If file1.LastAccessTime > file2.LastAccessTime Then
+                If file1.LastWriteTime > file2.LastWriteTime Then
                     numchanged += 1
                     ' A failed copy is logged and the scan goes on with the next file. Only errors
                     ' outside this block end the whole backup.

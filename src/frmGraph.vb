@@ -1551,7 +1551,7 @@ Public Class frmGraph
                         For ycounter = 1 To UBound(Ranges(rangecounter).YValues)
 
                             py = CInt((PlotHeight - TopMargin - BottomMargin) / (YScaleMax - YScaleMin) * (YScaleMax - Ranges(rangecounter).YValues(ycounter)) + TopMargin)
-                            px = CInt(LeftMargin + (PlotWidth - LeftMargin - RightMargin) / UBound(Ranges(rangecounter).YValues) * (ycounter - 1.5))
+                            px = CInt(LeftMargin + (PlotWidth - LeftMargin - RightMargin) / UBound(Ranges(rangecounter).YValues) * (ycounter - 0.5))
                             If rangecounter = 1 Then
                                 If Distance2D(px, py, MouseHoverX, MouseHoverY) < ClosestPointDist Then
                                     ClosestPointDist = Distance2D(px, py, MouseHoverX, MouseHoverY)

@@ -636,6 +636,7 @@ Public Class frmLabImportDataGrid
                 ResultAction = ""
                 Dim BoreholeResult As String = ""
                 For Each MySampleCell In Me.SampleNumberCells
+                    BoreholeResult = ""
                     If CheckIfStringExistsInField(Me.cboSampling.Text, SampleNumberFieldName, CurrentProject, MySampleCell.Value) Then
                         BoreholeResult = GetBoreholeName(CurrentProject, Me.cboSampling.Text, SampleNumberFieldName, MySampleCell.Value)
                         ResultAction = "Importing Sample " & MySampleCell.Value & " to Borehole " & CurrentProject & " : " & BoreholeResult

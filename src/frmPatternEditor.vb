@@ -88,7 +88,7 @@ Public Class frmPatternEditor
     End Sub
 
     Private Sub butFore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butFore.Click
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         Forecolour = ColorDialog1.Color
 
@@ -99,7 +99,7 @@ Public Class frmPatternEditor
 
     Private Sub butBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butBack.Click
 
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         BackColour = ColorDialog1.Color
 

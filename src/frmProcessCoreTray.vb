@@ -293,7 +293,7 @@ Public Class frmProcessCoreTray
         Try
             'Load Image using a file stream in order to prevent locking the physical file.
 
-            Using fs As New FileStream(filename, FileMode.Open)
+            Using fs As New FileStream(filename, FileMode.Open, FileAccess.Read)
                 ' Image.FromStream needs its stream for the image's lifetime. Copying into a new
                 ' Bitmap is what allows the stream to close here.
                 OriginalImage = New Bitmap(Image.FromStream(fs))

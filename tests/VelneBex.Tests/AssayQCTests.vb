@@ -159,6 +159,14 @@ Public Class AssayQCTests
         Assert.Equal({5.2, 5.2}, Ranges(2).YValues.Skip(1))
         Assert.Equal("Upper Limit(+2SD)", Ranges(3).Name)
         Assert.Equal({5.8, 5.8}, Ranges(7).YValues.Skip(1))
+        ' The mouse over the first point, in the middle of the first of two slots, shows its value.
+        Dim Graph = Opened(Of frmGraph)()
+        Graph.Panel1.Refresh()
+        Dim Field = Function(Name As String) CDbl(GetType(frmGraph).GetField(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Graph))
+        Dim X = Field("LeftMargin") + (Field("PlotWidth") - Field("LeftMargin") - Field("RightMargin")) / 2 * 0.5
+        Dim Y = (Field("PlotHeight") - Field("TopMargin") - Field("BottomMargin")) / (Field("YScaleMax") - Field("YScaleMin")) * (Field("YScaleMax") - 5.0) + Field("TopMargin")
+        GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Graph.Panel1, {New MouseEventArgs(MouseButtons.None, 0, CInt(X), CInt(Y), 0)})
+        Assert.EndsWith(vbCr & "5" & vbCr, Graph.ToolTip1.GetToolTip(Graph.Panel1))
     End Sub
 
     <Fact>

@@ -94,6 +94,22 @@ Public Class CompositesToolsTests
         For Each Borehole In {"BH1", "BH2"}
             Assert.Equal("0-2 High,2-4 Low", Run(DB, "SELECT GROUP_CONCAT(depth_from,'-',depth_to,' ',Class ORDER BY depth_from) FROM AuClass WHERE hole_id='" & Borehole & "'"))
         Next
+        ' One borehole of every project, keeping the rows already there after No.
+        Run(DB, "DELETE FROM AuClass WHERE hole_id='BH1'")
+        Run(DB, "INSERT INTO AuClass (Project, hole_id, depth_from, depth_to, Class) VALUES ('P1','BH1',5,6,'Old')")
+        Messages = Answering(Sub()
+                                 Forms.DatabaseExplorer.CreateCompositesToolStripMenuItem.PerformClick()
+                                 Dim Dialog = OpenWindow(Of CompositesDialogBox)()
+                                 Dialog.cboProject.Text = "*" : Dialog.cboBorehole.Text = "BH1"
+                                 Dialog.TabControl1.SelectedTab = Dialog.tabClassifyNumeric
+                                 Dialog.cboInpTable.Text = "Assays" : Dialog.cboInpField.Text = "Au"
+                                 Dialog.cboDestTable.Text = "AuClass" : Dialog.cboDestField.Text = "Class"
+                                 Dialog.DataGridView1.Rows.Add("0", "1", "Low")
+                                 Dialog.DataGridView1.Rows.Add("1", "10", "High")
+                                 Dialog.OK_Button.PerformClick()
+                             End Sub, Sub(W) W.DialogResult = If(W.Text = "Compositing", DialogResult.Yes, DialogResult.No))
+        Assert.Equal({"Overwrite Existing Compositing Results: Delete the contents of the destinations table?", Done}, Messages)
+        Assert.Equal("0-2 High,2-4 Low,5-6 Old", Run(DB, "SELECT GROUP_CONCAT(depth_from,'-',depth_to,' ',Class ORDER BY depth_from) FROM AuClass WHERE hole_id='BH1'"))
     End Sub
 
     <Fact>
@@ -373,6 +389,12 @@ Public Class CompositesToolsTests
         Assert.Same(Forms.frmVelneBex, Editor.MdiParent)
         Assert.Contains("vbt_comp_pattern.bmp", Editor.FlowLayoutPanel1.Controls.Cast(Of Control).Select(Function(C) C.Name))
         Assert.NotNull(Editor.PicLeg.Image)
+        ' Cancelling a colour dialog leaves the picked pattern's colours as they are.
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Editor.FlowLayoutPanel1.Controls("vbt_comp_pattern.bmp"), {EventArgs.Empty})
+        Dim Picked = Editor.PicLeg.Image
+        Answering(Sub() Editor.butFore.PerformClick())
+        Answering(Sub() Editor.butBack.PerformClick())
+        Assert.Same(Picked, Editor.PicLeg.Image)
         Editor.Close()
     End Sub
 
@@ -493,15 +515,23 @@ Public Class CompositesToolsTests
         Directory.CreateDirectory(Backup)
         Forms.DatabaseExplorer.FolderBrowserDialog1.SelectedPath = Source
         Dim Folders = 0
-        Answering(Sub() Forms.DatabaseExplorer.FolderBackupToolStripMenuItem.PerformClick(),
-                  Sub(W)
-                      If W.Text <> "Browse For Folder" Then Exit Sub
-                      Folders += 1
-                      If Folders = 2 Then Forms.DatabaseExplorer.FolderBrowserDialog1.SelectedPath = Backup
-                      ChooseFolder(W)
-                  End Sub)
+        Dim Choose As Action(Of Form) = Sub(W)
+                                            If W.Text <> "Browse For Folder" Then Exit Sub
+                                            Folders += 1
+                                            If Folders = 2 Then Forms.DatabaseExplorer.FolderBrowserDialog1.SelectedPath = Backup
+                                            ChooseFolder(W)
+                                        End Sub
+        Answering(Sub() Forms.DatabaseExplorer.FolderBackupToolStripMenuItem.PerformClick(), Choose)
         Assert.Equal("Logs/b.txt", File.ReadAllText(Backup & "/Logs/b.txt"))
         Assert.True(File.Exists(Backup & "/a.txt"))
+        ' A file changed since the last backup, but not read since, is copied again.
+        File.SetLastWriteTime(Backup & "/a.txt", Now.AddDays(-1))
+        File.WriteAllText(Source & "/a.txt", "changed")
+        File.SetLastAccessTime(Source & "/a.txt", Now.AddDays(-2))
+        Folders = 0
+        Forms.DatabaseExplorer.FolderBrowserDialog1.SelectedPath = Source
+        Answering(Sub() Forms.DatabaseExplorer.FolderBackupToolStripMenuItem.PerformClick(), Choose)
+        Assert.Equal("changed", File.ReadAllText(Backup & "/a.txt"))
     End Sub
 
     <Fact>

@@ -87,6 +87,9 @@ Public Class DesignToolsTests
     Public Sub ToolsAddBoreholeInsertsTheCollarRow()
         Answering(Sub() E.tsmiAddBorehole.PerformClick(), Typing("P1", "BH2", "120"))
         Assert.Equal(120.0, CDbl(Value("SELECT max_depth FROM collar WHERE project='P1' AND hole_id='BH2'")))
+        ' Cancelling the depth prompt adds nothing.
+        Answering(Sub() E.tsmiAddBorehole.PerformClick(), Typing("P1", "BH3", "Cancel"))
+        Assert.Equal(0L, CLng(Value("SELECT COUNT(*) FROM collar WHERE hole_id='BH3'")))
     End Sub
 
     <Fact>
@@ -290,6 +293,10 @@ Public Class DesignToolsTests
                       E.AddDefaultRockCodesToolStripMenuItem.PerformClick()
                   End Sub)
         Assert.True(CLng(Value("SELECT COUNT(*) FROM LoggingCodes")) > 10)
+        ' A code deleted through the codes list leaves the table.
+        Dim Code = CStr(Value("SELECT Code FROM LoggingCodes LIMIT 1"))
+        Answering(Sub() DeleteShortcutCode(CStr(Value("SELECT Type FROM LoggingCodes LIMIT 1")), Code))
+        Assert.Equal(0L, CLng(Value("SELECT COUNT(*) FROM LoggingCodes WHERE Code='" & Code & "'")))
     End Sub
 
     <Fact>
@@ -333,6 +340,8 @@ Public Class DesignToolsTests
                       ExecuteSQL("INSERT INTO collar (project, hole_id) VALUES ('P1','BH2')")
                       RefreshSchemas(False)
                       E.RefreshTreeView()
+                      ' A borehole added after the tree was filled takes the progress bar past its count.
+                      ExecuteSQL("INSERT INTO collar (project, hole_id) VALUES ('P1','BH3')")
                   End Sub)
         Answering(Sub() E.CreateProjectsFromFieldToolStripMenuItem.PerformClick(),
                   Sub(Window)
@@ -341,6 +350,7 @@ Public Class DesignToolsTests
                   End Sub)
         Assert.Equal(2L, CLng(Value("SELECT COUNT(*) FROM Geology WHERE project='North' AND hole_id='BH1'")))
         Assert.Equal("None", Value("SELECT project FROM collar WHERE hole_id='BH2'"))
+        Assert.Equal("None", Value("SELECT project FROM collar WHERE hole_id='BH3'"))
     End Sub
 
     <Fact>

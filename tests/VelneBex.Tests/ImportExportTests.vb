@@ -161,7 +161,7 @@ Public Class ImportExportTests
         Next
     End Sub
 
-    ''' <summary>Exports BH1 to a .BXF file as the menu handler's frmBXFExport does it, for the collar, survey and lith tables of P1/BH1, after adding the lith Rows.</summary>
+    ''' <summary>Exports BH1 to a .BXF file as the menu handler's frmBXFExport does it, for the collar, survey, bhinfo (where there is one) and lith tables of P1/BH1, after adding the lith Rows.</summary>
     Private Shared Function ExportBH1(FileName As String, Optional Rows As String = "('P1', 'BH1', 0, 1.5, 'Sand')") As List(Of String)
         Run(Db, "INSERT INTO lith (Project, hole_id, depth_from, depth_to, rock) VALUES " & Rows)
         Return Answering(Sub()
@@ -172,7 +172,7 @@ Public Class ImportExportTests
                              Forms.frmBXFExport.MdiParent = Forms.frmVelneBex
                              Forms.frmBXFExport.Show()
                              For Each Row As DataGridViewRow In Forms.frmBXFExport.dgvTables.Rows
-                                 If Row.Cells(0).Value = "collar" OrElse Row.Cells(0).Value = "survey" Then Row.Cells(2).Value = True
+                                 If Row.Cells(0).Value = "collar" OrElse Row.Cells(0).Value = "survey" OrElse Row.Cells(0).Value = "bhinfo" Then Row.Cells(2).Value = True
                              Next
                              Forms.frmBXFExport.butExport.PerformClick()
                          End Sub)
@@ -195,7 +195,11 @@ Public Class ImportExportTests
         NewDatabase()
         Dim FileName = Path.Combine(Work, "BH1.bxf")
         Run(Db, "INSERT INTO survey (project, hole_id, depth, azimuth, dip) VALUES ('P1', 'BH1', 0, 90, -90)")
+        Run(Db, "CREATE TABLE bhinfo (Project varchar(100), hole_id varchar(100), note varchar(50))")
+        Run(Db, "INSERT INTO bhinfo VALUES ('P1', 'BH1', 'deep')")
+        RefreshSchemas(False)
         ExportBH1(FileName)
+        Run(Db, "DELETE FROM bhinfo")
         Run(Db, "UPDATE lith SET rock = 'Changed'")
         Run(Db, "UPDATE survey SET azimuth = 45")
         Run(Db, "INSERT INTO lith (Project, hole_id, depth_from, depth_to, rock) VALUES ('P1', 'BH1', 5, 6, 'Extra')")
@@ -218,6 +222,8 @@ Public Class ImportExportTests
         Assert.True(File.Exists(VGBackupsFolder & "\BH1.bxf"))
         Assert.Equal("Sand", Run(Db, "SELECT GROUP_CONCAT(rock) FROM lith WHERE hole_id = 'BH1'"))
         Assert.Equal("90", Run(Db, "SELECT GROUP_CONCAT(azimuth) FROM survey WHERE hole_id = 'BH1'"))
+        ' A table of one row a borehole gets its row back.
+        Assert.Equal("deep", Run(Db, "SELECT note FROM bhinfo WHERE hole_id = 'BH1'"))
     End Sub
 
     <Fact>
@@ -358,6 +364,20 @@ Public Class ImportExportTests
                       Form.cboFieldName.Text = "CoreImage"
                       Form.butSave1.PerformClick()
                   End Sub, Sub(Window) If Window.Text = "Select Image File" Then ChooseFile(Form.OpenFileDialog1, Photo))
+        ' A fractional depth is written with a point, whatever the culture.
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Answering(Sub()
+                          Form.butLoad.PerformClick()
+                          Form.txDepthFrom.Text = "2.5"
+                          Form.txDepthTo.Text = "3"
+                          Form.butSave1.PerformClick()
+                      End Sub, Sub(Window) If Window.Text = "Select Image File" Then ChooseFile(Form.OpenFileDialog1, Photo))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+        Assert.Equal(1L, Run(Db, "SELECT COUNT(*) FROM CoreStripLogImages WHERE depth_from = 2.5 AND depth_to = 3"))
         Using Connection As New MySql.Data.MySqlClient.MySqlConnection(ServerConnection & ";database=" & Db)
             Connection.Open()
             Dim Bytes = CType(New MySql.Data.MySqlClient.MySqlCommand("SELECT CoreImage FROM CoreStripLogImages WHERE Project = 'P1' AND hole_id = 'BH1' AND depth_from = 1 AND depth_to = 2", Connection).ExecuteScalar, Byte())
@@ -451,6 +471,9 @@ Public Class ImportExportTests
         Assert.Contains(Shown, Function(s) s.Contains("Assay results already exist for this sample number (S001)"))
         Assert.Contains("VelneBex: Apply to all samples?", Shown)
         Assert.Equal("S001/RESULT1/9.99", Run(Db, "SELECT GROUP_CONCAT(CONCAT_WS('/', samp_id, Type, Au)) FROM AssayResults"))
+        ' A sample not found after one that was found takes no borehole.
+        ImportLabFile("lab.csv", New List(Of Tuple(Of String, Integer()())) From {Tuple.Create("btnSampleNumbers", {({0, 1}), ({0, 2})}), Tuple.Create("btnResultColumns", {({1, 0})})}, DialogResult.No)
+        Assert.Equal("S002/", Run(Db, "SELECT CONCAT_WS('/', samp_id, hole_id) FROM AssayResults WHERE samp_id = 'S002'"))
     End Sub
 
     <Fact>
@@ -470,10 +493,14 @@ Public Class ImportExportTests
                                            ElseIf Window.Text = "Import LAS File" Then
                                                Assert.Equal("BH1", Window.Controls.OfType(Of TextBox).Single.Text)
                                                Window.AcceptButton.PerformClick()
+                                           ElseIf Window.GetType.Name = "MessageBoxForm" AndAlso Window.Text = "Log ASCII Standard Import" Then
+                                               Window.DialogResult = DialogResult.Yes
                                            End If
                                        End Sub)
-        Assert.Equal({"Import data from file", "Log ASCII Standard Import", "Import LAS File", "Import: Successful Import!"}, Shown)
+        Assert.Equal({"Import data from file", "Log ASCII Standard Import", "Import LAS File", "Log ASCII Standard Import: Add the well information to the collar table?", "Import: Successful Import!"}, Shown)
         Assert.Equal("P1/BH1/1/45.5;P1/BH1/1.5", Run(Db, "SELECT GROUP_CONCAT(CONCAT_WS('/', Project, hole_id, DEPT, GR) ORDER BY DEPT SEPARATOR ';') FROM gamma"))
+        ' The well information goes into the borehole's collar row.
+        Assert.Equal(1L, Run(Db, "SELECT COUNT(*) FROM collar WHERE Project = 'P1' AND hole_id = 'BH1' AND STRT IS NOT NULL"))
     End Sub
 
     ''' <summary>Raises a mouse event on the control as a user's mouse would.</summary>
@@ -487,6 +514,8 @@ Public Class ImportExportTests
         Dim Photo = Path.Combine(DataFolder, "tray.jpg")
         Dim Tray As frmProcessCoreTray = Nothing
         Dim EditedTo = ""
+        ' The photo is held open for reading only, as a viewer holds it.
+        Dim Viewer As New FileStream(Photo, FileMode.Open, FileAccess.Read, FileShare.Read)
         Dim Shown = Answering(Sub()
                                   Forms.DatabaseExplorer.CoreBoxImagesToolStripMenuItem.PerformClick()
                                   Tray = Application.OpenForms.OfType(Of frmProcessCoreTray).Last
@@ -525,6 +554,7 @@ Public Class ImportExportTests
                                                ChooseFile(Tray.OpenFileDialog1, Photo)
                                            End If
                                        End Sub)
+        Viewer.Dispose()
         Assert.Equal("1.50", EditedTo)
         Assert.Contains("Save Core Images: Images Successfully Saved", Shown)
         Assert.EndsWith("Test HQ,1.045,0.370,5,0.005,0.02,0.01,0.025,0.01", File.ReadAllText(VGFileFolder & "\Core Tray Dimensions.csv").TrimEnd())
