@@ -1,6 +1,5 @@
 Imports System.Windows.Forms
 Imports System.IO
-Imports System.Globalization
 
 Public Class AddCorePhoto
     Dim ImageFile As String
@@ -355,10 +354,10 @@ Public Class AddCorePhoto
                 ' the insert, so saving again replaces the record rather than adding a second one.
                 ' Depth To is not part of the match. Apostrophes are doubled so names like O'Brien
                 ' match as O''Brien.
-                s = "DELETE * FROM " & fPar(cboTableName.Text) & " WHERE " & fPar(ProjectFieldName) & " = '" & Replace(Project, "'", "''") & "'" & " AND " & fPar(BoreholeFieldName) & " = '" & Replace(Borehole, "'", "''") & "'" & " AND " & fPar(DepthFromFieldName) & " = " & Convert.ToString(DepthFrom, CultureInfo.InvariantCulture) & ";"
+                s = "DELETE * FROM " & fPar(cboTableName.Text) & " WHERE " & fPar(ProjectFieldName) & " = '" & Replace(Project, "'", "''") & "'" & " AND " & fPar(BoreholeFieldName) & " = '" & Replace(Borehole, "'", "''") & "'" & " AND " & fPar(DepthFromFieldName) & " = " & InvariantText(DepthFrom) & ";"
                 ' SQL Server takes "DELETE table" rather than the "DELETE * FROM" form built
                 ' above.
-                If CurrentDBType = "SQL Server" Or CurrentDBType = "MySQL" Then s = "DELETE FROM " & fPar(cboTableName.Text) & " WHERE " & fPar(ProjectFieldName) & " = '" & Replace(Project, "'", "''") & "'" & " AND " & fPar(BoreholeFieldName) & " = '" & Replace(Borehole, "'", "''") & "'" & " AND " & fPar(DepthFromFieldName) & " = " & Convert.ToString(DepthFrom, CultureInfo.InvariantCulture) & ";"
+                If CurrentDBType = "SQL Server" Or CurrentDBType = "MySQL" Then s = "DELETE FROM " & fPar(cboTableName.Text) & " WHERE " & fPar(ProjectFieldName) & " = '" & Replace(Project, "'", "''") & "'" & " AND " & fPar(BoreholeFieldName) & " = '" & Replace(Borehole, "'", "''") & "'" & " AND " & fPar(DepthFromFieldName) & " = " & InvariantText(DepthFrom) & ";"
 
                 ExecuteSQL(s, True, False, Nothing, Nothing)
 
@@ -377,7 +376,7 @@ Public Class AddCorePhoto
                 ' The image bytes are bound to the single "?" placeholder through alBytes and
                 ' alParams, so those two lists must stay in step with each other and with the
                 ' placeholders.
-                s = s & "VALUES ('" & Replace(Project, "'", "''") & "','" & Replace(Borehole, "'", "''") & "'," & Convert.ToString(DepthFrom, CultureInfo.InvariantCulture) & "," & Convert.ToString(DepthTo, CultureInfo.InvariantCulture) & ",Now(),'" & Replace(Environment.UserName, "'", "''") & "'," & If(CurrentDBType = "MSAccess" Or CurrentDBType = "ODBC", "?", "@Image") & ");"
+                s = s & "VALUES ('" & Replace(Project, "'", "''") & "','" & Replace(Borehole, "'", "''") & "'," & InvariantText(DepthFrom) & "," & InvariantText(DepthTo) & ",Now(),'" & Replace(Environment.UserName, "'", "''") & "'," & If(CurrentDBType = "MSAccess" Or CurrentDBType = "ODBC", "?", "@Image") & ");"
 
 
                 alBytes.Add(img1)

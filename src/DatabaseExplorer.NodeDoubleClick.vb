@@ -285,7 +285,7 @@ Partial Public Class DatabaseExplorer
         Dim md As Double = MaxDepth
         Dim sqlstring As String
         Try
-            sqlstring = "INSERT INTO " & fPar(BoreholeTableName) & " (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & "," & fPar(MaxDepthFieldName) & ") VALUES ('" & Replace(Project, "'", "''") & "','" & Replace(Borehole, "'", "''") & "'," & Convert.ToString(md, Globalization.CultureInfo.InvariantCulture) & ");"
+            sqlstring = "INSERT INTO " & fPar(BoreholeTableName) & " (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & "," & fPar(MaxDepthFieldName) & ") VALUES ('" & Replace(Project, "'", "''") & "','" & Replace(Borehole, "'", "''") & "'," & InvariantText(md) & ");"
             ExecuteSQL(sqlstring, True, False, Nothing, Nothing)
         Catch ex As Exception
             FormatError(ex, "", False, 0)

@@ -384,7 +384,7 @@ Partial Module DatabaseFunctions
         Return "@p" & Index
     End Function
 
-    Private Function InvariantText(Value As Object) As String
+    Friend Function InvariantText(Value As Object) As String
         ' Numbers written into SQL text always use a point as the decimal separator.
         Return Convert.ToString(Value, Globalization.CultureInfo.InvariantCulture)
     End Function
