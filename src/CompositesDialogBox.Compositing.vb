@@ -198,7 +198,7 @@ Partial Public Class CompositesDialogBox
                                             ' classified as 0. A value that falls in the ranges of
                                             ' several grid rows adds one interval per matching
                                             ' row.
-                                            If IsGreaterThanLowerLimitandLessThanOrEqualUpperLimit(Val(DataGridView1("ValueFrom", intCompTableCount).Value), Val(DataGridView1("ValueTo", intCompTableCount).Value), Val(NullSafeString(IntervalReader(2), "NULL"))) Then
+                                            If IsGreaterThanLowerLimitandLessThanOrEqualUpperLimit(Val(DataGridView1("ValueFrom", intCompTableCount).Value), Val(DataGridView1("ValueTo", intCompTableCount).Value), Val(InvariantText(IntervalReader(2)))) Then
                                                 Composite = AddNewInterval(Composite, IntervalReader(0), IntervalReader(1), DataGridView1("ClassName", intCompTableCount).Value, "", "")
                                             End If
                                         Next
@@ -207,30 +207,38 @@ Partial Public Class CompositesDialogBox
                                 If IsPointdepthTable((cboInpTable.Text)) Then
                                     Dim StartDepth As Double = 0
                                     Dim EndDepth As Double
+                                    Dim PointDepth As Double
                                     Dim Field1String As String = Nothing
 
                                     'put first point in starting value
                                     IntervalReader.Read()
                                     StartDepth = IntervalReader(0)
-                                    Field1String = NullSafeString(IntervalReader(1), "Null")
+                                    PointDepth = StartDepth
+                                    Field1String = InvariantText(IntervalReader(1))
                                     While IntervalReader.Read = True
                                         For intCompTableCount = 0 To (DataGridView1.RowCount - 2)
                                             If IsGreaterThanLowerLimitandLessThanOrEqualUpperLimit _
                                                 (Val(DataGridView1("ValueFrom", intCompTableCount).Value), Val(DataGridView1("ValueTo", intCompTableCount).Value), Val(Field1String)) Then
                                                 ' Each point's value gets the span from StartDepth
                                                 ' to halfway towards the next point. StartDepth then
-                                                ' moves to the midpoint between the new point and
-                                                ' the old StartDepth, not the old point. For
-                                                ' example, points at 10, 12 and 16 give the spans 10
-                                                ' to 11 and then 11 to 13.5.
-                                                EndDepth = (IntervalReader(0) + StartDepth) / 2
+                                                ' moves to that midpoint. For example, points at 10,
+                                                ' 12 and 16 give the spans 10 to 11, 11 to 14 and,
+                                                ' for the last point, 14 to 16.
+                                                EndDepth = (IntervalReader(0) + PointDepth) / 2
                                                 Composite = AddNewInterval(Composite, StartDepth, EndDepth, DataGridView1("ClassName", intCompTableCount).Value, "", "")
                                             End If
                                         Next
                                         'assign new starting values
-                                        StartDepth = (IntervalReader(0) + StartDepth) / 2
-                                        Field1String = NullSafeString(IntervalReader(1), "Null")
+                                        StartDepth = (IntervalReader(0) + PointDepth) / 2
+                                        PointDepth = IntervalReader(0)
+                                        Field1String = InvariantText(IntervalReader(1))
                                     End While
+                                    For intCompTableCount = 0 To (DataGridView1.RowCount - 2)
+                                        If PointDepth > StartDepth And IsGreaterThanLowerLimitandLessThanOrEqualUpperLimit _
+                                            (Val(DataGridView1("ValueFrom", intCompTableCount).Value), Val(DataGridView1("ValueTo", intCompTableCount).Value), Val(Field1String)) Then
+                                            Composite = AddNewInterval(Composite, StartDepth, PointDepth, DataGridView1("ClassName", intCompTableCount).Value, "", "")
+                                        End If
+                                    Next
                                 End If
 
                                 Composite = OptimiseIntervals(Composite)
@@ -246,7 +254,7 @@ Partial Public Class CompositesDialogBox
                                 'loop through pseudo
                                 For q = 1 To Composite.count
                                     SQL1 = "INSERT INTO " & fPar(cboDestTable.Text) & " (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & "," & fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & "," & fPar(cboDestField.Text) & ") "
-                                    SQL1 = SQL1 & " VALUES ('" & SafeProject & "','" & SafeBorehole & "'," & Composite.Froms(q) & "," & Composite.Tos(q) & ",'" & Replace(Composite.Field1(q), "'", "''") & "')"
+                                    SQL1 = SQL1 & " VALUES ('" & SafeProject & "','" & SafeBorehole & "'," & InvariantText(Composite.Froms(q)) & "," & InvariantText(Composite.Tos(q)) & ",'" & Replace(Composite.Field1(q), "'", "''") & "')"
                                     Debug.Print(SQL1)
                                     ExecuteSQL(SQL1, True, False, Nothing, Nothing)
 
@@ -321,7 +329,7 @@ Partial Public Class CompositesDialogBox
                                             ISamps(i).Tos(ISamps(i).count) = SampleReader(1)
                                             ' Reader columns 0 and 1 are the depths, so field i is
                                             ' column i + 1.
-                                            ISamps(i).Field1(ISamps(i).count) = SampleReader(1 + i).ToString
+                                            ISamps(i).Field1(ISamps(i).count) = InvariantText(SampleReader(1 + i))
                                         Next
                                     End While
 
@@ -351,7 +359,7 @@ Partial Public Class CompositesDialogBox
 
                                         QueryString = "INSERT INTO " & fPar(cboResultsIntervalTableName.Text) & " (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & "," &
                                         fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & "," & fPar(cboIntervalsFieldname.Text)
-                                        QueryString1 = " VALUES ('" & SafeProject & "','" & SafeBorehole & "'," & IntervalReader(0) & "," & IntervalReader(1) & ",'" & Replace(IntervalReader(2).ToString, "'", "''") & "'"
+                                        QueryString1 = " VALUES ('" & SafeProject & "','" & SafeBorehole & "'," & InvariantText(IntervalReader(0)) & "," & InvariantText(IntervalReader(1)) & ",'" & Replace(IntervalReader(2).ToString, "'", "''") & "'"
 
                                         For i = 1 To Fields
                                             Average = Nothing
@@ -361,7 +369,7 @@ Partial Public Class CompositesDialogBox
                                             Average = CalculateComposite(ISamps(i).Froms, ISamps(i).Tos, ISamps(i).Field1, IntervalReader(0), IntervalReader(1), True)
                                             If Average.HasValue Then
                                                 QueryString = QueryString & "," & dgvFields(0, i - 1).Value.ToString
-                                                QueryString1 = QueryString1 & "," & Average.ToString
+                                                QueryString1 = QueryString1 & "," & InvariantText(Average)
                                                 CalcCount += 1
                                                 CalcString = CalcString & dgvFields(0, i - 1).Value.ToString & "=" & Average & " "
                                             End If
@@ -381,6 +389,9 @@ Partial Public Class CompositesDialogBox
 
                             Dim IntervalWidth As Double = Val(txIntervalWidth.Text)
                             Dim MinimumWidth As Double = Val(txMinimumWidth.Text)
+                            ' A width of 0 would never step on down the hole, so the borehole is
+                            ' left as it is.
+                            If IntervalWidth <= 0 Then HelpMessage("The interval width must be above 0") : Exit Select
 
                             Fields = dgvFixedWidth.RowCount - 1
 
@@ -417,7 +428,7 @@ Partial Public Class CompositesDialogBox
                                     'loop through first table and get samples between depths
                                     While SampleReader.Read = True
                                         For i = 1 To Fields
-                                            ISamps(i).AddIntervalWithData(SampleReader(0), SampleReader(1), "", SampleReader(i + 1).ToString, "", "")
+                                            ISamps(i).AddIntervalWithData(SampleReader(0), SampleReader(1), "", InvariantText(SampleReader(i + 1)), "", "")
                                         Next
                                     End While
                                     ' Unless the user chose No, this clears the borehole's results
@@ -472,14 +483,14 @@ Partial Public Class CompositesDialogBox
 
                                                 QueryString = "INSERT INTO " & fPar(cboFixedWidthResultsTable.Text) & " (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & "," &
                                                             fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & "," & fPar(cboFixedWidthFieldName.Text)
-                                                QueryString1 = " VALUES ('" & SafeProject & "','" & SafeBorehole & "'," & startDepth & "," & finishDepth & ",'" & Replace(IntervalReader(2).ToString, "'", "''") & "'"
+                                                QueryString1 = " VALUES ('" & SafeProject & "','" & SafeBorehole & "'," & InvariantText(startDepth) & "," & InvariantText(finishDepth) & ",'" & Replace(IntervalReader(2).ToString, "'", "''") & "'"
 
                                                 For i = 1 To Fields
                                                     Average = Nothing
                                                     Average = CalculateComposite(ISamps(i).Froms, ISamps(i).Tos, ISamps(i).Field1, startDepth, finishDepth, True)
                                                     If Average.HasValue Then
                                                         QueryString = QueryString & "," & dgvFixedWidth(0, i - 1).Value.ToString
-                                                        QueryString1 = QueryString1 & "," & Average.ToString
+                                                        QueryString1 = QueryString1 & "," & InvariantText(Average)
                                                         CalcCount += 1
                                                         CalcString = CalcString & dgvFixedWidth(0, i - 1).Value.ToString & "=" & Average & " "
                                                     End If
@@ -517,14 +528,14 @@ Partial Public Class CompositesDialogBox
 
                                             QueryString = "INSERT INTO " & fPar(cboFixedWidthResultsTable.Text) & " (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & "," &
                                                         fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName)
-                                            QueryString1 = " VALUES ('" & SafeProject & "','" & SafeBorehole & "'," & startDepth & "," & finishDepth & ""
+                                            QueryString1 = " VALUES ('" & SafeProject & "','" & SafeBorehole & "'," & InvariantText(startDepth) & "," & InvariantText(finishDepth) & ""
 
                                             For i = 1 To Fields
                                                 Average = Nothing
                                                 Average = CalculateComposite(ISamps(i).Froms, ISamps(i).Tos, ISamps(i).Field1, startDepth, finishDepth, True)
                                                 If Average.HasValue Then
                                                     QueryString = QueryString & "," & dgvFixedWidth(0, i - 1).Value.ToString
-                                                    QueryString1 = QueryString1 & "," & Average.ToString
+                                                    QueryString1 = QueryString1 & "," & InvariantText(Average)
                                                     CalcCount += 1
                                                     CalcString = CalcString & dgvFixedWidth(0, i - 1).Value.ToString & "=" & Average & " "
                                                 End If
@@ -592,7 +603,7 @@ Partial Public Class CompositesDialogBox
                                 SQL = "INSERT INTO " & fPar(cboUndilResults.Text) & " (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & "," & fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & "," & fPar(cboUndilField.Text) & " "
                                 ' The row gets the depths of the ore part, not of the whole
                                 ' diluted interval.
-                                ValSQL = " VALUES ('" & SafeProject & "','" & SafeBorehole & "'," & DiluteIntervals.TempFroms(i) & "," & DiluteIntervals.TempTos(i) & ",'" & Replace(txUndilIntervalName.Text, "'", "''") & "'"
+                                ValSQL = " VALUES ('" & SafeProject & "','" & SafeBorehole & "'," & InvariantText(DiluteIntervals.TempFroms(i)) & "," & InvariantText(DiluteIntervals.TempTos(i)) & ",'" & Replace(txUndilIntervalName.Text, "'", "''") & "'"
 
                                 ' get the dilute amount for this sample
                                 Dim LengthOfDilutant As Double = DiluteIntervals.Tos(i) - DiluteIntervals.Froms(i) - (DiluteIntervals.TempTos(i) - DiluteIntervals.TempFroms(i))
@@ -642,7 +653,7 @@ Partial Public Class CompositesDialogBox
                                         UndiluteVal = (CompVal * AddedInt / OreLegth)
                                     End If
 
-                                    ValSQL = ValSQL & "," & UndiluteVal
+                                    ValSQL = ValSQL & "," & InvariantText(UndiluteVal)
 
                                 Next
                                 ' complete the insert sql

@@ -310,11 +310,11 @@ Partial Public Class DatabaseExplorer
             ListSelector.ShowDialog()
 
             If ListSelector.DialogResult = DialogResult.OK Then
-                ' The choice is read from lbItems. Pressing OK with nothing selected writes an
-                ' empty value, which clears the tooltip field setting.
-                If ListSelector.lbItems.SelectedItems.Count > 0 Then
-                    If ListSelector.lbItems.SelectedItems(0).ToString <> "" Then
-                        objIniFile.WriteString("Database", "ToolTipField", ListSelector.lbItems.SelectedItems(0).ToString)
+                ' The choice is read from lbSelectedItems. Pressing OK with that list empty writes
+                ' an empty value, which clears the tooltip field setting.
+                If ListSelector.lbSelectedItems.Items.Count > 0 Then
+                    If ListSelector.lbSelectedItems.Items(0).ToString <> "" Then
+                        objIniFile.WriteString("Database", "ToolTipField", ListSelector.lbSelectedItems.Items(0).ToString)
                         ' The tree is rebuilt so the new tooltip text is used, and then the
                         ' current borehole is selected again in the rebuilt tree.
                         Me.RefreshTreeView()

@@ -402,9 +402,9 @@ Partial Public Class DatabaseExplorer
             Exit Sub
         End If
 
-        ' Subfolder names are read from the "Subfolders" column of the dialog grid. Each name is
-        ' appended under every borehole folder.
-        strSubFolders = GetColumnValuesFromDgv(myDiaList.DataGridView1, "Subfolders")
+        ' Subfolder names are read from the dialog grid's one column. Each name is appended under
+        ' every borehole folder.
+        strSubFolders = GetColumnValuesFromDgv(myDiaList.DataGridView1, myDiaList.colItem.Name)
 
         Try
             Me.UseWaitCursor = True

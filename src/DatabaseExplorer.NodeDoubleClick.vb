@@ -158,7 +158,7 @@ Partial Public Class DatabaseExplorer
                         frmSample.Text = NodePath(3) & " " & NodePath(5) & " " & fParse(ClickedNode.FullPath, 5, "\")
                         frmSample.DataCaptureMode = True
                         frmSample.Project = NodePath(3)
-                        frmSample.BaseTable = NodePath(5)
+                        frmSample.BaseTable = AnalysisTable
                         frmSample.Show()
                     End If
                     If (NodePath(6) = "Composites") And (fParse(ClickedNode.FullPath, 4, "\") = "Boreholes") And (fParse(ClickedNode.FullPath, 7, "\") <> "") Then

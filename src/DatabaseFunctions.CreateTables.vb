@@ -387,16 +387,16 @@ Partial Module DatabaseFunctions
             ' row per depth.
             SQLstr = "ALTER TABLE " & Globals.SurveyTableName & " ADD CONSTRAINT PKsurvey PRIMARY KEY (" & fPar(Globals.ProjectFieldName) & "," & fPar(Globals.BoreholeFieldName) & "," & fPar(Globals.SurveyDepthField) & ")"
             ExecuteSQL(SQLstr, False, False)
-            CreateIndex("survey", Globals.ProjectFieldName, False)
-            CreateIndex("survey", Globals.BoreholeFieldName, False)
-            CreateIndex("survey", Globals.SurveyDepthField, False)
+            CreateIndex(Globals.SurveyTableName, Globals.ProjectFieldName, False)
+            CreateIndex(Globals.SurveyTableName, Globals.BoreholeFieldName, False)
+            CreateIndex(Globals.SurveyTableName, Globals.SurveyDepthField, False)
 
-            AddField("survey", "azimuth", "Double", False, True, False)
-            AddField("survey", "dip", "Double", False, True, False)
-            AddField("survey", "InstrumentType", "varchar(100)", True, True, False)
-            AddField("survey", "mag_azimuth", "Double", True, True, False)
-            AddField("survey", "Comments", "MEMO", True, True, False)
-            AddTrackingFields("survey")
+            AddField(Globals.SurveyTableName, "azimuth", "Double", False, True, False)
+            AddField(Globals.SurveyTableName, "dip", "Double", False, True, False)
+            AddField(Globals.SurveyTableName, "InstrumentType", "varchar(100)", True, True, False)
+            AddField(Globals.SurveyTableName, "mag_azimuth", "Double", True, True, False)
+            AddField(Globals.SurveyTableName, "Comments", "MEMO", True, True, False)
+            AddTrackingFields(Globals.SurveyTableName)
 
 
         Catch myException As Exception

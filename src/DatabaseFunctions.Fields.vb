@@ -190,9 +190,8 @@ Partial Module DatabaseFunctions
         Dim MyDate As Date
 
         Try
-            ' Date.Parse uses the current culture, so day-first input is read day-first only under
-            ' a day-first culture.
-            MyDate = Date.Parse(CurrentDate)
+            ' The day comes first whatever the current culture.
+            MyDate = Date.Parse(CurrentDate, Globalization.CultureInfo.GetCultureInfo("en-GB"))
         Catch ex As Exception
             ' Unparseable input silently becomes the current time.
             MyDate = Now()

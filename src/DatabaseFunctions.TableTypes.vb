@@ -358,7 +358,7 @@ Partial Module DatabaseFunctions
         {".doc", {&HD0, &HCF, &H11, &HE0, &HA1, &HB1, &H1A, &HE1}},
         {".xls", {&HD0, &HCF, &H11, &HE0, &HA1, &HB1, &H1A, &HE1}},
         {".ppt", {&HD0, &HCF, &H11, &HE0, &HA1, &HB1, &H1A, &HE1}},
-        {".mdb", {&HD0, &HCF, &H11, &HE0, &HA1, &HB1, &H1A, &HE1}},
+        {".mdb", {&H0, &H1, &H0, &H0, &H53, &H74, &H61, &H6E, &H64, &H61, &H72, &H64, &H20, &H4A, &H65, &H74, &H20, &H44, &H42}},
         {".rtf", {&H7B, &H5C, &H72, &H74, &H66}}
     }
 
@@ -375,6 +375,16 @@ Partial Module DatabaseFunctions
                 Exit For
             End If
         Next
+
+        ' The zip-based and the older compound formats each share one signature, so the part or
+        ' stream name that each program writes tells them apart.
+        If detectedExt = ".docx" Then
+            If IndexOfSequence(oleBlob, System.Text.Encoding.ASCII.GetBytes("xl/")) >= 0 Then detectedExt = ".xlsx"
+            If IndexOfSequence(oleBlob, System.Text.Encoding.ASCII.GetBytes("ppt/")) >= 0 Then detectedExt = ".pptx"
+        ElseIf detectedExt = ".doc" Then
+            If IndexOfSequence(oleBlob, System.Text.Encoding.Unicode.GetBytes("Workbook")) >= 0 Then detectedExt = ".xls"
+            If IndexOfSequence(oleBlob, System.Text.Encoding.Unicode.GetBytes("PowerPoint Document")) >= 0 Then detectedExt = ".ppt"
+        End If
 
         ' If we didn't find a signature, write the entire blob to a temp file and open it
         If foundIndex = -1 Then foundIndex = 0 ' fallback to whole blob

@@ -203,8 +203,9 @@ Partial Module GeneralFunctions
             If IsNumeric(InVal) Then
                 mystring = InVal.ToString
                 ' IsNumeric follows the current culture, so where comma is the decimal separator
-                ' 2,4 passes as numeric and is written as 2.4.
-                mystring = ReplaceChar(mystring, ",", ".")      'For Continental Europe 2023-07-17
+                ' 2,4 passes as numeric and is written as 2.4. Where comma is the thousands
+                ' separator, 1,234 is written as 1234.
+                mystring = ReplaceChar(mystring, ",", If(Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberGroupSeparator = ",", "", "."))      'For Continental Europe 2023-07-17
             ElseIf Not (IsNumeric(InVal)) Then
                 mystring = ("'" & InVal & "'")
             ElseIf mystring = "''" Then

@@ -47,7 +47,7 @@ Partial Module GeneralFunctions
                     ' to-depth, starting from 0. Example: intervals 2-5, 5-8 and 10-12 with
                     ' maxdepth 15 give blanks 0-2, 8-10 and 12-15.
                     If dr(2) <> lastto Then
-                        sql = "INSERT INTO " & fPar(tablename) & " (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & "," & fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & "," & sampfieldname & ") VALUES ('" & safeProject & "','" & safeBorehole & "'," & CStr(lastto) & "," & dr(2) & ",'DUMMY BLANK SAMPLE')"
+                        sql = "INSERT INTO " & fPar(tablename) & " (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & "," & fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & "," & sampfieldname & ") VALUES ('" & safeProject & "','" & safeBorehole & "'," & InvariantText(lastto) & "," & InvariantText(dr(2)) & ",'DUMMY BLANK SAMPLE')"
                         ExecuteSQL(sql, True, False, Nothing, Nothing)
                     End If
                     lastto = dr(3)
@@ -57,7 +57,7 @@ Partial Module GeneralFunctions
             ' a single blank from 0 to maxdepth. Nothing is added when maxdepth is not past the
             ' last to-depth.
             If maxdepth > lastto Then
-                sql = "INSERT INTO " & fPar(tablename) & " (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & "," & fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & "," & sampfieldname & ") VALUES ('" & safeProject & "','" & safeBorehole & "'," & CStr(lastto) & "," & CStr(maxdepth) & ",'DUMMY BLANK SAMPLE')"
+                sql = "INSERT INTO " & fPar(tablename) & " (" & fPar(ProjectFieldName) & "," & fPar(BoreholeFieldName) & "," & fPar(DepthFromFieldName) & "," & fPar(DepthToFieldName) & "," & sampfieldname & ") VALUES ('" & safeProject & "','" & safeBorehole & "'," & InvariantText(lastto) & "," & InvariantText(maxdepth) & ",'DUMMY BLANK SAMPLE')"
                 ExecuteSQL(sql, True, False, Nothing, Nothing)
             End If
             myCommand.dispose()
@@ -233,6 +233,7 @@ Partial Module GeneralFunctions
                 wd.Write("0,           0.000,           0.000,           0.000,           0.000,           0.000,           0.000 " + vbCrLf)
                 Do
                     line = rd.ReadLine()
+                    If line Is Nothing Then Exit Do
                     ' Output order is 1, Y, X, Z, then every other field in input order.
                     readln = "1," & Val(fParse(line, y, " ")) & "," & Val(fParse(line, x, " ")) & "," & Val(fParse(line, z, " ")) & ","
                     For i = 1 To numfields
@@ -304,6 +305,7 @@ Partial Module GeneralFunctions
                 Dim redpt As Long = 0
                 Do
                     line = rd.ReadLine()
+                    If line Is Nothing Then Exit Do
                     tmpx = Val(fParse(line, x, " "))
                     tmpy = Val(fParse(line, y, " "))
                     tmpz = Val(fParse(line, z, " "))

@@ -43,8 +43,8 @@ Partial Module GeneralFunctions
             ' Skip the "new row" placeholder row if present
             If row.IsNewRow Then Continue For
 
-            ' Get cell value from the first column
-            Dim val As Object = row.Cells(0).Value
+            ' Get cell value from the named column
+            Dim val As Object = row.Cells(columnName).Value
             If val Is Nothing OrElse val Is DBNull.Value Then Continue For
 
             ' Convert to string (or customize as needed)

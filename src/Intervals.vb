@@ -20,7 +20,7 @@ Public Class Intervals
 
     End Sub
 
-    Public Function Width(IntervalNumber) As Integer
+    Public Function Width(IntervalNumber) As Double
         Width = Tos(IntervalNumber) - Froms(IntervalNumber)
     End Function
 
@@ -466,7 +466,7 @@ NextInterval:
                             InIntervals.TempTos(numin), InIntervals.Errors(numin), InIntervals.Samp_ids(numin)
                         InIntervals.Froms(numin) = R(0)
                         InIntervals.Tos(numin) = R(1)
-                        InIntervals.Field1(numin) = NullSafeString(R(2), "")
+                        InIntervals.Field1(numin) = NullSafeString(InvariantText(R(2)), "")
                     Loop
                 End If
                 Finally

@@ -458,9 +458,6 @@ Public Class clsSurpacStringFile
                 ' The first header line must hold at least four comma-separated fields.
                 Dim Fields = FileRead(0).Split(",")
 
-                ' From here on StringFileName holds the header's first field, not the path passed
-                ' in. SaveFile writes to this name.
-                StringFileName = Fields(0)
                 StringFileDate = Fields(1)
                 StringFilePurpose = Fields(2)
                 StylesFileName = Fields(3)

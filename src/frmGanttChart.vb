@@ -140,9 +140,9 @@ Public Class frmGanttChart
             Dim EndDate As Date
             ' These are seeds that any real date replaces. EndDate starts very early so the first
             ' finish date always moves it, and StartDate starts very late.
-            Date.TryParse("1799-aug-01", EndDate)
+            EndDate = New Date(1799, 8, 1)
             Dim StartDate As Date
-            Date.TryParse("2099-aug-01", StartDate)
+            StartDate = New Date(2099, 8, 1)
             'Read the Project From the Table and Cast the Data TYpes
             Dim StartTime As Integer = 0
             ' Rows are filtered on the chart's project with single quotes doubled. Sorting by the start

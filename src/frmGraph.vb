@@ -1043,8 +1043,9 @@ Public Class frmGraph
             Dim RegressionM As Double = (maxfiltered * xytotal - xtotal * ytotal) / (maxfiltered * xsquaredtotal - xtotal ^ 2)
             Dim RegressionC As Double = (ytotal - RegressionM * xtotal) / maxfiltered
             Dim r2 As Double
-            ' The r2 reported is 1 - Σ(y - x)² / Σy², taken over the same filtered points.
-            r2 = 1 - SStotal / ysquaredtotal
+            ' The r2 reported is the square of the correlation of the same filtered points, which
+            ' is the share of their spread that the fitted line explains.
+            r2 = (maxfiltered * xytotal - xtotal * ytotal) ^ 2 / ((maxfiltered * xsquaredtotal - xtotal ^ 2) * (maxfiltered * ysquaredtotal - ytotal ^ 2))
             HelpMessage("Regression Equation : y=" & SigFig(RegressionM, 3) & "x + " & SigFig(RegressionC, 3) & " r2 = " & SigFig(r2, 3))
             ' The line spans the x scale from the last paint.
             Ranges(u).XValues(1) = XScaleMin
@@ -1430,7 +1431,7 @@ Public Class frmGraph
                         ' so g is about 2.846 * 0.549 = 1.563.
                         Dim g As Double = (n - 1) / Math.Sqrt(n) * Math.Sqrt(ttest ^ 2 / (n - 2 + ttest ^ 2))
                         Dim OutliersExist As Boolean = False
-                        If extrememinusaverage > g Then
+                        If extrememinusaverage / MeanSD > g Then
                             OutliersExist = True
                             notedialog.AppendRegularText("Outliers exist at the " & Int(alpha * 100) & "% significance level" & vbCr)
                         Else

@@ -452,7 +452,7 @@ Public Class frmLabImportDataGrid
                 DGCell = CType(DataGridView2.Item(1, RowIndex), DataGridViewComboBoxCell)
 
                 Dim DGComboCell As Object = DataGridView2.Item(1, RowIndex)
-                AddFieldNamesAsDataGridComboItems(DGCell, "AssayResults", CStr(cellvalue.value.ToString))
+                AddFieldNamesAsDataGridComboItems(DGCell, cboAssayResults.Text, CStr(cellvalue.value.ToString))
                 Dim FoundField As Boolean
 
                 FoundField = CheckIfFieldExists(cboSampling.Text, DGCell.Value)
@@ -580,17 +580,17 @@ Public Class frmLabImportDataGrid
 
                 Call AddTrackingFields(cboSampling.Text)
                 Call AddTrackingFields(cboAssayResults.Text)
-                Call AddField("AssayResults", "LabFileName", "VARCHAR", True, True, False)
+                Call AddField(cboAssayResults.Text, "LabFileName", "VARCHAR", True, True, False)
                 Call AddField(cboSampling.Text, "LabFileName", "VARCHAR", True, True, False)
-                Call AddField("AssayResults", "Batch", "VARCHAR", True, True, False)
+                Call AddField(cboAssayResults.Text, "Batch", "VARCHAR", True, True, False)
                 Call AddField(cboSampling.Text, "Batch", "VARCHAR", True, True, False)
 
-                If CheckIfFieldExists("AssayResults", "ImportAction") = False Then
-                    Call AddField("AssayResults", "ImportAction", "VARCHAR", True, True, False)
+                If CheckIfFieldExists(cboAssayResults.Text, "ImportAction") = False Then
+                    Call AddField(cboAssayResults.Text, "ImportAction", "VARCHAR", True, True, False)
                 End If
 
-                If CheckIfFieldExists("AssayResults", BoreholeFieldName) = False Then
-                    Call AddField("AssayResults", BoreholeFieldName, "VARCHAR", True, True, False)
+                If CheckIfFieldExists(cboAssayResults.Text, BoreholeFieldName) = False Then
+                    Call AddField(cboAssayResults.Text, BoreholeFieldName, "VARCHAR", True, True, False)
                 End If
             Catch ex As Exception
 
@@ -735,9 +735,9 @@ Public Class frmLabImportDataGrid
                         ImportedSamples = True
                     End If
                     If LIMSFileName = "" Then LIMSFileName = "-"
-                    SQLstring = "UPDATE AssayResults SET LabFileName = '" & SqlText(ReturnFileNameNoFolders(LIMSFileName)) & "' WHERE "
-                    SQLstring = SQLstring & "AssayResults." & fPar(ProjectFieldName) & " = '" & SqlText(CurrentProject) & "' AND "
-                    SQLstring = SQLstring & "AssayResults." & fPar(SampleNumberFieldName) & " = '" & SqlText(MySampleCell.Value) & "'; "
+                    SQLstring = "UPDATE " & cboAssayResults.Text & " SET LabFileName = '" & SqlText(ReturnFileNameNoFolders(LIMSFileName)) & "' WHERE "
+                    SQLstring = SQLstring & cboAssayResults.Text & "." & fPar(ProjectFieldName) & " = '" & SqlText(CurrentProject) & "' AND "
+                    SQLstring = SQLstring & cboAssayResults.Text & "." & fPar(SampleNumberFieldName) & " = '" & SqlText(MySampleCell.Value) & "'; "
                     Call DatabaseExplorer.BackGroundSQL.AddNewSQL(SQLstring)
 
                     SQLstring = "UPDATE " & Me.cboSampling.Text & " SET LabFileName = '" & SqlText(ReturnFileNameNoFolders(LIMSFileName)) & "' WHERE "
@@ -773,7 +773,8 @@ Public Class frmLabImportDataGrid
 
                     SQLstring = SQLstring & SQLString2
 
-                    Call DatabaseExplorer.BackGroundSQL.AddNewSQL(SQLstring)
+                    ' Written at once, not queued, so the next one's type number counts this row.
+                    Call ExecuteSQL(SQLstring, False, False)
 
                     colcounter = 0
                     For Each AssayCell In AssayResultCells
@@ -813,7 +814,8 @@ Public Class frmLabImportDataGrid
 
                     SQLstring = SQLstring & SQLString2
 
-                    Call DatabaseExplorer.BackGroundSQL.AddNewSQL(SQLstring)
+                    ' Written at once, not queued, so the next one's type number counts this row.
+                    Call ExecuteSQL(SQLstring, False, False)
 
                     colcounter = 0
                     For Each AssayCell In AssayResultCells
@@ -852,7 +854,8 @@ Public Class frmLabImportDataGrid
 
                     SQLstring = SQLstring & SQLString2
 
-                    Call DatabaseExplorer.BackGroundSQL.AddNewSQL(SQLstring)
+                    ' Written at once, not queued, so the next one's type number counts this row.
+                    Call ExecuteSQL(SQLstring, False, False)
 
                     colcounter = 0
                     For Each AssayCell In AssayResultCells
@@ -922,10 +925,10 @@ ImportFinished:
 
         Try
             ' Find the highest number in the sequence
-            MyText = "SELECT AssayResults.Type FROM AssayResults WHERE AssayResults." & fPar(ProjectFieldName) & " =" & _
-                NumberString(project) & " AND LEFT(AssayResults.TYPE," & TypeLength & ") = " & NumberString(TypeName)
+            MyText = "SELECT " & cboAssayResults.Text & ".Type FROM " & cboAssayResults.Text & " WHERE " & cboAssayResults.Text & "." & fPar(ProjectFieldName) & " =" & _
+                NumberString(project) & " AND LEFT(" & cboAssayResults.Text & ".TYPE," & TypeLength & ") = " & NumberString(TypeName)
 
-            MyText = MyText & " ORDER BY AssayResults.Type DESC"
+            MyText = MyText & " ORDER BY " & cboAssayResults.Text & ".Type DESC"
 
             m_connection = New MyDBConnection
             w_command = m_connection.Connection.CreateCommand
@@ -962,12 +965,12 @@ ImportFinished:
         If Result = "" Then
             Exit Sub
         End If
-        SQLstring = "UPDATE AssayResults SET AssayResults." & fPar(SampleField) & " = " & NumberString(Result) & ","
-        SQLstring = SQLstring & " AssayResults.ModifiedBy = " & NumberString(Environment.UserName) & ","
-        SQLstring = SQLstring & " AssayResults.DateModified = " & FormatDBDate(Now)
-        SQLstring = SQLstring & " WHERE AssayResults." & fPar(ProjectFieldName) & " = " & NumberString(ProjectName) & " AND "
-        SQLstring = SQLstring & "AssayResults." & fPar(SampleNumberFieldName) & " = '" & SqlText(SampleNumber) & "' AND "
-        SQLstring = SQLstring & "AssayResults.Type = " & NumberString(SampType) & ";"
+        SQLstring = "UPDATE " & cboAssayResults.Text & " SET " & cboAssayResults.Text & "." & fPar(SampleField) & " = " & NumberString(Result) & ","
+        SQLstring = SQLstring & " " & cboAssayResults.Text & ".ModifiedBy = " & NumberString(Environment.UserName) & ","
+        SQLstring = SQLstring & " " & cboAssayResults.Text & ".DateModified = " & FormatDBDate(Now)
+        SQLstring = SQLstring & " WHERE " & cboAssayResults.Text & "." & fPar(ProjectFieldName) & " = " & NumberString(ProjectName) & " AND "
+        SQLstring = SQLstring & cboAssayResults.Text & "." & fPar(SampleNumberFieldName) & " = '" & SqlText(SampleNumber) & "' AND "
+        SQLstring = SQLstring & cboAssayResults.Text & ".Type = " & NumberString(SampType) & ";"
         Call DatabaseExplorer.BackGroundSQL.AddNewSQL(SQLstring)
     End Sub
     Private Sub UpdateAssaysValue(ByVal ProjectName As String, ByVal SampleNumber As String, ByVal SampleFields As List(Of String), ByVal Results As List(Of String), ByVal SampType As String)
@@ -1037,11 +1040,11 @@ ImportFinished:
 
         Try
             ' Find the highest number in the sequence
-            MyText = "SELECT AssayResults.Type FROM AssayResults WHERE AssayResults." & fPar(ProjectFieldName) & " =" & _
-                NumberString(project) & " AND LEFT(AssayResults.Type," & TypeLength & ") = " & NumberString(TypeName) &
-                " AND AssayResults." & fPar(SampleNumberFieldName) & " = '" & SqlText(samp) & "' "
+            MyText = "SELECT " & cboAssayResults.Text & ".Type FROM " & cboAssayResults.Text & " WHERE " & cboAssayResults.Text & "." & fPar(ProjectFieldName) & " =" & _
+                NumberString(project) & " AND LEFT(" & cboAssayResults.Text & ".Type," & TypeLength & ") = " & NumberString(TypeName) &
+                " AND " & cboAssayResults.Text & "." & fPar(SampleNumberFieldName) & " = '" & SqlText(samp) & "' "
 
-            MyText = MyText & " ORDER BY AssayResults.Type DESC"
+            MyText = MyText & " ORDER BY " & cboAssayResults.Text & ".Type DESC"
 
             m_connection = New MyDBConnection
             w_command = m_connection.Connection.CreateCommand

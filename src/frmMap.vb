@@ -240,8 +240,8 @@ Public Class frmMap
     Private Sub frmMap_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         'save ini settings
         Dim CurrentConfig As New IniFile(CurrentDBDefFile)
-        ' The scale is saved as an integer, so fractional zoom levels are rounded when written.
-        CurrentConfig.WriteInteger("QuickMap", "Mapscale", MapScale)
+        ' The scale is saved with a decimal point, so fractional zoom levels are kept.
+        CurrentConfig.WriteString("QuickMap", "Mapscale", InvariantText(MapScale))
     End Sub
 
     Private Sub frmMap_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -284,7 +284,7 @@ Public Class frmMap
             Dim CurrentConfig As New IniFile(CurrentDBDefFile)
             ' Each reload resets the zoom to the scale stored in the ini file, with a default of
             ' 1.
-            MapScale = CurrentConfig.GetInteger("QuickMap", "Mapscale", 1)
+            MapScale = Val(CurrentConfig.GetString("QuickMap", "Mapscale", "1"))
             ColourbyField = CurrentConfig.GetString("QuickMap", "ColourBy", ProjectFieldName)
 
             'check if field names are set in datadef file

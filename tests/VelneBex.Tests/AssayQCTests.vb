@@ -167,6 +167,16 @@ Public Class AssayQCTests
         Dim Y = (Field("PlotHeight") - Field("TopMargin") - Field("BottomMargin")) / (Field("YScaleMax") - Field("YScaleMin")) * (Field("YScaleMax") - 5.0) + Field("TopMargin")
         GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Graph.Panel1, {New MouseEventArgs(MouseButtons.None, 0, CInt(X), CInt(Y), 0)})
         Assert.EndsWith(vbCr & "5" & vbCr, Graph.ToolTip1.GetToolTip(Graph.Panel1))
+        ' Eight results in two even groups hold no outlier, whatever their unit.
+        Run(Db, "UPDATE AssayResults SET Au=IF(samp_id='C1','5000','5600') WHERE samp_id IN ('C1','C2');" &
+            "INSERT INTO SubmittedControls (Project,samp_id,ControlName,Batch) VALUES ('P1','C3','OREAS1','B3'),('P1','C4','OREAS1','B4'),('P1','C5','OREAS1','B5'),('P1','C6','OREAS1','B6'),('P1','C7','OREAS1','B7'),('P1','C8','OREAS1','B8');" &
+            "INSERT INTO AssayResults (Project,samp_id,Type,Batch,Au) VALUES ('P1','C3','RESULT1','B3','5000'),('P1','C4','RESULT1','B4','5000'),('P1','C5','RESULT1','B5','5000'),('P1','C6','RESULT1','B6','5600'),('P1','C7','RESULT1','B7','5600'),('P1','C8','RESULT1','B8','5600')")
+        Answering(Sub()
+                      Click("Assay Results\Submitted Controls\OREAS1\Au", MouseButtons.Right)
+                      Forms.DatabaseExplorer.GraphToolStripMenuItem.PerformClick()
+                      Opened(Of frmGraph).tsbStats.PerformClick()
+                  End Sub)
+        Assert.Contains("No outliers exist at the 95% significance level", Opened(Of NoteDialogBox)().rtx1.Text)
     End Sub
 
     <Fact>
@@ -253,7 +263,7 @@ Public Class AssayQCTests
         Assert.Single(Messages)
         Assert.Same(Graph.PrintDocument1, Previewed)
         Assert.True(Clipboard.ContainsImage)
-        Assert.Equal({"Parity (x=y)", "Regression : y=0.84x + 0.2 r2 = 0.981", "RMA Line : y=0.85x + 0.19"}, Graph.GraphRanges.Skip(2).Select(Function(r) r.Name))
+        Assert.Equal({"Parity (x=y)", "Regression : y=0.84x + 0.2 r2 = 0.97", "RMA Line : y=0.85x + 0.19"}, Graph.GraphRanges.Skip(2).Select(Function(r) r.Name))
         Dim Notes = Opened(Of NoteDialogBox)().rtx1.Text
         Assert.Contains("All pairs : n = 3", Notes)
         Assert.Contains("Average Original Assay : 1.0333", Notes)
@@ -282,6 +292,6 @@ Public Class AssayQCTests
                                    Graph.AddRegressionLineToolStripMenuItem.PerformClick()
                                    Graph.ToolStripMenuRMA.PerformClick()
                                End Sub))
-        Assert.Equal({"Regression : y=0.8x + 533.27 r2 = 0.975", "RMA Line : y=0.81x + 516.69"}, Graph.GraphRanges.Skip(2).Select(Function(r) r.Name))
+        Assert.Equal({"Regression : y=0.8x + 533.27 r2 = 0.98", "RMA Line : y=0.81x + 516.69"}, Graph.GraphRanges.Skip(2).Select(Function(r) r.Name))
     End Sub
 End Class

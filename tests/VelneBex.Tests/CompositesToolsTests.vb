@@ -45,8 +45,11 @@ Public Class CompositesToolsTests
         OpenAssayDatabase()
         Run(DB, "CREATE TABLE Zones (Project varchar(100), hole_id varchar(100), depth_from double, depth_to double, Zone varchar(50))")
         Run(DB, "INSERT INTO Zones VALUES ('P1','BH1',0,2,'Ore'),('P1','BH1',2,4,'Waste'),('P1','BH2',0,2,'Ore'),('P1','BH2',2,4,'Waste')")
+        Run(DB, "UPDATE Assays SET Au=2.5 WHERE hole_id='BH2' AND depth_from=2")
         RefreshSchemas(False)
-        Dim Messages = Answering(Sub()
+        ' A user whose locale writes decimals with a comma gets the same results.
+        Dim Messages As List(Of String) = Nothing
+        InCulture("de-DE", Sub() Messages = Answering(Sub()
                                      Forms.DatabaseExplorer.CreateCompositesToolStripMenuItem.PerformClick()
                                      Dim Dialog = OpenWindow(Of CompositesDialogBox)()
                                      Dialog.cboProject.Text = "P1"
@@ -65,12 +68,12 @@ Public Class CompositesToolsTests
                                      Dialog.txIntervalWidth.Text = "2" : Dialog.txMinimumWidth.Text = "1"
                                      Dialog.cboFixedWidthResultsTable.Text = "AuFixed"
                                      Dialog.OK_Button.PerformClick()
-                                 End Sub, Sub(W) If W.Text = "Compositing" Then W.DialogResult = DialogResult.No)
+                                 End Sub, Sub(W) If W.Text = "Compositing" Then W.DialogResult = DialogResult.No))
         ' Each result field is added once, for the first borehole, with no error box for the second.
         Assert.Equal({Done, Done}, Messages)
         Assert.Equal(3.0, CDbl(Run(DB, "SELECT Au FROM AuComp WHERE hole_id='BH2' AND Zone='Ore'")))
-        Assert.Equal(1.0, CDbl(Run(DB, "SELECT Au FROM AuComp WHERE hole_id='BH2' AND Zone='Waste'")))
-        Assert.Equal("3,1", Run(DB, "SELECT GROUP_CONCAT(Au ORDER BY depth_from) FROM AuFixed WHERE hole_id='BH2' AND depth_to<=4"))
+        Assert.Equal(2.5, CDbl(Run(DB, "SELECT Au FROM AuComp WHERE hole_id='BH2' AND Zone='Waste'")))
+        Assert.Equal("3,2.5", Run(DB, "SELECT GROUP_CONCAT(Au ORDER BY depth_from) FROM AuFixed WHERE hole_id='BH2' AND depth_to<=4"))
     End Sub
 
     <Fact>
@@ -110,6 +113,23 @@ Public Class CompositesToolsTests
                              End Sub, Sub(W) W.DialogResult = If(W.Text = "Compositing", DialogResult.Yes, DialogResult.No))
         Assert.Equal({"Overwrite Existing Compositing Results: Delete the contents of the destinations table?", Done}, Messages)
         Assert.Equal("0-2 High,2-4 Low,5-6 Old", Run(DB, "SELECT GROUP_CONCAT(depth_from,'-',depth_to,' ',Class ORDER BY depth_from) FROM AuClass WHERE hole_id='BH1'"))
+        ' Each point of a point-depth table spans halfway to its neighbours, and the last one down
+        ' to its own depth, in a locale that writes decimals with a comma too.
+        Run(DB, "CREATE TABLE AuPoints (Project varchar(100), hole_id varchar(100), depth double, Au double)")
+        Run(DB, "INSERT INTO AuPoints VALUES ('P1','BH1',10,2),('P1','BH1',11,0.5),('P1','BH1',16,5)")
+        RefreshSchemas(False)
+        InCulture("de-DE", Sub() Messages = Answering(Sub()
+                                                          Forms.DatabaseExplorer.CreateCompositesToolStripMenuItem.PerformClick()
+                                                          Dim Dialog = OpenWindow(Of CompositesDialogBox)()
+                                                          Dialog.cboProject.Text = "P1" : Dialog.cboBorehole.Text = "BH1"
+                                                          Dialog.TabControl1.SelectedTab = Dialog.tabClassifyNumeric
+                                                          Dialog.cboInpTable.Text = "AuPoints" : Dialog.cboInpField.Text = "Au"
+                                                          Dialog.cboDestTable.Text = "AuClass" : Dialog.cboDestField.Text = "Class"
+                                                          Dialog.DataGridView1.Rows.Add("0", "1", "Low")
+                                                          Dialog.DataGridView1.Rows.Add("1", "10", "High")
+                                                          Dialog.OK_Button.PerformClick()
+                                                      End Sub, Sub(W) W.DialogResult = DialogResult.Yes))
+        Assert.Equal("10-10.5 High,10.5-13.5 Low,13.5-16 High", Run(DB, "SELECT GROUP_CONCAT(depth_from,'-',depth_to,' ',Class ORDER BY depth_from) FROM AuClass WHERE hole_id='BH1'"))
     End Sub
 
     <Fact>
@@ -547,6 +567,12 @@ Public Class CompositesToolsTests
         Dim Sheet = Application.OpenForms.OfType(Of frmDataGrid).Last
         Assert.Equal("P1 BH1 S1", Sheet.Text)
         Assert.Equal(3, Sheet.DataGridView1.Rows.Cast(Of DataGridViewRow).Count(Function(R) Not R.IsNewRow))
+        Answering(Sub() Sheet.Close(), Sub(W) W.DialogResult = DialogResult.No)
+        ' A double-click opens the sample's rows for capture into the analysis table.
+        Dim Sample = ClickNode("Projects", "P1", "Boreholes", "BH1", "Samples", "S1")
+        Answering(Sub() Forms.DatabaseExplorer.GetType.GetMethod("TreeView_NodeMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Forms.DatabaseExplorer, {Sample.TreeView, New TreeNodeMouseClickEventArgs(Sample, MouseButtons.Left, 2, 0, 0)}))
+        Sheet = Application.OpenForms.OfType(Of frmDataGrid).Last
+        Assert.Equal("ProximateAnalysis", Sheet.BaseTable)
         Answering(Sub() Sheet.Close(), Sub(W) W.DialogResult = DialogResult.No)
     End Sub
 

@@ -109,6 +109,12 @@ Public Class DatabaseSessionTests
         Next
         Assert.Contains("Geology", TreeTables)
         Assert.Contains("AssayResults", TreeTables)
+        ' A survey table named in the settings gets the survey fields itself.
+        Dim DBdef As New IniFile(CurrentDBDefFile)
+        DBdef.WriteString("Database", "SurveyTable", "DownholeSurvey")
+        LoadGlobals(CurrentDBDefFile)
+        Answering(Sub() CreateSurveyTable())
+        Assert.Equal(1L, Run("", "SELECT COUNT(*) FROM information_schema.COLUMNS WHERE TABLE_SCHEMA='vbt_session' AND TABLE_NAME='DownholeSurvey' AND COLUMN_NAME='azimuth'"))
     End Sub
 
     ''' <summary>Through the wizard: "Configure an empty database" with Coal wash and Logging codes creates the wash tables and the codes.</summary>

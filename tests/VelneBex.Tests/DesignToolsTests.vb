@@ -454,18 +454,19 @@ Public Class DesignToolsTests
     <Fact>
     Public Sub InsertBlankSamplesFillsTheGapsToTheMaxDepth()
         Run(DB, "ALTER TABLE Geology ADD samp_id varchar(20)")
-        Run(DB, "UPDATE Geology SET depth_from=8 WHERE depth_from=5")
-        Run(DB, "UPDATE collar SET max_depth=12")
-        Answering(Sub()
-                      RefreshSchemas(False)
-                      E.IToolStripMenuItem.PerformClick()
-                  End Sub, Sub(Window)
-                               With CType(Window, frmSelectTable)
-                                   .cboTableName.Text = "Geology" : .cboFieldName.Text = "samp_id" : .ProjectName = "P1"
-                                   .DialogResult = DialogResult.OK
-                               End With
-                           End Sub)
-        Assert.Equal("6-8,10-12", Value("SELECT GROUP_CONCAT(CONCAT(depth_from,'-',depth_to) ORDER BY depth_from) FROM Geology WHERE samp_id='DUMMY BLANK SAMPLE'"))
+        Run(DB, "UPDATE Geology SET depth_from=8.5 WHERE depth_from=5")
+        Run(DB, "UPDATE collar SET max_depth=12.5")
+        ' Fractional depths are written the same in a locale that writes decimals with a comma.
+        InCulture("de-DE", Sub() Answering(Sub()
+                                               RefreshSchemas(False)
+                                               E.IToolStripMenuItem.PerformClick()
+                                           End Sub, Sub(Window)
+                                                        With CType(Window, frmSelectTable)
+                                                            .cboTableName.Text = "Geology" : .cboFieldName.Text = "samp_id" : .ProjectName = "P1"
+                                                            .DialogResult = DialogResult.OK
+                                                        End With
+                                                    End Sub))
+        Assert.Equal("6-8.5,10-12.5", Value("SELECT GROUP_CONCAT(CONCAT(depth_from,'-',depth_to) ORDER BY depth_from) FROM Geology WHERE samp_id='DUMMY BLANK SAMPLE'"))
     End Sub
 
     <Fact>

@@ -176,10 +176,14 @@ Public Class ExplorerGridTests
         Click("Projects\P1\Boreholes\BH1")
         Answering(Sub() Explorer.AddFieldTextAsTooltipToolStripMenuItem.PerformClick(), Sub(W)
                                                                                              Forms.ListSelector.lbItems.SelectedItem = "z"
+                                                                                             Forms.ListSelector.Button2.PerformClick()
                                                                                              W.DialogResult = DialogResult.OK
                                                                                          End Sub)
         Assert.Equal("z", New IniFile(CurrentDBDefFile).GetString("Database", "ToolTipField", ""))
         Assert.Equal("z=3", Node("vbt_grid\Projects\P1\Boreholes\BH1").ToolTipText)
+        ' OK with the field kept in the selected list leaves the setting as it is.
+        Answering(Sub() Explorer.AddFieldTextAsTooltipToolStripMenuItem.PerformClick(), Sub(W) W.DialogResult = DialogResult.OK)
+        Assert.Equal("z", New IniFile(CurrentDBDefFile).GetString("Database", "ToolTipField", ""))
     End Sub
 
     <Fact>

@@ -276,7 +276,11 @@ Public Class ImportExportTests
         Run(Db, "UPDATE collar SET DateStarted = NULL")
         Run(Db, "UPDATE survey SET azimuth = 45, DateModified = NULL")
         Run(Db, "UPDATE lith SET rock = 'Changed', datemodified = NULL")
-        Assert.Equal("VelneBex: Complete import of BH1", ImportFile(FileName, Action).Last)
+        ' A day-first date, as the format's comment gives them, reads the same in a month-first locale.
+        File.WriteAllText(FileName, File.ReadAllText(FileName).Replace("2019-05-06", "06/05/2019 00:00:00"))
+        Dim Shown As List(Of String) = Nothing
+        InCulture("en-US", Sub() Shown = ImportFile(FileName, Action))
+        Assert.Equal("VelneBex: Complete import of BH1", Shown.Last)
         Assert.Equal("2019-05-06", Run(Db, "SELECT CAST(DateStarted AS CHAR) FROM collar WHERE hole_id = 'BH1'"))
         Assert.Equal("90 2020-01-02", Run(Db, "SELECT GROUP_CONCAT(CONCAT_WS(' ', azimuth, DateModified)) FROM survey WHERE hole_id = 'BH1'"))
         Assert.Equal("Sand,Clay 2021-02-03", Run(Db, "SELECT GROUP_CONCAT(CONCAT_WS(' ', rock, datemodified) ORDER BY depth_from) FROM lith WHERE hole_id = 'BH1'"))
@@ -365,18 +369,12 @@ Public Class ImportExportTests
                       Form.butSave1.PerformClick()
                   End Sub, Sub(Window) If Window.Text = "Select Image File" Then ChooseFile(Form.OpenFileDialog1, Photo))
         ' A fractional depth is written with a point, whatever the culture.
-        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        Try
-            Answering(Sub()
-                          Form.butLoad.PerformClick()
-                          Form.txDepthFrom.Text = "2.5"
-                          Form.txDepthTo.Text = "3"
-                          Form.butSave1.PerformClick()
-                      End Sub, Sub(Window) If Window.Text = "Select Image File" Then ChooseFile(Form.OpenFileDialog1, Photo))
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = Culture
-        End Try
+        InCulture("de-DE", Sub() Answering(Sub()
+                                               Form.butLoad.PerformClick()
+                                               Form.txDepthFrom.Text = "2.5"
+                                               Form.txDepthTo.Text = "3"
+                                               Form.butSave1.PerformClick()
+                                           End Sub, Sub(Window) If Window.Text = "Select Image File" Then ChooseFile(Form.OpenFileDialog1, Photo)))
         Assert.Equal(1L, Run(Db, "SELECT COUNT(*) FROM CoreStripLogImages WHERE depth_from = 2.5 AND depth_to = 3"))
         Using Connection As New MySql.Data.MySqlClient.MySqlConnection(ServerConnection & ";database=" & Db)
             Connection.Open()
@@ -388,11 +386,12 @@ Public Class ImportExportTests
     End Sub
 
     ''' <summary>Opens FileName through File > Import > Assay Results, marks cells in frmLabImportDataGrid as a user does (select the column/row pairs, press the named button) and presses Import.</summary>
-    Private Shared Function ImportLabFile(FileName As String, Marks As List(Of Tuple(Of String, Integer()())), Optional Answer As DialogResult = DialogResult.None) As List(Of String)
+    Private Shared Function ImportLabFile(FileName As String, Marks As List(Of Tuple(Of String, Integer()())), Optional Answer As DialogResult = DialogResult.None, Optional Table As String = "AssayResults") As List(Of String)
         Return Answering(Sub()
                              Forms.DatabaseExplorer.AssayResultsToolStripMenuItem.PerformClick()
                              Dim Lab = Application.OpenForms.OfType(Of frmLabImportDataGrid).Last
                              Lab.txBatch.Text = "B1"
+                             Lab.cboAssayResults.Text = Table
                              For Each Mark In Marks
                                  Lab.DataGridView1.ClearSelection()
                                  For Each Cell In Mark.Item2
@@ -451,6 +450,17 @@ Public Class ImportExportTests
         Assert.Equal("BLK-A/BLANK1/<0.01/2;S001/DUPLICATE1/" & If(Extension = "xlsx", "0.5", "0.50") & "/118;S001/RESULT1/0.52/120/BH1;S002/RESULT1/<0.01/85/BH1;STD-1/STANDARD1/1.05/500",
                      Run(Db, "SELECT GROUP_CONCAT(CONCAT_WS('/', samp_id, Type, Au, Cu, hole_id) ORDER BY samp_id, Type SEPARATOR ';') FROM AssayResults WHERE Batch = 'B1'"))
         Assert.Equal("S001/0.52/120/lab." & Extension & ";S002/0.005/85/lab." & Extension, Run(Db, "SELECT GROUP_CONCAT(CONCAT_WS('/', samp_id, Au, Cu, LabFileName) ORDER BY samp_id SEPARATOR ';') FROM Samples WHERE Batch = 'B1'"))
+    End Sub
+
+    <Fact>
+    Public Sub BlanksOfOneBatchGoToTheChosenTableNumberedInTurn()
+        NewDatabase()
+        Run(Db, "CREATE TABLE LabResults LIKE AssayResults")
+        Dim FileName = Path.Combine(Work, "lab_blanks.csv")
+        File.WriteAllLines(FileName, {"samp_id,Au", "BLK,0.01", "BLK,0.02"})
+        ImportLabFile(FileName, New List(Of Tuple(Of String, Integer()())) From {Tuple.Create("btnResultColumns", {({1, 0})}), Tuple.Create("btnBlanks", {({0, 1}), ({0, 2})})}, Table:="LabResults")
+        Assert.Equal("BLK/BLANK1/0.01;BLK/BLANK2/0.02", Run(Db, "SELECT GROUP_CONCAT(CONCAT_WS('/', samp_id, Type, Au) ORDER BY Type SEPARATOR ';') FROM LabResults"))
+        Assert.Equal(0L, Run(Db, "SELECT COUNT(*) FROM AssayResults"))
     End Sub
 
     <Fact>

@@ -42,6 +42,7 @@ Public Class MapLogGanttTests
                                   Application.DoEvents()
                               End Sub)
         Dim Map As frmMap = QuickMapHandle
+        Dim ClosingScale As Double
         Try
             Assert.Empty(Shown)
             Assert.Equal({"H1", "H2", "H3"}, BoreholeLayer.Boreholes.Skip(1).Select(Function(B) B.HoleID))
@@ -59,9 +60,12 @@ Public Class MapLogGanttTests
             Assert.Equal({0.1, 0.9}, {Pixel("ScaleX", 1000), Pixel("ScaleX", 1200)}.Select(Function(X) Math.Round(X / Map.Panel1.Width, 6)))
             Assert.Equal(Map.Panel1.Height / 2, Pixel("ScaleY", 2050), 6)
             Map.CopyToClipboardToolStripMenuItem.PerformClick()
+            ClosingScale = Field(Of Double)(Map, "MapScale")
         Finally
             Map.Close()
         End Try
+        ' Closing keeps the zoom, fraction and all, for the next opening.
+        Assert.Equal(ClosingScale, Val(New IniFile(CurrentDBDefFile).GetString("QuickMap", "Mapscale", "")), 6)
     End Sub
 
     <Fact>

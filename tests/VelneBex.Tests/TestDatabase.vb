@@ -66,4 +66,15 @@ Friend Module TestDatabase
         End Try
         Return Shown
     End Function
+
+    ''' <summary>Runs Action under the culture Name, as a user of that locale would, and then puts the culture back.</summary>
+    Public Sub InCulture(ByVal Name As String, ByVal Action As Action)
+        Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(Name)
+        Try
+            Action()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+    End Sub
 End Module
