@@ -76,6 +76,21 @@ Public Class CompositesToolsTests
         Assert.Equal("3,2.5", Run(DB, "SELECT GROUP_CONCAT(Au ORDER BY depth_from) FROM AuFixed WHERE hole_id='BH2' AND depth_to<=4"))
     End Sub
 
+    ''' <summary>Classifies Au of InputTable for borehole BH1 of Project into AuClass (Low up to 1, High up to 10) in the compositing dialog, answering its windows with Answer.</summary>
+    Private Shared Function ClassifyBH1(ByVal Project As String, ByVal InputTable As String, ByVal Answer As Action(Of Form)) As List(Of String)
+        Return Answering(Sub()
+                             Forms.DatabaseExplorer.CreateCompositesToolStripMenuItem.PerformClick()
+                             Dim Dialog = OpenWindow(Of CompositesDialogBox)()
+                             Dialog.cboProject.Text = Project : Dialog.cboBorehole.Text = "BH1"
+                             Dialog.TabControl1.SelectedTab = Dialog.tabClassifyNumeric
+                             Dialog.cboInpTable.Text = InputTable : Dialog.cboInpField.Text = "Au"
+                             Dialog.cboDestTable.Text = "AuClass" : Dialog.cboDestField.Text = "Class"
+                             Dialog.DataGridView1.Rows.Add("0", "1", "Low")
+                             Dialog.DataGridView1.Rows.Add("1", "10", "High")
+                             Dialog.OK_Button.PerformClick()
+                         End Sub, Answer)
+    End Function
+
     <Fact>
     Public Sub ClassifyByValueWritesTheClassIntervals()
         OpenAssayDatabase()
@@ -100,17 +115,7 @@ Public Class CompositesToolsTests
         ' One borehole of every project, keeping the rows already there after No.
         Run(DB, "DELETE FROM AuClass WHERE hole_id='BH1'")
         Run(DB, "INSERT INTO AuClass (Project, hole_id, depth_from, depth_to, Class) VALUES ('P1','BH1',5,6,'Old')")
-        Messages = Answering(Sub()
-                                 Forms.DatabaseExplorer.CreateCompositesToolStripMenuItem.PerformClick()
-                                 Dim Dialog = OpenWindow(Of CompositesDialogBox)()
-                                 Dialog.cboProject.Text = "*" : Dialog.cboBorehole.Text = "BH1"
-                                 Dialog.TabControl1.SelectedTab = Dialog.tabClassifyNumeric
-                                 Dialog.cboInpTable.Text = "Assays" : Dialog.cboInpField.Text = "Au"
-                                 Dialog.cboDestTable.Text = "AuClass" : Dialog.cboDestField.Text = "Class"
-                                 Dialog.DataGridView1.Rows.Add("0", "1", "Low")
-                                 Dialog.DataGridView1.Rows.Add("1", "10", "High")
-                                 Dialog.OK_Button.PerformClick()
-                             End Sub, Sub(W) W.DialogResult = If(W.Text = "Compositing", DialogResult.Yes, DialogResult.No))
+        Messages = ClassifyBH1("*", "Assays", Sub(W) W.DialogResult = If(W.Text = "Compositing", DialogResult.Yes, DialogResult.No))
         Assert.Equal({"Overwrite Existing Compositing Results: Delete the contents of the destinations table?", Done}, Messages)
         Assert.Equal("0-2 High,2-4 Low,5-6 Old", Run(DB, "SELECT GROUP_CONCAT(depth_from,'-',depth_to,' ',Class ORDER BY depth_from) FROM AuClass WHERE hole_id='BH1'"))
         ' Each point of a point-depth table spans halfway to its neighbours, and the last one down
@@ -118,17 +123,7 @@ Public Class CompositesToolsTests
         Run(DB, "CREATE TABLE AuPoints (Project varchar(100), hole_id varchar(100), depth double, Au double)")
         Run(DB, "INSERT INTO AuPoints VALUES ('P1','BH1',10,2),('P1','BH1',11,0.5),('P1','BH1',16,5)")
         RefreshSchemas(False)
-        InCulture("de-DE", Sub() Messages = Answering(Sub()
-                                                          Forms.DatabaseExplorer.CreateCompositesToolStripMenuItem.PerformClick()
-                                                          Dim Dialog = OpenWindow(Of CompositesDialogBox)()
-                                                          Dialog.cboProject.Text = "P1" : Dialog.cboBorehole.Text = "BH1"
-                                                          Dialog.TabControl1.SelectedTab = Dialog.tabClassifyNumeric
-                                                          Dialog.cboInpTable.Text = "AuPoints" : Dialog.cboInpField.Text = "Au"
-                                                          Dialog.cboDestTable.Text = "AuClass" : Dialog.cboDestField.Text = "Class"
-                                                          Dialog.DataGridView1.Rows.Add("0", "1", "Low")
-                                                          Dialog.DataGridView1.Rows.Add("1", "10", "High")
-                                                          Dialog.OK_Button.PerformClick()
-                                                      End Sub, Sub(W) W.DialogResult = DialogResult.Yes))
+        InCulture("de-DE", Sub() ClassifyBH1("P1", "AuPoints", Sub(W) W.DialogResult = DialogResult.Yes))
         Assert.Equal("10-10.5 High,10.5-13.5 Low,13.5-16 High", Run(DB, "SELECT GROUP_CONCAT(depth_from,'-',depth_to,' ',Class ORDER BY depth_from) FROM AuClass WHERE hole_id='BH1'"))
     End Sub
 
