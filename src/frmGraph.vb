@@ -107,7 +107,7 @@ Public Class frmGraph
 
     ''' <summary>
     ''' Each axis setter also raises its flag, which makes Panel1_Paint use the matching filter
-    ''' bound for that axis; the y setters set that bound to the axis value.
+    ''' bound for that axis, and sets that bound to the axis value.
     ''' </summary>
     Public Property xAxisMaximum() As Double
         Get
@@ -115,6 +115,7 @@ Public Class frmGraph
         End Get
         Set(ByVal value As Double)
             XScaleMax = value
+            xFilterMax = value
             XScaleMaxFlag = True
         End Set
     End Property
@@ -136,6 +137,7 @@ Public Class frmGraph
         End Get
         Set(ByVal value As Double)
             XScaleMin = value
+            xFilterMin = value
             XSCaleMinFlag = True
         End Set
     End Property

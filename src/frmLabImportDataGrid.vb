@@ -240,7 +240,7 @@ Public Class frmLabImportDataGrid
 
                 For r = 11 To rows - 1 ' For a QC file check for STD
                     gridcell = DataGridView1.Item(c - 1, r - 1)
-                    If UCase(Microsoft.VisualBasic.Left(gridcell.Value, 5)) <> "BLANK" And Microsoft.VisualBasic.Right(gridcell.Value, 4) <> "-DUP" Then
+                    If UCase(Microsoft.VisualBasic.Left(gridcell.Value, 5)) <> "BLANK" And Microsoft.VisualBasic.Right(gridcell.Value, 4) <> "-DUP" And RemoveSpaces(gridcell.Value) <> "" Then
                         gridcell.Selected = True
                     End If
                 Next r
@@ -452,7 +452,7 @@ Public Class frmLabImportDataGrid
                 DGCell = CType(DataGridView2.Item(1, RowIndex), DataGridViewComboBoxCell)
 
                 Dim DGComboCell As Object = DataGridView2.Item(1, RowIndex)
-                AddFieldNamesAsDataGridComboItems(DGCell, cboAssayResults.Text, CStr(cellvalue.value.ToString))
+                AddFieldNamesAsDataGridComboItems(DGCell, cboAssayResults.Text, CStr(cellvalue.value))
                 Dim FoundField As Boolean
 
                 FoundField = CheckIfFieldExists(cboSampling.Text, DGCell.Value)

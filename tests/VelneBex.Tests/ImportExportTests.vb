@@ -464,6 +464,15 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
+    Public Sub QcFileMarksItsBlanksAndStandardsWithAnUnnamedColumnAmongTheResults()
+        NewDatabase()
+        Dim FileName = Path.Combine(Work, "B1_QC.csv")
+        File.WriteAllLines(FileName, {"JB1 QC", "", "", "", "", "", "", "", "", "samp_id,Au,,Cu", "BLANK,0.01,,2", "", "STD-1,1.05,,500"})
+        ImportLabFile(FileName, New List(Of Tuple(Of String, Integer()())) From {Tuple.Create("btnResultColumns", {({1, 9}), ({2, 9}), ({3, 9})})})
+        Assert.Equal("BLANK/BLANK1/0.01/2;STD-1/STANDARD1/1.05/500", Run(Db, "SELECT GROUP_CONCAT(CONCAT_WS('/', samp_id, Type, Au, Cu) ORDER BY samp_id SEPARATOR ';') FROM AssayResults"))
+    End Sub
+
+    <Fact>
     Public Sub LabFileWithNoHeaderRow()
         NewDatabase()
         Dim Shown = ImportLabFile("lab_noheader.csv", New List(Of Tuple(Of String, Integer()())) From {Tuple.Create("btnSampleNumbers", {({0, 0}), ({0, 1})})})
